@@ -1,0 +1,67 @@
+Public Class ClsICD
+    ''' <summary>
+    ''' Left open on purpose: append any of strICD10_2 to _5, then strICD10_End, or the SQL has an
+    ''' unbalanced parenthesis. A prefix such as 'Z1%' excludes every code starting Z1, e.g. Z10 and
+    ''' Z139.
+    ''' </summary>
+    Public Shared strICD10_1 As String = "(DIAGCODE NOT LIKE 'Z00%' AND DIAGCODE NOT LIKE 'Z01%' AND DIAGCODE NOT LIKE 'Z02%' AND DIAGCODE NOT LIKE 'Z04%' AND DIAGCODE NOT LIKE 'Z1%' AND DIAGCODE NOT LIKE 'Z2%' AND DIAGCODE NOT LIKE 'Z30%' AND DIAGCODE NOT LIKE 'Z32%' AND DIAGCODE NOT LIKE 'Z33%'  AND DIAGCODE NOT LIKE 'Z34%' AND DIAGCODE NOT LIKE 'Z35%' AND DIAGCODE NOT LIKE 'Z36%' AND DIAGCODE NOT LIKE 'Z37%' AND DIAGCODE NOT LIKE 'Z38%' AND DIAGCODE NOT LIKE 'Z39%' AND DIAGCODE NOT LIKE 'Z53%' AND DIAGCODE NOT LIKE 'Z55%' AND DIAGCODE NOT LIKE 'Z56%' AND DIAGCODE NOT LIKE 'Z57%' AND DIAGCODE NOT LIKE 'Z58%' AND DIAGCODE NOT LIKE 'Z59%' AND DIAGCODE NOT LIKE 'Z6%' AND DIAGCODE NOT LIKE 'Z72%'  AND DIAGCODE NOT LIKE 'Z73%'  AND DIAGCODE NOT LIKE 'Z74%'  AND DIAGCODE NOT LIKE 'Z75%'  AND DIAGCODE NOT LIKE 'Z76%'  AND DIAGCODE NOT LIKE 'Z8%'  AND DIAGCODE NOT LIKE 'Z90%' AND DIAGCODE NOT LIKE 'Z91%' AND DIAGCODE NOT LIKE 'Z92%' AND DIAGCODE NOT LIKE 'Z98%' AND DIAGCODE NOT LIKE 'Z99%'  "
+
+    Public Shared strICD10_2 As String = " AND DIAGCODE <> 'Z718' AND DIAGCODE <> 'Z719' "
+
+    Public Shared strICD10_3 As String = " AND DIAGCODE NOT LIKE 'U%' "
+
+    Public Shared strICD10_4 As String = " AND DIAGCODE <> 'R030' "
+
+    Public Shared strICD10_5 As String = " AND DIAGCODE <> 'R731' AND DIAGCODE <> 'R739' "
+
+    Public Shared strICD10_End As String = ")"
+    'จบ ส่วนของ ICD10
+    Public Shared strOP_1 As String = "(PDX NOT LIKE 'Z00%' AND PDX NOT LIKE 'Z01%' AND PDX NOT LIKE 'Z02%' AND PDX NOT LIKE 'Z04%' AND PDX NOT LIKE 'Z1%' AND PDX NOT LIKE 'Z2%' AND PDX NOT LIKE 'Z30%' AND PDX NOT LIKE 'Z32%' AND PDX NOT LIKE 'Z33%'  AND PDX NOT LIKE 'Z34%' AND PDX NOT LIKE 'Z35%' AND PDX NOT LIKE 'Z36%' AND PDX NOT LIKE 'Z37%' AND PDX NOT LIKE 'Z38%' AND PDX NOT LIKE 'Z39%' AND PDX NOT LIKE 'Z53%' AND PDX NOT LIKE 'Z55%' AND PDX NOT LIKE 'Z56%' AND PDX NOT LIKE 'Z57%' AND PDX NOT LIKE 'Z58%' AND PDX NOT LIKE 'Z59%' AND PDX NOT LIKE 'Z6%' AND PDX NOT LIKE 'Z72%'  AND PDX NOT LIKE 'Z73%'  AND PDX NOT LIKE 'Z74%'  AND PDX NOT LIKE 'Z75%'  AND PDX NOT LIKE 'Z76%'  AND PDX NOT LIKE 'Z8%'  AND PDX NOT LIKE 'Z90%' AND PDX NOT LIKE 'Z91%' AND PDX NOT LIKE 'Z92%' AND PDX NOT LIKE 'Z98%' AND PDX NOT LIKE 'Z99%'  "
+
+    ''' <summary>
+    ''' Only Z718 and Z719 move to the prevention side; Z710 still counts as a treatment visit.
+    ''' </summary>
+    Public Shared strOP_2 As String = " AND PDX <> 'Z718' AND PDX <> 'Z719' "
+
+    Public Shared strOP_3 As String = " AND PDX NOT LIKE 'U%' "
+
+    Public Shared strOP_4 As String = " AND PDX <> 'R030' "
+
+    Public Shared strOP_5 As String = " AND PDX <> 'R731' AND PDX <> 'R739' "
+
+    Public Shared strOP_End As String = ")"
+    ''' <summary>
+    ''' A NULL PDX makes both LIKE and NOT LIKE unknown, so such a row matches neither strOP nor
+    ''' strPP.
+    ''' </summary>
+    Public Shared strPP_1 As String = "(PDX  LIKE 'Z00%' OR PDX  LIKE 'Z01%' OR PDX  LIKE 'Z02%' OR PDX  LIKE 'Z04%' OR PDX  LIKE 'Z1%' OR PDX  LIKE 'Z2%' OR PDX  LIKE 'Z30%' OR PDX  LIKE 'Z32%' OR PDX  LIKE 'Z33%'  OR PDX  LIKE 'Z34%' OR PDX  LIKE 'Z35%' OR PDX  LIKE 'Z36%' OR PDX  LIKE 'Z37%' OR PDX  LIKE 'Z38%' OR PDX  LIKE 'Z39%' OR PDX  LIKE 'Z53%' OR PDX  LIKE 'Z55%' OR PDX  LIKE 'Z56%' OR PDX  LIKE 'Z57%' OR PDX  LIKE 'Z58%' OR PDX  LIKE 'Z59%' OR PDX  LIKE 'Z6%' OR PDX  LIKE 'Z72%'  OR PDX  LIKE 'Z73%'  OR PDX  LIKE 'Z74%'  OR PDX  LIKE 'Z75%'  OR PDX  LIKE 'Z76%'  OR PDX  LIKE 'Z8%'  OR PDX  LIKE 'Z90%' OR PDX  LIKE 'Z91%' OR PDX  LIKE 'Z92%' OR PDX  LIKE 'Z98%' OR PDX  LIKE 'Z99%'  "
+
+    Public Shared strPP_2 As String = " OR PDX = 'Z718' OR PDX = 'Z719' "
+
+    Public Shared strPP_3 As String = " OR PDX LIKE 'U%' "
+
+    Public Shared strPP_4 As String = " OR PDX = 'R030' "
+
+    Public Shared strPP_5 As String = " OR PDX = 'R731' OR PDX = 'R739' "
+
+    Public Shared strPP_End As String = ")"
+
+    ''' <summary>
+    ''' Closed form of strPP_1 without parts 2 to 5, so U codes, R030, R731, R739, Z718 and Z719 are
+    ''' not matched here.
+    ''' </summary>
+    Public Shared strPP As String = "(PDX  LIKE 'Z00%' OR PDX  LIKE 'Z01%' OR PDX  LIKE 'Z02%'  OR PDX  LIKE 'Z04%'  OR PDX  LIKE 'Z1%' OR PDX  LIKE 'Z2%' OR PDX  LIKE 'Z30%' OR PDX  LIKE 'Z32%' OR PDX  LIKE 'Z33%'  OR PDX  LIKE 'Z34%' OR PDX  LIKE 'Z35%' OR PDX  LIKE 'Z36%' OR PDX  LIKE 'Z37%' OR PDX  LIKE 'Z38%' OR PDX  LIKE 'Z39%' OR PDX  LIKE 'Z53%' OR PDX  LIKE 'Z55%' OR PDX  LIKE 'Z56%' OR PDX  LIKE 'Z57%' OR PDX  LIKE 'Z58%' OR PDX  LIKE 'Z59%' OR PDX  LIKE 'Z6%' OR PDX  LIKE 'Z72%'  OR PDX  LIKE 'Z73%'  OR PDX  LIKE 'Z74%'  OR PDX  LIKE 'Z75%'  OR PDX  LIKE 'Z76%'  OR PDX  LIKE 'Z8%'  OR PDX  LIKE 'Z90%' OR PDX  LIKE 'Z91%' OR PDX  LIKE 'Z92%' OR PDX  LIKE 'Z98%' OR PDX  LIKE 'Z99%')"
+    ''' <summary>
+    ''' Narrower than strPP: Z2% is cut to Z21%, Z22% and Z29%, and Z30%, Z34% and Z35% are left
+    ''' out.
+    ''' </summary>
+    Public Shared strPP2 As String = "(PDX  LIKE 'Z00%' OR PDX  LIKE 'Z01%' OR PDX  LIKE 'Z02%'  OR PDX  LIKE 'Z04%'  OR PDX  LIKE 'Z1%' OR PDX LIKE 'Z21%' OR PDX LIKE 'Z22%' OR PDX LIKE 'Z29%' OR PDX  LIKE 'Z32%' OR PDX  LIKE 'Z33%'  OR PDX  LIKE 'Z36%' OR PDX  LIKE 'Z37%' OR PDX  LIKE 'Z38%' OR PDX  LIKE 'Z39%' OR PDX  LIKE 'Z53%' OR PDX  LIKE 'Z55%' OR PDX  LIKE 'Z56%' OR PDX  LIKE 'Z57%' OR PDX  LIKE 'Z58%' OR PDX  LIKE 'Z59%' OR PDX  LIKE 'Z6%' OR PDX  LIKE 'Z72%'  OR PDX  LIKE 'Z73%'  OR PDX  LIKE 'Z74%'  OR PDX  LIKE 'Z75%'  OR PDX  LIKE 'Z76%'  OR PDX  LIKE 'Z8%'  OR PDX  LIKE 'Z90%' OR PDX  LIKE 'Z91%' OR PDX  LIKE 'Z92%' OR PDX  LIKE 'Z98%' OR PDX  LIKE 'Z99%')"
+
+    ''' <summary>
+    ''' strICD9c is the exact opposite of this list, so both must change together. A NULL PROCED
+    ''' matches neither.
+    ''' </summary>
+    Public Shared strICD9 As String = "(PROCED  LIKE '890%' OR PROCED = '897' OR PROCED = '999' OR PROCED = '9999' OR PROCED = '9999999' OR PROCED = '0010000' OR PROCED = '0020000' OR PROCED = '0030000'  OR PROCED = '0040000' OR PROCED = '0120000' OR PROCED = '0130000' OR PROCED = '9007902' OR PROCED = '9007903' OR PROCED = '9007904' OR PROCED = '9007998' OR PROCED = '9007999' OR PROCED = '9007888' OR PROCED = '9007889' OR PROCED = '9449' OR PROCED = '2339999' OR PROCED = '7227888' OR PROCED = '9438' OR PROCED = '8936' OR PROCED = '2330011' OR PROCED = '2330010' OR PROCED = '9382')"
+
+    Public Shared strICD9c As String = "(PROCED  NOT LIKE '890%' AND PROCED <> '897' AND PROCED <> '999' AND PROCED <> '9999' AND PROCED <> '9999999' AND PROCED <> '0010000' AND PROCED <> '0020000' AND PROCED <> '0030000'  AND PROCED <> '0040000' AND PROCED <> '0120000' AND PROCED <> '0130000' AND PROCED <> '9007902' AND PROCED <> '9007903' AND PROCED <> '9007904'  AND PROCED <> '9007998' AND PROCED <> '9007999'  AND PROCED <> '9007888' AND PROCED <> '9007889' AND PROCED <> '9449' AND PROCED <> '2339999' AND PROCED <> '7227888' AND PROCED <> '9438' AND PROCED <> '8936' AND PROCED <> '2330011' AND PROCED <> '2330010'  AND PROCED <> '9382')"
+End Class

@@ -1,0 +1,6 @@
+Partial Class DataSet20F
+    Partial Class DataTable1DataTable
+
+    End Class
+
+End Class

@@ -1,0 +1,6 @@
+Partial Class Printing
+    Partial Class PrintDataTable
+
+    End Class
+
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmANC
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents optHB_RESULT3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtHB_RESULT As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents optVDRL_RESULT9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optVDRL_RESULT4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optVDRL_RESULT2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optVDRL_RESULT1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optVDRL_RESULT3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtVDRL_RESULT As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents DateTimePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtEDC As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cmdEDC As System.Windows.Forms.Button
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtLMP As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cmdLMP As System.Windows.Forms.Button
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txtGRAVIDA As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents cmdAnc As System.Windows.Forms.Button
+    Friend WithEvents ListView2 As System.Windows.Forms.ListView
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents cmdPRENATAL As System.Windows.Forms.Button
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents cmdLABOR As System.Windows.Forms.Button
+    Friend WithEvents cmdDataError As System.Windows.Forms.Button
+    Friend WithEvents lblErrorCode As System.Windows.Forms.Label
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents cmdANCerror As System.Windows.Forms.Button
+    Friend WithEvents cmdLABORerror As System.Windows.Forms.Button
+    Friend WithEvents cmdEDCrefresh As System.Windows.Forms.Button
+    Friend WithEvents cmdDel As System.Windows.Forms.Button
+    Friend WithEvents cmdNewbornError As System.Windows.Forms.Button
+    Friend WithEvents cmdAdd As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents cmdOnline As System.Windows.Forms.Button
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txtHCT_RESULT2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker5 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtDATE_HCT2 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cmdHCT2 As System.Windows.Forms.Button
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmANCdetail
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents optANCRESULT9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optANCRESULT2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optANCRESULT1 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtANCRESULT As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtGA As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtPROVIDER As System.Windows.Forms.TextBox
+    Friend WithEvents cboPROVIDER As System.Windows.Forms.ComboBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents cmdSave As System.Windows.Forms.Button
+    Friend WithEvents cmdDel As System.Windows.Forms.Button
+    Friend WithEvents cmdAdd As System.Windows.Forms.Button
+    Friend WithEvents DateTimePicker4 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtDATE_SERV As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cmdDateServ As System.Windows.Forms.Button
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txtEdema As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboEdema As System.Windows.Forms.ComboBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtFHS1 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents optFHS1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optFHS0 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txtFHS2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtPresent As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboPresent As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtPosition As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboPosition As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtHF1 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboHF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents optNipple9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optNipple2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optNipple1 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtNipple As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents optBreast9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optBreast2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optBreast1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtBreast As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+End Class

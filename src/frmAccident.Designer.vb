@@ -1,0 +1,50 @@
+Partial Class frmAccident
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtTIME_AE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtDATE_AE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtAETYPE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboAETYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents txtAEPLACE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboAEPLACE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtTYPEIN_AE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboTYPEIN_AE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtTRAFFIC As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents optTRAFFIC1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optTRAFFIC2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optTRAFFIC3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optTRAFFIC8 As System.Windows.Forms.RadioButton
+    Friend WithEvents optTRAFFIC9 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtVEHICLE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboVEHICLE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents optALCOHOL9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optALCOHOL2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optALCOHOL1 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtALCOHOL As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents optNACROTIC_DRUG9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optNACROTIC_DRUG2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optNACROTIC_DRUG1 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtNACROTIC_DRUG As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents optBELT9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optBELT2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optBELT1 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtBELT As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents optHELMET9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optHELMET2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optHELMET1 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtHELMET As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents optAIRWAY3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optAIRWAY2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optAIRWAY1 As System.Windows.Forms.RadioButton
+End Class

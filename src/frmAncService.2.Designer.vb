@@ -1,0 +1,49 @@
+Partial Class frmAncService
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtGRAVIDA As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtLMP As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cmdLMP As System.Windows.Forms.Button
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtEDC As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cmdEDC As System.Windows.Forms.Button
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents optTHALASSEMIA9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optTHALASSEMIA4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optTHALASSEMIA2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optTHALASSEMIA1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optTHALASSEMIA3 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtTHALASSEMIA As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtHCT_RESULT As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker3 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtDATE_HCT As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cmdHCT As System.Windows.Forms.Button
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents optHIV_RESULT9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optHIV_RESULT4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optHIV_RESULT2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optHIV_RESULT1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optHIV_RESULT3 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtHIV_RESULT As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents optHB_RESULT9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optHB_RESULT4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optHB_RESULT2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optHB_RESULT1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optHB_RESULT3 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtHB_RESULT As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents optVDRL_RESULT9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optVDRL_RESULT4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optVDRL_RESULT2 As System.Windows.Forms.RadioButton
+End Class

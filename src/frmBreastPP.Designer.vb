@@ -1,0 +1,254 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmBreastPP
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmBreastPP))
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.opt2_4 = New System.Windows.Forms.RadioButton()
+        Me.opt2_3 = New System.Windows.Forms.RadioButton()
+        Me.opt2_2 = New System.Windows.Forms.RadioButton()
+        Me.opt2_1 = New System.Windows.Forms.RadioButton()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.opt1_2 = New System.Windows.Forms.RadioButton()
+        Me.opt1_1 = New System.Windows.Forms.RadioButton()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.cmdDrugAdd = New System.Windows.Forms.Button()
+        Me.ListView1 = New System.Windows.Forms.ListView()
+        Me.ListView2 = New System.Windows.Forms.ListView()
+        Me.cmdSAVE = New System.Windows.Forms.Button()
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.GroupBox1.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.Panel2)
+        Me.GroupBox1.Controls.Add(Me.Label2)
+        Me.GroupBox1.Controls.Add(Me.Panel1)
+        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.Location = New System.Drawing.Point(13, 13)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(716, 128)
+        Me.GroupBox1.TabIndex = 0
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "การตรวจเต้านม"
+        '
+        'Panel2
+        '
+        Me.Panel2.Controls.Add(Me.opt2_4)
+        Me.Panel2.Controls.Add(Me.opt2_3)
+        Me.Panel2.Controls.Add(Me.opt2_2)
+        Me.Panel2.Controls.Add(Me.opt2_1)
+        Me.Panel2.Location = New System.Drawing.Point(156, 74)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(469, 32)
+        Me.Panel2.TabIndex = 4
+        '
+        'opt2_4
+        '
+        Me.opt2_4.AutoSize = True
+        Me.opt2_4.Location = New System.Drawing.Point(245, 3)
+        Me.opt2_4.Name = "opt2_4"
+        Me.opt2_4.Size = New System.Drawing.Size(189, 21)
+        Me.opt2_4.TabIndex = 3
+        Me.opt2_4.Text = "ไม่ระบุว่าเคยตรวจด้วยตัวเองหรือไม่"
+        Me.opt2_4.UseVisualStyleBackColor = True
+        '
+        'opt2_3
+        '
+        Me.opt2_3.AutoSize = True
+        Me.opt2_3.Location = New System.Drawing.Point(158, 3)
+        Me.opt2_3.Name = "opt2_3"
+        Me.opt2_3.Size = New System.Drawing.Size(81, 21)
+        Me.opt2_3.TabIndex = 2
+        Me.opt2_3.Text = "ไม่เคยตรวจ"
+        Me.opt2_3.UseVisualStyleBackColor = True
+        '
+        'opt2_2
+        '
+        Me.opt2_2.AutoSize = True
+        Me.opt2_2.Location = New System.Drawing.Point(81, 3)
+        Me.opt2_2.Name = "opt2_2"
+        Me.opt2_2.Size = New System.Drawing.Size(62, 21)
+        Me.opt2_2.TabIndex = 1
+        Me.opt2_2.Text = "ผิดปกติ"
+        Me.opt2_2.UseVisualStyleBackColor = True
+        '
+        'opt2_1
+        '
+        Me.opt2_1.AutoSize = True
+        Me.opt2_1.Location = New System.Drawing.Point(16, 3)
+        Me.opt2_1.Name = "opt2_1"
+        Me.opt2_1.Size = New System.Drawing.Size(47, 21)
+        Me.opt2_1.TabIndex = 0
+        Me.opt2_1.Text = "ปกติ"
+        Me.opt2_1.UseVisualStyleBackColor = True
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(47, 79)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(103, 17)
+        Me.Label2.TabIndex = 4
+        Me.Label2.Text = "การตรวจด้วยตนเอง"
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.opt1_2)
+        Me.Panel1.Controls.Add(Me.opt1_1)
+        Me.Panel1.Location = New System.Drawing.Point(156, 35)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(469, 33)
+        Me.Panel1.TabIndex = 3
+        '
+        'opt1_2
+        '
+        Me.opt1_2.AutoSize = True
+        Me.opt1_2.Location = New System.Drawing.Point(81, 7)
+        Me.opt1_2.Name = "opt1_2"
+        Me.opt1_2.Size = New System.Drawing.Size(62, 21)
+        Me.opt1_2.TabIndex = 1
+        Me.opt1_2.Text = "ผิดปกติ"
+        Me.opt1_2.UseVisualStyleBackColor = True
+        '
+        'opt1_1
+        '
+        Me.opt1_1.AutoSize = True
+        Me.opt1_1.Location = New System.Drawing.Point(16, 7)
+        Me.opt1_1.Name = "opt1_1"
+        Me.opt1_1.Size = New System.Drawing.Size(47, 21)
+        Me.opt1_1.TabIndex = 0
+        Me.opt1_1.Text = "ปกติ"
+        Me.opt1_1.UseVisualStyleBackColor = True
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(34, 44)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(116, 17)
+        Me.Label1.TabIndex = 2
+        Me.Label1.Text = "การตรวจโดยเจ้าหน้าที่"
+        '
+        'cmdDrugAdd
+        '
+        Me.cmdDrugAdd.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdDrugAdd.Image = Global.FenvaTro.My.Resources.Resources.a_add
+        Me.cmdDrugAdd.Location = New System.Drawing.Point(689, 147)
+        Me.cmdDrugAdd.Name = "cmdDrugAdd"
+        Me.cmdDrugAdd.Size = New System.Drawing.Size(40, 31)
+        Me.cmdDrugAdd.TabIndex = 754
+        Me.cmdDrugAdd.UseVisualStyleBackColor = True
+        '
+        'ListView1
+        '
+        Me.ListView1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ListView1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.ListView1.FullRowSelect = True
+        Me.ListView1.Location = New System.Drawing.Point(12, 184)
+        Me.ListView1.Name = "ListView1"
+        Me.ListView1.Size = New System.Drawing.Size(717, 84)
+        Me.ListView1.TabIndex = 832
+        Me.ListView1.UseCompatibleStateImageBehavior = False
+        '
+        'ListView2
+        '
+        Me.ListView2.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ListView2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.ListView2.FullRowSelect = True
+        Me.ListView2.Location = New System.Drawing.Point(12, 320)
+        Me.ListView2.Name = "ListView2"
+        Me.ListView2.Size = New System.Drawing.Size(717, 210)
+        Me.ListView2.TabIndex = 834
+        Me.ListView2.UseCompatibleStateImageBehavior = False
+        '
+        'cmdSAVE
+        '
+        Me.cmdSAVE.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdSAVE.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdSAVE.Image = Global.FenvaTro.My.Resources.Resources.a_save
+        Me.cmdSAVE.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.cmdSAVE.Location = New System.Drawing.Point(628, 274)
+        Me.cmdSAVE.Name = "cmdSAVE"
+        Me.cmdSAVE.Size = New System.Drawing.Size(101, 40)
+        Me.cmdSAVE.TabIndex = 833
+        Me.cmdSAVE.Text = "บันทึก"
+        Me.cmdSAVE.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdSAVE.UseVisualStyleBackColor = True
+        '
+        'Timer1
+        '
+        '
+        'frmBreastPP
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 17.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(741, 542)
+        Me.Controls.Add(Me.ListView2)
+        Me.Controls.Add(Me.cmdSAVE)
+        Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me.cmdDrugAdd)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.Name = "frmBreastPP"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "บันทึกการตรวจเต้านม"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents opt2_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents opt2_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents opt2_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents opt2_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents opt1_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents opt1_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmdDrugAdd As System.Windows.Forms.Button
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents ListView2 As System.Windows.Forms.ListView
+    Friend WithEvents cmdSAVE As System.Windows.Forms.Button
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmDental
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtPERMANENT_PROST As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents txtPERMANENT_PERMA As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents txtNPROSTHESIS As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents optNPROSTHESIS4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optNPROSTHESIS3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optNPROSTHESIS2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optNPROSTHESIS1 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtNEED_DEXTRACT As System.Windows.Forms.TextBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents txtGUM1 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents txtGUM2 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboGUM1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cboCLASS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents txtCLASS As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents cboSCHOOLTYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents txtSCHOOLTYPE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboGUM4 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents txtGUM4 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboGUM5 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents txtGUM5 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboGUM6 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents txtGUM6 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboGUM3 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents txtGUM3 As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtPROVIDER As System.Windows.Forms.TextBox
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents cboPROVIDER As System.Windows.Forms.ComboBox
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents cmdSave As System.Windows.Forms.Button
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents cboDENTTYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents cmdDel As System.Windows.Forms.Button
+    Friend WithEvents lblErrorCode As System.Windows.Forms.Label
+End Class

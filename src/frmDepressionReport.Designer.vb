@@ -1,0 +1,528 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmDepressionReport
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim ChartArea1 As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea()
+        Dim Legend1 As System.Windows.Forms.DataVisualization.Charting.Legend = New System.Windows.Forms.DataVisualization.Charting.Legend()
+        Dim Series1 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmDepressionReport))
+        Me.PanelChronic = New System.Windows.Forms.Panel()
+        Me.RadioButton2 = New System.Windows.Forms.RadioButton()
+        Me.RadioButton1 = New System.Windows.Forms.RadioButton()
+        Me.cboType = New System.Windows.Forms.ComboBox()
+        Me.Chart2 = New System.Windows.Forms.DataVisualization.Charting.Chart()
+        Me.cmdGraph = New System.Windows.Forms.Button()
+        Me.cmdShow2 = New System.Windows.Forms.Button()
+        Me.cmdPrintReport2 = New System.Windows.Forms.Button()
+        Me.cboVillage = New System.Windows.Forms.ComboBox()
+        Me.chkVill = New System.Windows.Forms.CheckBox()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.Label23 = New System.Windows.Forms.Label()
+        Me.Panel5 = New System.Windows.Forms.Panel()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.Panel4 = New System.Windows.Forms.Panel()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Panel6 = New System.Windows.Forms.Panel()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.optShow3 = New System.Windows.Forms.RadioButton()
+        Me.optShow1 = New System.Windows.Forms.RadioButton()
+        Me.optShow2 = New System.Windows.Forms.RadioButton()
+        Me.ListView2 = New System.Windows.Forms.ListView()
+        Me.cmdPrintReport1 = New System.Windows.Forms.Button()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.ListView1 = New System.Windows.Forms.ListView()
+        Me.cmdProcess = New System.Windows.Forms.Button()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.DateTimePicker2 = New System.Windows.Forms.DateTimePicker()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
+        Me.PanelChronic.SuspendLayout()
+        CType(Me.Chart2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel6.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'PanelChronic
+        '
+        Me.PanelChronic.Controls.Add(Me.RadioButton2)
+        Me.PanelChronic.Controls.Add(Me.RadioButton1)
+        Me.PanelChronic.Location = New System.Drawing.Point(13, 10)
+        Me.PanelChronic.Name = "PanelChronic"
+        Me.PanelChronic.Size = New System.Drawing.Size(307, 45)
+        Me.PanelChronic.TabIndex = 1011
+        '
+        'RadioButton2
+        '
+        Me.RadioButton2.AutoSize = True
+        Me.RadioButton2.Location = New System.Drawing.Point(72, 11)
+        Me.RadioButton2.Name = "RadioButton2"
+        Me.RadioButton2.Size = New System.Drawing.Size(99, 21)
+        Me.RadioButton2.TabIndex = 1
+        Me.RadioButton2.Text = "เฉพาะรักษาที่นี่"
+        Me.RadioButton2.UseVisualStyleBackColor = True
+        '
+        'RadioButton1
+        '
+        Me.RadioButton1.AutoSize = True
+        Me.RadioButton1.Checked = True
+        Me.RadioButton1.Location = New System.Drawing.Point(3, 10)
+        Me.RadioButton1.Name = "RadioButton1"
+        Me.RadioButton1.Size = New System.Drawing.Size(61, 21)
+        Me.RadioButton1.TabIndex = 0
+        Me.RadioButton1.TabStop = True
+        Me.RadioButton1.Text = "ทั้งหมด"
+        Me.RadioButton1.UseVisualStyleBackColor = True
+        '
+        'cboType
+        '
+        Me.cboType.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cboType.BackColor = System.Drawing.Color.Gainsboro
+        Me.cboType.FormattingEnabled = True
+        Me.cboType.Items.AddRange(New Object() {"ทั้งหมด", "2Q ปกติ", "2Q ผิดปกติ", "9Q ปกติ", "9Q ซึมเศร้าน้อย", "9Q ซึมเศร้าปานกลาง", "9Q ซึมเศร้ารุนแรง"})
+        Me.cboType.Location = New System.Drawing.Point(492, 352)
+        Me.cboType.Name = "cboType"
+        Me.cboType.Size = New System.Drawing.Size(144, 25)
+        Me.cboType.TabIndex = 1010
+        '
+        'Chart2
+        '
+        Me.Chart2.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Chart2.BackGradientStyle = System.Windows.Forms.DataVisualization.Charting.GradientStyle.TopBottom
+        Me.Chart2.BorderlineColor = System.Drawing.Color.Gray
+        Me.Chart2.BorderlineDashStyle = System.Windows.Forms.DataVisualization.Charting.ChartDashStyle.Solid
+        Me.Chart2.BorderSkin.BorderDashStyle = System.Windows.Forms.DataVisualization.Charting.ChartDashStyle.Dash
+        Me.Chart2.BorderSkin.PageColor = System.Drawing.SystemColors.Control
+        ChartArea1.BackColor = System.Drawing.Color.Transparent
+        ChartArea1.BackSecondaryColor = System.Drawing.Color.Transparent
+        ChartArea1.Name = "ChartArea1"
+        ChartArea1.ShadowColor = System.Drawing.Color.Transparent
+        Me.Chart2.ChartAreas.Add(ChartArea1)
+        Legend1.Docking = System.Windows.Forms.DataVisualization.Charting.Docking.Bottom
+        Legend1.Name = "Legend1"
+        Me.Chart2.Legends.Add(Legend1)
+        Me.Chart2.Location = New System.Drawing.Point(11, 79)
+        Me.Chart2.Name = "Chart2"
+        Me.Chart2.Palette = System.Windows.Forms.DataVisualization.Charting.ChartColorPalette.None
+        Me.Chart2.PaletteCustomColors = New System.Drawing.Color() {System.Drawing.Color.GreenYellow, System.Drawing.Color.LightPink}
+        Series1.BorderDashStyle = System.Windows.Forms.DataVisualization.Charting.ChartDashStyle.DashDotDot
+        Series1.ChartArea = "ChartArea1"
+        Series1.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Pie
+        Series1.Font = New System.Drawing.Font("Leelawadee UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Series1.IsValueShownAsLabel = True
+        Series1.Legend = "Legend1"
+        Series1.Name = "Series1"
+        Me.Chart2.Series.Add(Series1)
+        Me.Chart2.Size = New System.Drawing.Size(258, 249)
+        Me.Chart2.TabIndex = 1009
+        Me.Chart2.Text = "Chart2"
+        '
+        'cmdGraph
+        '
+        Me.cmdGraph.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdGraph.Location = New System.Drawing.Point(820, 124)
+        Me.cmdGraph.Name = "cmdGraph"
+        Me.cmdGraph.Size = New System.Drawing.Size(142, 39)
+        Me.cmdGraph.TabIndex = 1008
+        Me.cmdGraph.Text = "แสดงแผนภูมิ"
+        Me.cmdGraph.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdGraph.UseVisualStyleBackColor = True
+        Me.cmdGraph.Visible = False
+        '
+        'cmdShow2
+        '
+        Me.cmdShow2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdShow2.Image = My.Resources.Resources.a_process
+        Me.cmdShow2.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.cmdShow2.Location = New System.Drawing.Point(820, 384)
+        Me.cmdShow2.Name = "cmdShow2"
+        Me.cmdShow2.Size = New System.Drawing.Size(142, 35)
+        Me.cmdShow2.TabIndex = 1007
+        Me.cmdShow2.Text = "    ประมวลผล"
+        Me.cmdShow2.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdShow2.UseVisualStyleBackColor = True
+        '
+        'cmdPrintReport2
+        '
+        Me.cmdPrintReport2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdPrintReport2.Image = My.Resources.Resources.a_print
+        Me.cmdPrintReport2.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.cmdPrintReport2.Location = New System.Drawing.Point(821, 425)
+        Me.cmdPrintReport2.Name = "cmdPrintReport2"
+        Me.cmdPrintReport2.Size = New System.Drawing.Size(142, 37)
+        Me.cmdPrintReport2.TabIndex = 1006
+        Me.cmdPrintReport2.Text = "    พิมพ์รายชื่อ"
+        Me.cmdPrintReport2.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdPrintReport2.UseVisualStyleBackColor = True
+        '
+        'cboVillage
+        '
+        Me.cboVillage.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cboVillage.BackColor = System.Drawing.Color.Gainsboro
+        Me.cboVillage.FormattingEnabled = True
+        Me.cboVillage.Location = New System.Drawing.Point(728, 354)
+        Me.cboVillage.Name = "cboVillage"
+        Me.cboVillage.Size = New System.Drawing.Size(236, 25)
+        Me.cboVillage.TabIndex = 1005
+        '
+        'chkVill
+        '
+        Me.chkVill.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.chkVill.AutoSize = True
+        Me.chkVill.Location = New System.Drawing.Point(648, 356)
+        Me.chkVill.Name = "chkVill"
+        Me.chkVill.Size = New System.Drawing.Size(74, 21)
+        Me.chkVill.TabIndex = 1004
+        Me.chkVill.Text = "เลือกหมู่ที่"
+        Me.chkVill.UseVisualStyleBackColor = True
+        '
+        'Label17
+        '
+        Me.Label17.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label17.AutoSize = True
+        Me.Label17.Location = New System.Drawing.Point(11, 607)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(43, 17)
+        Me.Label17.TabIndex = 1003
+        Me.Label17.Text = "จำนวน"
+        '
+        'Label23
+        '
+        Me.Label23.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label23.AutoSize = True
+        Me.Label23.Location = New System.Drawing.Point(633, 607)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(69, 17)
+        Me.Label23.TabIndex = 1002
+        Me.Label23.Text = "ยังไม่คัดกรอง"
+        '
+        'Panel5
+        '
+        Me.Panel5.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel5.BackColor = System.Drawing.Color.PeachPuff
+        Me.Panel5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel5.Location = New System.Drawing.Point(611, 604)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(19, 19)
+        Me.Panel5.TabIndex = 1001
+        '
+        'Label22
+        '
+        Me.Label22.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label22.AutoSize = True
+        Me.Label22.Location = New System.Drawing.Point(739, 607)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(66, 17)
+        Me.Label22.TabIndex = 1000
+        Me.Label22.Text = "คัดกรองแล้ว"
+        '
+        'Panel4
+        '
+        Me.Panel4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel4.BackColor = System.Drawing.Color.LightGreen
+        Me.Panel4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel4.Location = New System.Drawing.Point(717, 604)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(19, 19)
+        Me.Panel4.TabIndex = 999
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Location = New System.Drawing.Point(11, 357)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(97, 17)
+        Me.Label7.TabIndex = 998
+        Me.Label7.Text = "ตารางแสดงรายชื่อ"
+        '
+        'Panel6
+        '
+        Me.Panel6.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel6.Controls.Add(Me.Label1)
+        Me.Panel6.Controls.Add(Me.optShow3)
+        Me.Panel6.Controls.Add(Me.optShow1)
+        Me.Panel6.Controls.Add(Me.optShow2)
+        Me.Panel6.Location = New System.Drawing.Point(112, 349)
+        Me.Panel6.Name = "Panel6"
+        Me.Panel6.Size = New System.Drawing.Size(386, 29)
+        Me.Panel6.TabIndex = 997
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(3, 8)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(96, 17)
+        Me.Label1.TabIndex = 814
+        Me.Label1.Text = "การแสดงผลข้อมูล"
+        '
+        'optShow3
+        '
+        Me.optShow3.AutoSize = True
+        Me.optShow3.Location = New System.Drawing.Point(275, 5)
+        Me.optShow3.Name = "optShow3"
+        Me.optShow3.Size = New System.Drawing.Size(87, 21)
+        Me.optShow3.TabIndex = 862
+        Me.optShow3.Text = "ยังไม่คัดกรอง"
+        Me.optShow3.UseVisualStyleBackColor = True
+        '
+        'optShow1
+        '
+        Me.optShow1.AutoSize = True
+        Me.optShow1.Checked = True
+        Me.optShow1.Location = New System.Drawing.Point(115, 5)
+        Me.optShow1.Name = "optShow1"
+        Me.optShow1.Size = New System.Drawing.Size(61, 21)
+        Me.optShow1.TabIndex = 857
+        Me.optShow1.TabStop = True
+        Me.optShow1.Text = "ทั้งหมด"
+        Me.optShow1.UseVisualStyleBackColor = True
+        '
+        'optShow2
+        '
+        Me.optShow2.AutoSize = True
+        Me.optShow2.Location = New System.Drawing.Point(181, 5)
+        Me.optShow2.Name = "optShow2"
+        Me.optShow2.Size = New System.Drawing.Size(84, 21)
+        Me.optShow2.TabIndex = 861
+        Me.optShow2.Text = "คัดกรองแล้ว"
+        Me.optShow2.UseVisualStyleBackColor = True
+        '
+        'ListView2
+        '
+        Me.ListView2.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ListView2.FullRowSelect = True
+        Me.ListView2.Location = New System.Drawing.Point(11, 384)
+        Me.ListView2.Name = "ListView2"
+        Me.ListView2.Size = New System.Drawing.Size(794, 214)
+        Me.ListView2.TabIndex = 996
+        Me.ListView2.UseCompatibleStateImageBehavior = False
+        '
+        'cmdPrintReport1
+        '
+        Me.cmdPrintReport1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdPrintReport1.Image = My.Resources.Resources.a_print
+        Me.cmdPrintReport1.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.cmdPrintReport1.Location = New System.Drawing.Point(821, 79)
+        Me.cmdPrintReport1.Name = "cmdPrintReport1"
+        Me.cmdPrintReport1.Size = New System.Drawing.Size(142, 39)
+        Me.cmdPrintReport1.TabIndex = 995
+        Me.cmdPrintReport1.Text = "    พิมพ์รายงาน"
+        Me.cmdPrintReport1.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdPrintReport1.UseVisualStyleBackColor = True
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.ForeColor = System.Drawing.Color.Blue
+        Me.Label5.Location = New System.Drawing.Point(296, 62)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(107, 17)
+        Me.Label5.TabIndex = 994
+        Me.Label5.Text = "ประมวลผลตั้งแต่วันที่"
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Location = New System.Drawing.Point(248, 62)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(42, 17)
+        Me.Label6.TabIndex = 993
+        Me.Label6.Text = "ถึงวันที่"
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.ForeColor = System.Drawing.Color.Blue
+        Me.Label4.Location = New System.Drawing.Point(131, 62)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(107, 17)
+        Me.Label4.TabIndex = 992
+        Me.Label4.Text = "ประมวลผลตั้งแต่วันที่"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(11, 62)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(107, 17)
+        Me.Label3.TabIndex = 991
+        Me.Label3.Text = "ประมวลผลตั้งแต่วันที่"
+        '
+        'ListView1
+        '
+        Me.ListView1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ListView1.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.ListView1.FullRowSelect = True
+        Me.ListView1.Location = New System.Drawing.Point(275, 79)
+        Me.ListView1.Name = "ListView1"
+        Me.ListView1.Size = New System.Drawing.Size(530, 249)
+        Me.ListView1.TabIndex = 990
+        Me.ListView1.UseCompatibleStateImageBehavior = False
+        '
+        'cmdProcess
+        '
+        Me.cmdProcess.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdProcess.Image = My.Resources.Resources.a_process
+        Me.cmdProcess.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.cmdProcess.Location = New System.Drawing.Point(821, 10)
+        Me.cmdProcess.Name = "cmdProcess"
+        Me.cmdProcess.Size = New System.Drawing.Size(142, 41)
+        Me.cmdProcess.TabIndex = 989
+        Me.cmdProcess.Text = "     ประมวลผล"
+        Me.cmdProcess.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdProcess.UseVisualStyleBackColor = True
+        '
+        'Panel2
+        '
+        Me.Panel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel2.Controls.Add(Me.Label2)
+        Me.Panel2.Controls.Add(Me.DateTimePicker2)
+        Me.Panel2.Controls.Add(Me.Label9)
+        Me.Panel2.Controls.Add(Me.DateTimePicker1)
+        Me.Panel2.Location = New System.Drawing.Point(326, 10)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(489, 45)
+        Me.Panel2.TabIndex = 988
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(290, 13)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(42, 17)
+        Me.Label2.TabIndex = 814
+        Me.Label2.Text = "ถึงวันที่"
+        '
+        'DateTimePicker2
+        '
+        Me.DateTimePicker2.Location = New System.Drawing.Point(341, 10)
+        Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.Size = New System.Drawing.Size(138, 25)
+        Me.DateTimePicker2.TabIndex = 815
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Location = New System.Drawing.Point(25, 13)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(106, 17)
+        Me.Label9.TabIndex = 812
+        Me.Label9.Text = "ประมวล ระหว่างวันที่"
+        '
+        'DateTimePicker1
+        '
+        Me.DateTimePicker1.Location = New System.Drawing.Point(146, 10)
+        Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.Size = New System.Drawing.Size(138, 25)
+        Me.DateTimePicker1.TabIndex = 813
+        '
+        'frmDepressionReport
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 17.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(974, 632)
+        Me.Controls.Add(Me.PanelChronic)
+        Me.Controls.Add(Me.cboType)
+        Me.Controls.Add(Me.Chart2)
+        Me.Controls.Add(Me.cmdGraph)
+        Me.Controls.Add(Me.cmdShow2)
+        Me.Controls.Add(Me.cmdPrintReport2)
+        Me.Controls.Add(Me.cboVillage)
+        Me.Controls.Add(Me.chkVill)
+        Me.Controls.Add(Me.Label17)
+        Me.Controls.Add(Me.Label23)
+        Me.Controls.Add(Me.Panel5)
+        Me.Controls.Add(Me.Label22)
+        Me.Controls.Add(Me.Panel4)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Panel6)
+        Me.Controls.Add(Me.ListView2)
+        Me.Controls.Add(Me.cmdPrintReport1)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me.cmdProcess)
+        Me.Controls.Add(Me.Panel2)
+        Me.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.Name = "frmDepressionReport"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "รายงานการคัดกรองซึมเศร้า"
+        Me.PanelChronic.ResumeLayout(False)
+        Me.PanelChronic.PerformLayout()
+        CType(Me.Chart2, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel6.ResumeLayout(False)
+        Me.Panel6.PerformLayout()
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents PanelChronic As System.Windows.Forms.Panel
+    Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
+    Friend WithEvents cboType As System.Windows.Forms.ComboBox
+    Friend WithEvents Chart2 As System.Windows.Forms.DataVisualization.Charting.Chart
+    Friend WithEvents cmdGraph As System.Windows.Forms.Button
+    Friend WithEvents cmdShow2 As System.Windows.Forms.Button
+    Friend WithEvents cmdPrintReport2 As System.Windows.Forms.Button
+    Friend WithEvents cboVillage As System.Windows.Forms.ComboBox
+    Friend WithEvents chkVill As System.Windows.Forms.CheckBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents optShow3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optShow1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optShow2 As System.Windows.Forms.RadioButton
+    Friend WithEvents ListView2 As System.Windows.Forms.ListView
+    Friend WithEvents cmdPrintReport1 As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents cmdProcess As System.Windows.Forms.Button
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+End Class

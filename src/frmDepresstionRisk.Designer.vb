@@ -1,0 +1,442 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmDepresstionRisk
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmDepresstionRisk))
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.Label23 = New System.Windows.Forms.Label()
+        Me.Panel5 = New System.Windows.Forms.Panel()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.Panel4 = New System.Windows.Forms.Panel()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Panel6 = New System.Windows.Forms.Panel()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.optShow3 = New System.Windows.Forms.RadioButton()
+        Me.optShow1 = New System.Windows.Forms.RadioButton()
+        Me.optShow2 = New System.Windows.Forms.RadioButton()
+        Me.ListView2 = New System.Windows.Forms.ListView()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.ListView1 = New System.Windows.Forms.ListView()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.DateTimePicker2 = New System.Windows.Forms.DateTimePicker()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
+        Me.cmdShow2 = New System.Windows.Forms.Button()
+        Me.cmdPrintReport2 = New System.Windows.Forms.Button()
+        Me.cmdPrintReport1 = New System.Windows.Forms.Button()
+        Me.cmdProcess = New System.Windows.Forms.Button()
+        Me.cboPROVIDER = New System.Windows.Forms.ComboBox()
+        Me.Label39 = New System.Windows.Forms.Label()
+        Me.CheckBox1 = New System.Windows.Forms.CheckBox()
+        Me.Panel6.SuspendLayout
+        Me.Panel2.SuspendLayout
+        Me.SuspendLayout
+        '
+        'Label17
+        '
+        Me.Label17.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left),System.Windows.Forms.AnchorStyles)
+        Me.Label17.AutoSize = true
+        Me.Label17.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.Label17.Location = New System.Drawing.Point(11, 607)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(43, 17)
+        Me.Label17.TabIndex = 938
+        Me.Label17.Text = "จำนวน"
+        '
+        'Label23
+        '
+        Me.Label23.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+        Me.Label23.AutoSize = true
+        Me.Label23.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.Label23.Location = New System.Drawing.Point(633, 607)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(69, 17)
+        Me.Label23.TabIndex = 937
+        Me.Label23.Text = "ยังไม่คัดกรอง"
+        '
+        'Panel5
+        '
+        Me.Panel5.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+        Me.Panel5.BackColor = System.Drawing.Color.LightPink
+        Me.Panel5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel5.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.Panel5.Location = New System.Drawing.Point(611, 604)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(19, 19)
+        Me.Panel5.TabIndex = 936
+        '
+        'Label22
+        '
+        Me.Label22.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+        Me.Label22.AutoSize = true
+        Me.Label22.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.Label22.Location = New System.Drawing.Point(739, 607)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(66, 17)
+        Me.Label22.TabIndex = 935
+        Me.Label22.Text = "คัดกรองแล้ว"
+        '
+        'Panel4
+        '
+        Me.Panel4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+        Me.Panel4.BackColor = System.Drawing.Color.GreenYellow
+        Me.Panel4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel4.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.Panel4.Location = New System.Drawing.Point(717, 604)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(19, 19)
+        Me.Panel4.TabIndex = 934
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = true
+        Me.Label7.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.Label7.Location = New System.Drawing.Point(16, 357)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(97, 17)
+        Me.Label7.TabIndex = 933
+        Me.Label7.Text = "ตารางแสดงรายชื่อ"
+        '
+        'Panel6
+        '
+        Me.Panel6.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+        Me.Panel6.Controls.Add(Me.Label1)
+        Me.Panel6.Controls.Add(Me.optShow3)
+        Me.Panel6.Controls.Add(Me.optShow1)
+        Me.Panel6.Controls.Add(Me.optShow2)
+        Me.Panel6.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.Panel6.Location = New System.Drawing.Point(445, 349)
+        Me.Panel6.Name = "Panel6"
+        Me.Panel6.Size = New System.Drawing.Size(360, 29)
+        Me.Panel6.TabIndex = 932
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = true
+        Me.Label1.Location = New System.Drawing.Point(3, 8)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(96, 17)
+        Me.Label1.TabIndex = 814
+        Me.Label1.Text = "การแสดงผลข้อมูล"
+        '
+        'optShow3
+        '
+        Me.optShow3.AutoSize = true
+        Me.optShow3.Location = New System.Drawing.Point(262, 6)
+        Me.optShow3.Name = "optShow3"
+        Me.optShow3.Size = New System.Drawing.Size(87, 21)
+        Me.optShow3.TabIndex = 862
+        Me.optShow3.Text = "ยังไม่คัดกรอง"
+        Me.optShow3.UseVisualStyleBackColor = true
+        '
+        'optShow1
+        '
+        Me.optShow1.AutoSize = true
+        Me.optShow1.Checked = true
+        Me.optShow1.Location = New System.Drawing.Point(104, 6)
+        Me.optShow1.Name = "optShow1"
+        Me.optShow1.Size = New System.Drawing.Size(61, 21)
+        Me.optShow1.TabIndex = 857
+        Me.optShow1.TabStop = true
+        Me.optShow1.Text = "ทั้งหมด"
+        Me.optShow1.UseVisualStyleBackColor = true
+        '
+        'optShow2
+        '
+        Me.optShow2.AutoSize = true
+        Me.optShow2.Location = New System.Drawing.Point(172, 6)
+        Me.optShow2.Name = "optShow2"
+        Me.optShow2.Size = New System.Drawing.Size(84, 21)
+        Me.optShow2.TabIndex = 861
+        Me.optShow2.Text = "คัดกรองแล้ว"
+        Me.optShow2.UseVisualStyleBackColor = true
+        '
+        'ListView2
+        '
+        Me.ListView2.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+        Me.ListView2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.ListView2.FullRowSelect = true
+        Me.ListView2.Location = New System.Drawing.Point(11, 384)
+        Me.ListView2.Name = "ListView2"
+        Me.ListView2.Size = New System.Drawing.Size(794, 214)
+        Me.ListView2.TabIndex = 931
+        Me.ListView2.UseCompatibleStateImageBehavior = false
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = true
+        Me.Label5.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.Label5.ForeColor = System.Drawing.Color.Blue
+        Me.Label5.Location = New System.Drawing.Point(278, 62)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(107, 17)
+        Me.Label5.TabIndex = 929
+        Me.Label5.Text = "ประมวลผลตั้งแต่วันที่"
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = true
+        Me.Label6.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.Label6.Location = New System.Drawing.Point(230, 62)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(42, 17)
+        Me.Label6.TabIndex = 928
+        Me.Label6.Text = "ถึงวันที่"
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = true
+        Me.Label4.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.Label4.ForeColor = System.Drawing.Color.Blue
+        Me.Label4.Location = New System.Drawing.Point(119, 62)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(107, 17)
+        Me.Label4.TabIndex = 927
+        Me.Label4.Text = "ประมวลผลตั้งแต่วันที่"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = true
+        Me.Label3.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.Label3.Location = New System.Drawing.Point(11, 62)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(107, 17)
+        Me.Label3.TabIndex = 926
+        Me.Label3.Text = "ประมวลผลตั้งแต่วันที่"
+        '
+        'ListView1
+        '
+        Me.ListView1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+        Me.ListView1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.ListView1.FullRowSelect = true
+        Me.ListView1.Location = New System.Drawing.Point(11, 82)
+        Me.ListView1.Name = "ListView1"
+        Me.ListView1.Size = New System.Drawing.Size(794, 263)
+        Me.ListView1.TabIndex = 925
+        Me.ListView1.UseCompatibleStateImageBehavior = false
+        '
+        'Panel2
+        '
+        Me.Panel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+        Me.Panel2.Controls.Add(Me.Label2)
+        Me.Panel2.Controls.Add(Me.DateTimePicker2)
+        Me.Panel2.Controls.Add(Me.Label9)
+        Me.Panel2.Controls.Add(Me.DateTimePicker1)
+        Me.Panel2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.Panel2.Location = New System.Drawing.Point(365, 10)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(450, 45)
+        Me.Panel2.TabIndex = 923
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = true
+        Me.Label2.Location = New System.Drawing.Point(254, 14)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(42, 17)
+        Me.Label2.TabIndex = 814
+        Me.Label2.Text = "ถึงวันที่"
+        '
+        'DateTimePicker2
+        '
+        Me.DateTimePicker2.Location = New System.Drawing.Point(302, 8)
+        Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.Size = New System.Drawing.Size(138, 25)
+        Me.DateTimePicker2.TabIndex = 815
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = true
+        Me.Label9.Location = New System.Drawing.Point(6, 14)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(106, 17)
+        Me.Label9.TabIndex = 812
+        Me.Label9.Text = "ประมวล ระหว่างวันที่"
+        '
+        'DateTimePicker1
+        '
+        Me.DateTimePicker1.Location = New System.Drawing.Point(113, 8)
+        Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.Size = New System.Drawing.Size(138, 25)
+        Me.DateTimePicker1.TabIndex = 813
+        '
+        'cmdShow2
+        '
+        Me.cmdShow2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+        Me.cmdShow2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.cmdShow2.Image = Global.FenvaTro.My.Resources.Resources.a_play3
+        Me.cmdShow2.Location = New System.Drawing.Point(820, 349)
+        Me.cmdShow2.Name = "cmdShow2"
+        Me.cmdShow2.Size = New System.Drawing.Size(142, 35)
+        Me.cmdShow2.TabIndex = 942
+        Me.cmdShow2.UseVisualStyleBackColor = true
+        '
+        'cmdPrintReport2
+        '
+        Me.cmdPrintReport2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+        Me.cmdPrintReport2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.cmdPrintReport2.Image = Global.FenvaTro.My.Resources.Resources.a_print
+        Me.cmdPrintReport2.Location = New System.Drawing.Point(821, 390)
+        Me.cmdPrintReport2.Name = "cmdPrintReport2"
+        Me.cmdPrintReport2.Size = New System.Drawing.Size(142, 37)
+        Me.cmdPrintReport2.TabIndex = 941
+        Me.cmdPrintReport2.Text = "พิมพ์รายชื่อ"
+        Me.cmdPrintReport2.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdPrintReport2.UseVisualStyleBackColor = true
+        '
+        'cmdPrintReport1
+        '
+        Me.cmdPrintReport1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+        Me.cmdPrintReport1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.cmdPrintReport1.Image = Global.FenvaTro.My.Resources.Resources.a_print
+        Me.cmdPrintReport1.Location = New System.Drawing.Point(821, 82)
+        Me.cmdPrintReport1.Name = "cmdPrintReport1"
+        Me.cmdPrintReport1.Size = New System.Drawing.Size(142, 39)
+        Me.cmdPrintReport1.TabIndex = 930
+        Me.cmdPrintReport1.Text = "พิมพ์รายงาน"
+        Me.cmdPrintReport1.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdPrintReport1.UseVisualStyleBackColor = true
+        '
+        'cmdProcess
+        '
+        Me.cmdProcess.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right),System.Windows.Forms.AnchorStyles)
+        Me.cmdProcess.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.cmdProcess.Image = Global.FenvaTro.My.Resources.Resources.a_process
+        Me.cmdProcess.Location = New System.Drawing.Point(821, 10)
+        Me.cmdProcess.Name = "cmdProcess"
+        Me.cmdProcess.Size = New System.Drawing.Size(142, 41)
+        Me.cmdProcess.TabIndex = 924
+        Me.cmdProcess.Text = "ประมวลผล"
+        Me.cmdProcess.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdProcess.UseVisualStyleBackColor = true
+        '
+        'cboPROVIDER
+        '
+        Me.cboPROVIDER.DropDownWidth = 500
+        Me.cboPROVIDER.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.cboPROVIDER.FormattingEnabled = true
+        Me.cboPROVIDER.Items.AddRange(New Object() {"โรคเรื้อรัง", "ผู้สูงอายุ", "หญิงตั้งครรภ์/หลังคลอด", "ผู้มีปัญหาสุรา/สารเสพติด", "ผู้ที่มาด้วบอาการซึมเศร้า", "ผู้ป่วยทางกายที่มีอาการเรื้อรัง", "กลุ่มที่มีการสูญเสียอย่างรุนแรง", "ผู้ที่พยายามฆ่าตัวตาย", "กลุ่มอายุ 15-59 ปี"})
+        Me.cboPROVIDER.Location = New System.Drawing.Point(175, 354)
+        Me.cboPROVIDER.Name = "cboPROVIDER"
+        Me.cboPROVIDER.Size = New System.Drawing.Size(159, 25)
+        Me.cboPROVIDER.TabIndex = 947
+        '
+        'Label39
+        '
+        Me.Label39.AutoSize = true
+        Me.Label39.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.Label39.Location = New System.Drawing.Point(119, 357)
+        Me.Label39.Name = "Label39"
+        Me.Label39.Size = New System.Drawing.Size(51, 17)
+        Me.Label39.TabIndex = 946
+        Me.Label39.Text = "กลุ่มเสี่ยง"
+        '
+        'CheckBox1
+        '
+        Me.CheckBox1.AutoSize = true
+        Me.CheckBox1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.CheckBox1.Location = New System.Drawing.Point(341, 357)
+        Me.CheckBox1.Name = "CheckBox1"
+        Me.CheckBox1.Size = New System.Drawing.Size(87, 21)
+        Me.CheckBox1.TabIndex = 948
+        Me.CheckBox1.Text = "เฉพาะที่เสี่ยง"
+        Me.CheckBox1.UseVisualStyleBackColor = true
+        '
+        'frmDepresstionRisk
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7!, 15!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(974, 632)
+        Me.Controls.Add(Me.CheckBox1)
+        Me.Controls.Add(Me.cboPROVIDER)
+        Me.Controls.Add(Me.Label39)
+        Me.Controls.Add(Me.cmdShow2)
+        Me.Controls.Add(Me.cmdPrintReport2)
+        Me.Controls.Add(Me.Label17)
+        Me.Controls.Add(Me.Label23)
+        Me.Controls.Add(Me.Panel5)
+        Me.Controls.Add(Me.Label22)
+        Me.Controls.Add(Me.Panel4)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Panel6)
+        Me.Controls.Add(Me.ListView2)
+        Me.Controls.Add(Me.cmdPrintReport1)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me.cmdProcess)
+        Me.Controls.Add(Me.Panel2)
+        Me.Font = New System.Drawing.Font("Leelawadee UI", 9!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"),System.Drawing.Icon)
+        Me.Name = "frmDepresstionRisk"
+        Me.ShowInTaskbar = false
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "รายงานผลการคัดกรองภาวะซึมเศร้าในกลุ่มเสี่ยง"
+        Me.Panel6.ResumeLayout(false)
+        Me.Panel6.PerformLayout
+        Me.Panel2.ResumeLayout(false)
+        Me.Panel2.PerformLayout
+        Me.ResumeLayout(false)
+        Me.PerformLayout
+
+End Sub
+    Friend WithEvents cmdShow2 As System.Windows.Forms.Button
+    Friend WithEvents cmdPrintReport2 As System.Windows.Forms.Button
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents optShow3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optShow1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optShow2 As System.Windows.Forms.RadioButton
+    Friend WithEvents ListView2 As System.Windows.Forms.ListView
+    Friend WithEvents cmdPrintReport1 As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents cmdProcess As System.Windows.Forms.Button
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents cboPROVIDER As System.Windows.Forms.ComboBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+End Class

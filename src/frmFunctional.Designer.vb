@@ -1,0 +1,768 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmFunctional
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmFunctional))
+        Me.cmdDataError = New System.Windows.Forms.Button()
+        Me.cmdSearhFromHome = New System.Windows.Forms.Button()
+        Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.cmdDetail = New System.Windows.Forms.Button()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.txtAGE = New System.Windows.Forms.TextBox()
+        Me.txtBIRTH = New System.Windows.Forms.TextBox()
+        Me.txtSex = New System.Windows.Forms.TextBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.txtPID = New System.Windows.Forms.TextBox()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.txtName = New System.Windows.Forms.TextBox()
+        Me.txtHN = New System.Windows.Forms.TextBox()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.txtLName = New System.Windows.Forms.TextBox()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.txtCID = New System.Windows.Forms.MaskedTextBox()
+        Me.Label25 = New System.Windows.Forms.Label()
+        Me.Label15 = New System.Windows.Forms.Label()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.Label16 = New System.Windows.Forms.Label()
+        Me.lblErrorCode = New System.Windows.Forms.Label()
+        Me.cmdSave = New System.Windows.Forms.Button()
+        Me.cmdDel = New System.Windows.Forms.Button()
+        Me.Label42 = New System.Windows.Forms.Label()
+        Me.ListView1 = New System.Windows.Forms.ListView()
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox()
+        Me.cmdProcSearch = New System.Windows.Forms.Button()
+        Me.lblCareGiver = New System.Windows.Forms.Label()
+        Me.txtCareGiver = New System.Windows.Forms.TextBox()
+        Me.Label18 = New System.Windows.Forms.Label()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.optDEPENDENT1 = New System.Windows.Forms.RadioButton()
+        Me.Label32 = New System.Windows.Forms.Label()
+        Me.optDEPENDENT2 = New System.Windows.Forms.RadioButton()
+        Me.optDEPENDENT3 = New System.Windows.Forms.RadioButton()
+        Me.txtDEPENDENT = New System.Windows.Forms.TextBox()
+        Me.cmdEdit = New System.Windows.Forms.Button()
+        Me.txtFUNCTION_SUB = New System.Windows.Forms.TextBox()
+        Me.cboFUNCTIONAL_SUB = New System.Windows.Forms.ComboBox()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.txtTESTRESULT = New System.Windows.Forms.TextBox()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.txtFUNCTION_TEST = New System.Windows.Forms.TextBox()
+        Me.cboFUNCTIONAL_TEST = New System.Windows.Forms.ComboBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.txtPROVIDER = New System.Windows.Forms.TextBox()
+        Me.cboPROVIDER = New System.Windows.Forms.ComboBox()
+        Me.Label39 = New System.Windows.Forms.Label()
+        Me.txtDATE_SERV = New System.Windows.Forms.MaskedTextBox()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'cmdDataError
+        '
+        Me.cmdDataError.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdDataError.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdDataError.Image = My.Resources.Resources.a_error2
+        Me.cmdDataError.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.cmdDataError.Location = New System.Drawing.Point(865, 106)
+        Me.cmdDataError.Name = "cmdDataError"
+        Me.cmdDataError.Size = New System.Drawing.Size(123, 40)
+        Me.cmdDataError.TabIndex = 816
+        Me.cmdDataError.Text = " ข้อมูล Error"
+        Me.cmdDataError.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdDataError.UseVisualStyleBackColor = True
+        '
+        'cmdSearhFromHome
+        '
+        Me.cmdSearhFromHome.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdSearhFromHome.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdSearhFromHome.Image = My.Resources.Resources.a_home2
+        Me.cmdSearhFromHome.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.cmdSearhFromHome.Location = New System.Drawing.Point(865, 60)
+        Me.cmdSearhFromHome.Name = "cmdSearhFromHome"
+        Me.cmdSearhFromHome.Size = New System.Drawing.Size(123, 40)
+        Me.cmdSearhFromHome.TabIndex = 813
+        Me.cmdSearhFromHome.Text = " ค้นหาจากที่อยู่"
+        Me.cmdSearhFromHome.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdSearhFromHome.UseVisualStyleBackColor = True
+        '
+        'PictureBox1
+        '
+        Me.PictureBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.PictureBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.PictureBox1.Image = My.Resources.Resources.man_2_icon
+        Me.PictureBox1.InitialImage = CType(resources.GetObject("PictureBox1.InitialImage"), System.Drawing.Image)
+        Me.PictureBox1.Location = New System.Drawing.Point(746, 13)
+        Me.PictureBox1.Name = "PictureBox1"
+        Me.PictureBox1.Size = New System.Drawing.Size(103, 114)
+        Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.PictureBox1.TabIndex = 815
+        Me.PictureBox1.TabStop = False
+        '
+        'cmdDetail
+        '
+        Me.cmdDetail.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdDetail.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdDetail.Image = My.Resources.Resources.a_person2
+        Me.cmdDetail.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.cmdDetail.Location = New System.Drawing.Point(865, 15)
+        Me.cmdDetail.Name = "cmdDetail"
+        Me.cmdDetail.Size = New System.Drawing.Size(123, 40)
+        Me.cmdDetail.TabIndex = 812
+        Me.cmdDetail.Text = "รายละเอียดบุคคล"
+        Me.cmdDetail.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdDetail.UseVisualStyleBackColor = True
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GroupBox1.Controls.Add(Me.txtAGE)
+        Me.GroupBox1.Controls.Add(Me.txtBIRTH)
+        Me.GroupBox1.Controls.Add(Me.txtSex)
+        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.Controls.Add(Me.Label11)
+        Me.GroupBox1.Controls.Add(Me.Label12)
+        Me.GroupBox1.Controls.Add(Me.txtPID)
+        Me.GroupBox1.Controls.Add(Me.Label5)
+        Me.GroupBox1.Controls.Add(Me.txtName)
+        Me.GroupBox1.Controls.Add(Me.txtHN)
+        Me.GroupBox1.Controls.Add(Me.Label6)
+        Me.GroupBox1.Controls.Add(Me.txtLName)
+        Me.GroupBox1.Controls.Add(Me.Label10)
+        Me.GroupBox1.Controls.Add(Me.Label3)
+        Me.GroupBox1.Controls.Add(Me.txtCID)
+        Me.GroupBox1.Controls.Add(Me.Label25)
+        Me.GroupBox1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.GroupBox1.Location = New System.Drawing.Point(13, 12)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(716, 115)
+        Me.GroupBox1.TabIndex = 814
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "รายละเอียดผู้มารับบริการ"
+        '
+        'txtAGE
+        '
+        Me.txtAGE.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.SuggestAppend
+        Me.txtAGE.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.CustomSource
+        Me.txtAGE.Location = New System.Drawing.Point(531, 83)
+        Me.txtAGE.Name = "txtAGE"
+        Me.txtAGE.Size = New System.Drawing.Size(128, 25)
+        Me.txtAGE.TabIndex = 664
+        Me.txtAGE.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'txtBIRTH
+        '
+        Me.txtBIRTH.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.SuggestAppend
+        Me.txtBIRTH.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.CustomSource
+        Me.txtBIRTH.Location = New System.Drawing.Point(343, 83)
+        Me.txtBIRTH.Name = "txtBIRTH"
+        Me.txtBIRTH.Size = New System.Drawing.Size(128, 25)
+        Me.txtBIRTH.TabIndex = 663
+        Me.txtBIRTH.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'txtSex
+        '
+        Me.txtSex.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.SuggestAppend
+        Me.txtSex.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.CustomSource
+        Me.txtSex.Location = New System.Drawing.Point(127, 83)
+        Me.txtSex.Name = "txtSex"
+        Me.txtSex.Size = New System.Drawing.Size(45, 25)
+        Me.txtSex.TabIndex = 662
+        Me.txtSex.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(498, 86)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(28, 17)
+        Me.Label1.TabIndex = 661
+        Me.Label1.Text = "อายุ"
+        '
+        'Label11
+        '
+        Me.Label11.AutoSize = True
+        Me.Label11.Location = New System.Drawing.Point(265, 86)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(71, 17)
+        Me.Label11.TabIndex = 660
+        Me.Label11.Text = "วันเดือนปีเกิด"
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = True
+        Me.Label12.Location = New System.Drawing.Point(96, 86)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(27, 17)
+        Me.Label12.TabIndex = 659
+        Me.Label12.Text = "เพศ"
+        '
+        'txtPID
+        '
+        Me.txtPID.Location = New System.Drawing.Point(127, 21)
+        Me.txtPID.Name = "txtPID"
+        Me.txtPID.Size = New System.Drawing.Size(128, 25)
+        Me.txtPID.TabIndex = 646
+        Me.txtPID.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.Location = New System.Drawing.Point(314, 55)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(23, 17)
+        Me.Label5.TabIndex = 658
+        Me.Label5.Text = "ชื่อ"
+        '
+        'txtName
+        '
+        Me.txtName.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.SuggestAppend
+        Me.txtName.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.CustomSource
+        Me.txtName.Location = New System.Drawing.Point(343, 52)
+        Me.txtName.Name = "txtName"
+        Me.txtName.Size = New System.Drawing.Size(128, 25)
+        Me.txtName.TabIndex = 650
+        Me.txtName.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'txtHN
+        '
+        Me.txtHN.Location = New System.Drawing.Point(531, 24)
+        Me.txtHN.Name = "txtHN"
+        Me.txtHN.Size = New System.Drawing.Size(128, 25)
+        Me.txtHN.TabIndex = 647
+        Me.txtHN.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Location = New System.Drawing.Point(477, 55)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(50, 17)
+        Me.Label6.TabIndex = 656
+        Me.Label6.Text = "นามสกุล"
+        '
+        'txtLName
+        '
+        Me.txtLName.Location = New System.Drawing.Point(531, 52)
+        Me.txtLName.Name = "txtLName"
+        Me.txtLName.Size = New System.Drawing.Size(128, 25)
+        Me.txtLName.TabIndex = 651
+        Me.txtLName.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.Location = New System.Drawing.Point(19, 55)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(101, 17)
+        Me.Label10.TabIndex = 654
+        Me.Label10.Text = "เลขที่บัตรประชาชน"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(11, 24)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(104, 17)
+        Me.Label3.TabIndex = 652
+        Me.Label3.Text = "ทะเบียนบุคคล (PID)"
+        '
+        'txtCID
+        '
+        Me.txtCID.Font = New System.Drawing.Font("Leelawadee UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.txtCID.Location = New System.Drawing.Point(127, 48)
+        Me.txtCID.Mask = "0000000000000"
+        Me.txtCID.Name = "txtCID"
+        Me.txtCID.Size = New System.Drawing.Size(170, 29)
+        Me.txtCID.TabIndex = 648
+        Me.txtCID.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label25
+        '
+        Me.Label25.AutoSize = True
+        Me.Label25.Location = New System.Drawing.Point(412, 27)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(115, 17)
+        Me.Label25.TabIndex = 653
+        Me.Label25.Text = "เลขที่ผู้ป่วยนอก (HN)"
+        '
+        'Label15
+        '
+        Me.Label15.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label15.AutoSize = True
+        Me.Label15.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label15.Location = New System.Drawing.Point(716, 609)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(135, 17)
+        Me.Label15.TabIndex = 908
+        Me.Label15.Text = "ข้อมูลไม่ผ่านการตรวจสอบ"
+        '
+        'Panel1
+        '
+        Me.Panel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel1.BackColor = System.Drawing.Color.Orange
+        Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Panel1.Location = New System.Drawing.Point(694, 606)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(19, 19)
+        Me.Panel1.TabIndex = 907
+        '
+        'Label16
+        '
+        Me.Label16.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label16.AutoSize = True
+        Me.Label16.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label16.Location = New System.Drawing.Point(13, 609)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(43, 17)
+        Me.Label16.TabIndex = 906
+        Me.Label16.Text = "จำนวน"
+        '
+        'lblErrorCode
+        '
+        Me.lblErrorCode.AutoSize = True
+        Me.lblErrorCode.BackColor = System.Drawing.Color.AntiqueWhite
+        Me.lblErrorCode.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.lblErrorCode.ForeColor = System.Drawing.Color.Crimson
+        Me.lblErrorCode.Location = New System.Drawing.Point(12, 384)
+        Me.lblErrorCode.Name = "lblErrorCode"
+        Me.lblErrorCode.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+        Me.lblErrorCode.Size = New System.Drawing.Size(67, 17)
+        Me.lblErrorCode.TabIndex = 905
+        Me.lblErrorCode.Text = "ErroCODE"
+        Me.lblErrorCode.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'cmdSave
+        '
+        Me.cmdSave.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdSave.Image = My.Resources.Resources.a_save
+        Me.cmdSave.Location = New System.Drawing.Point(761, 384)
+        Me.cmdSave.Name = "cmdSave"
+        Me.cmdSave.Size = New System.Drawing.Size(41, 33)
+        Me.cmdSave.TabIndex = 903
+        Me.cmdSave.UseVisualStyleBackColor = True
+        '
+        'cmdDel
+        '
+        Me.cmdDel.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdDel.Image = My.Resources.Resources.a_minus
+        Me.cmdDel.Location = New System.Drawing.Point(808, 384)
+        Me.cmdDel.Name = "cmdDel"
+        Me.cmdDel.Size = New System.Drawing.Size(41, 33)
+        Me.cmdDel.TabIndex = 904
+        Me.cmdDel.UseVisualStyleBackColor = True
+        '
+        'Label42
+        '
+        Me.Label42.AutoSize = True
+        Me.Label42.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label42.Location = New System.Drawing.Point(10, 403)
+        Me.Label42.Name = "Label42"
+        Me.Label42.Size = New System.Drawing.Size(229, 17)
+        Me.Label42.TabIndex = 902
+        Me.Label42.Text = "ข้อมูลการประเมินสภาวะสุขภาพ ความสามารถ"
+        '
+        'ListView1
+        '
+        Me.ListView1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ListView1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.ListView1.FullRowSelect = True
+        Me.ListView1.Location = New System.Drawing.Point(13, 423)
+        Me.ListView1.Name = "ListView1"
+        Me.ListView1.Size = New System.Drawing.Size(836, 177)
+        Me.ListView1.TabIndex = 901
+        Me.ListView1.UseCompatibleStateImageBehavior = False
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GroupBox2.Controls.Add(Me.cmdProcSearch)
+        Me.GroupBox2.Controls.Add(Me.lblCareGiver)
+        Me.GroupBox2.Controls.Add(Me.txtCareGiver)
+        Me.GroupBox2.Controls.Add(Me.Label18)
+        Me.GroupBox2.Controls.Add(Me.Panel2)
+        Me.GroupBox2.Controls.Add(Me.cmdEdit)
+        Me.GroupBox2.Controls.Add(Me.txtFUNCTION_SUB)
+        Me.GroupBox2.Controls.Add(Me.cboFUNCTIONAL_SUB)
+        Me.GroupBox2.Controls.Add(Me.Label4)
+        Me.GroupBox2.Controls.Add(Me.txtTESTRESULT)
+        Me.GroupBox2.Controls.Add(Me.Label13)
+        Me.GroupBox2.Controls.Add(Me.txtFUNCTION_TEST)
+        Me.GroupBox2.Controls.Add(Me.cboFUNCTIONAL_TEST)
+        Me.GroupBox2.Controls.Add(Me.Label2)
+        Me.GroupBox2.Controls.Add(Me.txtPROVIDER)
+        Me.GroupBox2.Controls.Add(Me.cboPROVIDER)
+        Me.GroupBox2.Controls.Add(Me.Label39)
+        Me.GroupBox2.Controls.Add(Me.txtDATE_SERV)
+        Me.GroupBox2.Controls.Add(Me.Label9)
+        Me.GroupBox2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.GroupBox2.Location = New System.Drawing.Point(12, 133)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(837, 248)
+        Me.GroupBox2.TabIndex = 909
+        Me.GroupBox2.TabStop = False
+        Me.GroupBox2.Text = "บันทึกข้อมูลการประเมินความบกพร่องทางสุขภาพ"
+        '
+        'cmdProcSearch
+        '
+        Me.cmdProcSearch.Image = My.Resources.Resources.a_search
+        Me.cmdProcSearch.Location = New System.Drawing.Point(527, 215)
+        Me.cmdProcSearch.Name = "cmdProcSearch"
+        Me.cmdProcSearch.Size = New System.Drawing.Size(33, 27)
+        Me.cmdProcSearch.TabIndex = 991
+        Me.cmdProcSearch.UseVisualStyleBackColor = True
+        '
+        'lblCareGiver
+        '
+        Me.lblCareGiver.BackColor = System.Drawing.Color.White
+        Me.lblCareGiver.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.lblCareGiver.Location = New System.Drawing.Point(243, 216)
+        Me.lblCareGiver.Name = "lblCareGiver"
+        Me.lblCareGiver.Size = New System.Drawing.Size(278, 24)
+        Me.lblCareGiver.TabIndex = 990
+        Me.lblCareGiver.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'txtCareGiver
+        '
+        Me.txtCareGiver.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtCareGiver.Location = New System.Drawing.Point(137, 216)
+        Me.txtCareGiver.Name = "txtCareGiver"
+        Me.txtCareGiver.Size = New System.Drawing.Size(98, 25)
+        Me.txtCareGiver.TabIndex = 988
+        Me.txtCareGiver.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label18
+        '
+        Me.Label18.AutoSize = True
+        Me.Label18.Location = New System.Drawing.Point(40, 220)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(93, 17)
+        Me.Label18.TabIndex = 989
+        Me.Label18.Text = "ผู้ดูแลในครอบครัว"
+        '
+        'Panel2
+        '
+        Me.Panel2.Controls.Add(Me.optDEPENDENT1)
+        Me.Panel2.Controls.Add(Me.Label32)
+        Me.Panel2.Controls.Add(Me.optDEPENDENT2)
+        Me.Panel2.Controls.Add(Me.optDEPENDENT3)
+        Me.Panel2.Controls.Add(Me.txtDEPENDENT)
+        Me.Panel2.Location = New System.Drawing.Point(252, 110)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(390, 72)
+        Me.Panel2.TabIndex = 911
+        '
+        'optDEPENDENT1
+        '
+        Me.optDEPENDENT1.AutoSize = True
+        Me.optDEPENDENT1.Location = New System.Drawing.Point(167, 4)
+        Me.optDEPENDENT1.Name = "optDEPENDENT1"
+        Me.optDEPENDENT1.Size = New System.Drawing.Size(186, 21)
+        Me.optDEPENDENT1.TabIndex = 822
+        Me.optDEPENDENT1.Text = "1 = ไม่พึ่งพิง (ช่วยเหลือตัวเองได้)"
+        Me.optDEPENDENT1.UseVisualStyleBackColor = True
+        '
+        'Label32
+        '
+        Me.Label32.AutoSize = True
+        Me.Label32.Location = New System.Drawing.Point(6, 6)
+        Me.Label32.Name = "Label32"
+        Me.Label32.Size = New System.Drawing.Size(79, 17)
+        Me.Label32.TabIndex = 821
+        Me.Label32.Text = "ภาวะการพึ่งพิง"
+        '
+        'optDEPENDENT2
+        '
+        Me.optDEPENDENT2.AutoSize = True
+        Me.optDEPENDENT2.Location = New System.Drawing.Point(167, 28)
+        Me.optDEPENDENT2.Name = "optDEPENDENT2"
+        Me.optDEPENDENT2.Size = New System.Drawing.Size(214, 21)
+        Me.optDEPENDENT2.TabIndex = 823
+        Me.optDEPENDENT2.Text = "2 = พึ่งพิงน้อย (ช่วยเหลือตัวเองได้บ้าง)"
+        Me.optDEPENDENT2.UseVisualStyleBackColor = True
+        '
+        'optDEPENDENT3
+        '
+        Me.optDEPENDENT3.AutoSize = True
+        Me.optDEPENDENT3.Location = New System.Drawing.Point(167, 50)
+        Me.optDEPENDENT3.Name = "optDEPENDENT3"
+        Me.optDEPENDENT3.Size = New System.Drawing.Size(206, 21)
+        Me.optDEPENDENT3.TabIndex = 824
+        Me.optDEPENDENT3.Text = "3 = พึ่งพิงมาก (ช่วยเหลือตัวเองไม่ได้)"
+        Me.optDEPENDENT3.UseVisualStyleBackColor = True
+        '
+        'txtDEPENDENT
+        '
+        Me.txtDEPENDENT.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtDEPENDENT.Location = New System.Drawing.Point(90, 3)
+        Me.txtDEPENDENT.MaxLength = 1
+        Me.txtDEPENDENT.Name = "txtDEPENDENT"
+        Me.txtDEPENDENT.Size = New System.Drawing.Size(69, 25)
+        Me.txtDEPENDENT.TabIndex = 3
+        Me.txtDEPENDENT.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cmdEdit
+        '
+        Me.cmdEdit.Image = My.Resources.Resources.a_edit4
+        Me.cmdEdit.Location = New System.Drawing.Point(213, 110)
+        Me.cmdEdit.Name = "cmdEdit"
+        Me.cmdEdit.Size = New System.Drawing.Size(33, 30)
+        Me.cmdEdit.TabIndex = 910
+        Me.cmdEdit.UseVisualStyleBackColor = True
+        '
+        'txtFUNCTION_SUB
+        '
+        Me.txtFUNCTION_SUB.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtFUNCTION_SUB.Location = New System.Drawing.Point(137, 85)
+        Me.txtFUNCTION_SUB.Name = "txtFUNCTION_SUB"
+        Me.txtFUNCTION_SUB.Size = New System.Drawing.Size(69, 25)
+        Me.txtFUNCTION_SUB.TabIndex = 828
+        Me.txtFUNCTION_SUB.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cboFUNCTIONAL_SUB
+        '
+        Me.cboFUNCTIONAL_SUB.DropDownWidth = 316
+        Me.cboFUNCTIONAL_SUB.FormattingEnabled = True
+        Me.cboFUNCTIONAL_SUB.Location = New System.Drawing.Point(214, 85)
+        Me.cboFUNCTIONAL_SUB.Name = "cboFUNCTIONAL_SUB"
+        Me.cboFUNCTIONAL_SUB.Size = New System.Drawing.Size(366, 25)
+        Me.cboFUNCTIONAL_SUB.TabIndex = 830
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Location = New System.Drawing.Point(37, 88)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(96, 17)
+        Me.Label4.TabIndex = 829
+        Me.Label4.Text = "วิธีการประเมินย่อย"
+        '
+        'txtTESTRESULT
+        '
+        Me.txtTESTRESULT.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.SuggestAppend
+        Me.txtTESTRESULT.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.CustomSource
+        Me.txtTESTRESULT.Location = New System.Drawing.Point(137, 113)
+        Me.txtTESTRESULT.Name = "txtTESTRESULT"
+        Me.txtTESTRESULT.Size = New System.Drawing.Size(69, 25)
+        Me.txtTESTRESULT.TabIndex = 2
+        Me.txtTESTRESULT.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label13
+        '
+        Me.Label13.AutoSize = True
+        Me.Label13.BackColor = System.Drawing.Color.Transparent
+        Me.Label13.Cursor = System.Windows.Forms.Cursors.Default
+        Me.Label13.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label13.ForeColor = System.Drawing.Color.Black
+        Me.Label13.Location = New System.Drawing.Point(23, 115)
+        Me.Label13.Name = "Label13"
+        Me.Label13.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.Label13.Size = New System.Drawing.Size(110, 17)
+        Me.Label13.TabIndex = 820
+        Me.Label13.Text = "คะแนนผลการประเมิน"
+        '
+        'txtFUNCTION_TEST
+        '
+        Me.txtFUNCTION_TEST.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtFUNCTION_TEST.Location = New System.Drawing.Point(137, 54)
+        Me.txtFUNCTION_TEST.Name = "txtFUNCTION_TEST"
+        Me.txtFUNCTION_TEST.Size = New System.Drawing.Size(69, 25)
+        Me.txtFUNCTION_TEST.TabIndex = 1
+        Me.txtFUNCTION_TEST.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cboFUNCTIONAL_TEST
+        '
+        Me.cboFUNCTIONAL_TEST.DropDownWidth = 316
+        Me.cboFUNCTIONAL_TEST.FormattingEnabled = True
+        Me.cboFUNCTIONAL_TEST.Location = New System.Drawing.Point(213, 54)
+        Me.cboFUNCTIONAL_TEST.Name = "cboFUNCTIONAL_TEST"
+        Me.cboFUNCTIONAL_TEST.Size = New System.Drawing.Size(367, 25)
+        Me.cboFUNCTIONAL_TEST.TabIndex = 814
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(58, 57)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(75, 17)
+        Me.Label2.TabIndex = 812
+        Me.Label2.Text = "วิธีการประเมิน"
+        '
+        'txtPROVIDER
+        '
+        Me.txtPROVIDER.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtPROVIDER.Location = New System.Drawing.Point(137, 188)
+        Me.txtPROVIDER.Name = "txtPROVIDER"
+        Me.txtPROVIDER.Size = New System.Drawing.Size(98, 25)
+        Me.txtPROVIDER.TabIndex = 3
+        Me.txtPROVIDER.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cboPROVIDER
+        '
+        Me.cboPROVIDER.DropDownWidth = 316
+        Me.cboPROVIDER.FormattingEnabled = True
+        Me.cboPROVIDER.Location = New System.Drawing.Point(243, 188)
+        Me.cboPROVIDER.Name = "cboPROVIDER"
+        Me.cboPROVIDER.Size = New System.Drawing.Size(278, 25)
+        Me.cboPROVIDER.TabIndex = 811
+        '
+        'Label39
+        '
+        Me.Label39.AutoSize = True
+        Me.Label39.Location = New System.Drawing.Point(72, 192)
+        Me.Label39.Name = "Label39"
+        Me.Label39.Size = New System.Drawing.Size(61, 17)
+        Me.Label39.TabIndex = 809
+        Me.Label39.Text = "ผู้ให้บริการ"
+        '
+        'txtDATE_SERV
+        '
+        Me.txtDATE_SERV.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtDATE_SERV.Enabled = False
+        Me.txtDATE_SERV.Location = New System.Drawing.Point(137, 25)
+        Me.txtDATE_SERV.Mask = "00/00/0000"
+        Me.txtDATE_SERV.Name = "txtDATE_SERV"
+        Me.txtDATE_SERV.Size = New System.Drawing.Size(90, 25)
+        Me.txtDATE_SERV.TabIndex = 776
+        Me.txtDATE_SERV.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.txtDATE_SERV.TextMaskFormat = System.Windows.Forms.MaskFormat.IncludePromptAndLiterals
+        Me.txtDATE_SERV.ValidatingType = GetType(Date)
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Location = New System.Drawing.Point(58, 29)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(75, 17)
+        Me.Label9.TabIndex = 775
+        Me.Label9.Text = "วันที่รับบริการ"
+        '
+        'ToolTip1
+        '
+        Me.ToolTip1.IsBalloon = True
+        '
+        'frmFunctional
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1000, 632)
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.Label15)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.Label16)
+        Me.Controls.Add(Me.lblErrorCode)
+        Me.Controls.Add(Me.cmdSave)
+        Me.Controls.Add(Me.cmdDel)
+        Me.Controls.Add(Me.Label42)
+        Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me.cmdDataError)
+        Me.Controls.Add(Me.cmdSearhFromHome)
+        Me.Controls.Add(Me.PictureBox1)
+        Me.Controls.Add(Me.cmdDetail)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Font = New System.Drawing.Font("Leelawadee UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmFunctional"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "การประเมินความบกพร่องทางสุขภาพ : FUNCTIONAL"
+        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.GroupBox2.ResumeLayout(False)
+        Me.GroupBox2.PerformLayout()
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents cmdDataError As System.Windows.Forms.Button
+    Friend WithEvents cmdSearhFromHome As System.Windows.Forms.Button
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents cmdDetail As System.Windows.Forms.Button
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtAGE As System.Windows.Forms.TextBox
+    Friend WithEvents txtBIRTH As System.Windows.Forms.TextBox
+    Friend WithEvents txtSex As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents txtPID As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtName As System.Windows.Forms.TextBox
+    Friend WithEvents txtHN As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txtLName As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtCID As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents lblErrorCode As System.Windows.Forms.Label
+    Friend WithEvents cmdSave As System.Windows.Forms.Button
+    Friend WithEvents cmdDel As System.Windows.Forms.Button
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtDEPENDENT As System.Windows.Forms.TextBox
+    Friend WithEvents optDEPENDENT3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optDEPENDENT2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optDEPENDENT1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents txtTESTRESULT As System.Windows.Forms.TextBox
+    Public WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtFUNCTION_TEST As System.Windows.Forms.TextBox
+    Friend WithEvents cboFUNCTIONAL_TEST As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtPROVIDER As System.Windows.Forms.TextBox
+    Friend WithEvents cboPROVIDER As System.Windows.Forms.ComboBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents txtDATE_SERV As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents txtFUNCTION_SUB As System.Windows.Forms.TextBox
+    Friend WithEvents cboFUNCTIONAL_SUB As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cmdEdit As System.Windows.Forms.Button
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents cmdProcSearch As System.Windows.Forms.Button
+    Friend WithEvents lblCareGiver As System.Windows.Forms.Label
+    Friend WithEvents txtCareGiver As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+End Class

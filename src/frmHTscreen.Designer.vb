@@ -1,0 +1,524 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmHTscreen
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmHTscreen))
+        Me.Label17 = New System.Windows.Forms.Label
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.Panel6 = New System.Windows.Forms.Panel
+        Me.optShow2_3 = New System.Windows.Forms.RadioButton
+        Me.optShow2_2 = New System.Windows.Forms.RadioButton
+        Me.optShow2_1 = New System.Windows.Forms.RadioButton
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.optShow3 = New System.Windows.Forms.RadioButton
+        Me.optShow1 = New System.Windows.Forms.RadioButton
+        Me.optShow2 = New System.Windows.Forms.RadioButton
+        Me.ListView2 = New System.Windows.Forms.ListView
+        Me.cboVillage = New System.Windows.Forms.ComboBox
+        Me.chkVill = New System.Windows.Forms.CheckBox
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.ListView1 = New System.Windows.Forms.ListView
+        Me.Panel2 = New System.Windows.Forms.Panel
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.DateTimePicker2 = New System.Windows.Forms.DateTimePicker
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker
+        Me.cmdShow2 = New System.Windows.Forms.Button
+        Me.cmdPrintReport2 = New System.Windows.Forms.Button
+        Me.cmdPrintReport1 = New System.Windows.Forms.Button
+        Me.cmdProcess = New System.Windows.Forms.Button
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.Label23 = New System.Windows.Forms.Label
+        Me.Panel5 = New System.Windows.Forms.Panel
+        Me.Label22 = New System.Windows.Forms.Label
+        Me.Panel4 = New System.Windows.Forms.Panel
+        Me.Label21 = New System.Windows.Forms.Label
+        Me.Panel3 = New System.Windows.Forms.Panel
+        Me.Panel6.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Label17
+        '
+        Me.Label17.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label17.AutoSize = True
+        Me.Label17.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label17.Location = New System.Drawing.Point(11, 608)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(43, 17)
+        Me.Label17.TabIndex = 947
+        Me.Label17.Text = "จำนวน"
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label7.Location = New System.Drawing.Point(14, 363)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(97, 17)
+        Me.Label7.TabIndex = 946
+        Me.Label7.Text = "ตารางแสดงรายชื่อ"
+        '
+        'Panel6
+        '
+        Me.Panel6.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel6.Controls.Add(Me.optShow2_3)
+        Me.Panel6.Controls.Add(Me.optShow2_2)
+        Me.Panel6.Controls.Add(Me.optShow2_1)
+        Me.Panel6.Controls.Add(Me.Label1)
+        Me.Panel6.Controls.Add(Me.optShow3)
+        Me.Panel6.Controls.Add(Me.optShow1)
+        Me.Panel6.Controls.Add(Me.optShow2)
+        Me.Panel6.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Panel6.Location = New System.Drawing.Point(148, 353)
+        Me.Panel6.Name = "Panel6"
+        Me.Panel6.Size = New System.Drawing.Size(548, 29)
+        Me.Panel6.TabIndex = 945
+        '
+        'optShow2_3
+        '
+        Me.optShow2_3.AutoSize = True
+        Me.optShow2_3.Location = New System.Drawing.Point(370, 6)
+        Me.optShow2_3.Name = "optShow2_3"
+        Me.optShow2_3.Size = New System.Drawing.Size(72, 21)
+        Me.optShow2_3.TabIndex = 865
+        Me.optShow2_3.Text = "สงสัยป่วย"
+        Me.optShow2_3.UseVisualStyleBackColor = True
+        '
+        'optShow2_2
+        '
+        Me.optShow2_2.AutoSize = True
+        Me.optShow2_2.Location = New System.Drawing.Point(315, 6)
+        Me.optShow2_2.Name = "optShow2_2"
+        Me.optShow2_2.Size = New System.Drawing.Size(48, 21)
+        Me.optShow2_2.TabIndex = 864
+        Me.optShow2_2.Text = "เสี่ยง"
+        Me.optShow2_2.UseVisualStyleBackColor = True
+        '
+        'optShow2_1
+        '
+        Me.optShow2_1.AutoSize = True
+        Me.optShow2_1.Location = New System.Drawing.Point(262, 6)
+        Me.optShow2_1.Name = "optShow2_1"
+        Me.optShow2_1.Size = New System.Drawing.Size(47, 21)
+        Me.optShow2_1.TabIndex = 863
+        Me.optShow2_1.Text = "ปกติ"
+        Me.optShow2_1.UseVisualStyleBackColor = True
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(3, 8)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(96, 17)
+        Me.Label1.TabIndex = 814
+        Me.Label1.Text = "การแสดงผลข้อมูล"
+        '
+        'optShow3
+        '
+        Me.optShow3.AutoSize = True
+        Me.optShow3.Location = New System.Drawing.Point(449, 6)
+        Me.optShow3.Name = "optShow3"
+        Me.optShow3.Size = New System.Drawing.Size(87, 21)
+        Me.optShow3.TabIndex = 862
+        Me.optShow3.Text = "ยังไม่คัดกรอง"
+        Me.optShow3.UseVisualStyleBackColor = True
+        '
+        'optShow1
+        '
+        Me.optShow1.AutoSize = True
+        Me.optShow1.Checked = True
+        Me.optShow1.Location = New System.Drawing.Point(104, 6)
+        Me.optShow1.Name = "optShow1"
+        Me.optShow1.Size = New System.Drawing.Size(61, 21)
+        Me.optShow1.TabIndex = 857
+        Me.optShow1.TabStop = True
+        Me.optShow1.Text = "ทั้งหมด"
+        Me.optShow1.UseVisualStyleBackColor = True
+        '
+        'optShow2
+        '
+        Me.optShow2.AutoSize = True
+        Me.optShow2.Location = New System.Drawing.Point(172, 6)
+        Me.optShow2.Name = "optShow2"
+        Me.optShow2.Size = New System.Drawing.Size(84, 21)
+        Me.optShow2.TabIndex = 861
+        Me.optShow2.Text = "คัดกรองแล้ว"
+        Me.optShow2.UseVisualStyleBackColor = True
+        '
+        'ListView2
+        '
+        Me.ListView2.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ListView2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.ListView2.FullRowSelect = True
+        Me.ListView2.Location = New System.Drawing.Point(11, 388)
+        Me.ListView2.Name = "ListView2"
+        Me.ListView2.Size = New System.Drawing.Size(824, 214)
+        Me.ListView2.TabIndex = 942
+        Me.ListView2.UseCompatibleStateImageBehavior = False
+        '
+        'cboVillage
+        '
+        Me.cboVillage.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cboVillage.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cboVillage.FormattingEnabled = True
+        Me.cboVillage.Location = New System.Drawing.Point(783, 358)
+        Me.cboVillage.Name = "cboVillage"
+        Me.cboVillage.Size = New System.Drawing.Size(206, 25)
+        Me.cboVillage.TabIndex = 941
+        '
+        'chkVill
+        '
+        Me.chkVill.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.chkVill.AutoSize = True
+        Me.chkVill.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.chkVill.Location = New System.Drawing.Point(703, 360)
+        Me.chkVill.Name = "chkVill"
+        Me.chkVill.Size = New System.Drawing.Size(74, 21)
+        Me.chkVill.TabIndex = 940
+        Me.chkVill.Text = "เลือกหมู่ที่"
+        Me.chkVill.UseVisualStyleBackColor = True
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label5.ForeColor = System.Drawing.Color.Blue
+        Me.Label5.Location = New System.Drawing.Point(278, 61)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(107, 17)
+        Me.Label5.TabIndex = 939
+        Me.Label5.Text = "ประมวลผลตั้งแต่วันที่"
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label6.Location = New System.Drawing.Point(230, 61)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(42, 17)
+        Me.Label6.TabIndex = 938
+        Me.Label6.Text = "ถึงวันที่"
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label4.ForeColor = System.Drawing.Color.Blue
+        Me.Label4.Location = New System.Drawing.Point(119, 61)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(107, 17)
+        Me.Label4.TabIndex = 937
+        Me.Label4.Text = "ประมวลผลตั้งแต่วันที่"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label3.Location = New System.Drawing.Point(11, 61)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(107, 17)
+        Me.Label3.TabIndex = 936
+        Me.Label3.Text = "ประมวลผลตั้งแต่วันที่"
+        '
+        'ListView1
+        '
+        Me.ListView1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ListView1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.ListView1.FullRowSelect = True
+        Me.ListView1.Location = New System.Drawing.Point(11, 81)
+        Me.ListView1.Name = "ListView1"
+        Me.ListView1.Size = New System.Drawing.Size(821, 263)
+        Me.ListView1.TabIndex = 933
+        Me.ListView1.UseCompatibleStateImageBehavior = False
+        '
+        'Panel2
+        '
+        Me.Panel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel2.Controls.Add(Me.Label2)
+        Me.Panel2.Controls.Add(Me.DateTimePicker2)
+        Me.Panel2.Controls.Add(Me.Label9)
+        Me.Panel2.Controls.Add(Me.DateTimePicker1)
+        Me.Panel2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Panel2.Location = New System.Drawing.Point(379, 11)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(450, 45)
+        Me.Panel2.TabIndex = 932
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(254, 14)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(42, 17)
+        Me.Label2.TabIndex = 814
+        Me.Label2.Text = "ถึงวันที่"
+        '
+        'DateTimePicker2
+        '
+        Me.DateTimePicker2.Location = New System.Drawing.Point(302, 10)
+        Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.Size = New System.Drawing.Size(138, 25)
+        Me.DateTimePicker2.TabIndex = 815
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Location = New System.Drawing.Point(6, 14)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(106, 17)
+        Me.Label9.TabIndex = 812
+        Me.Label9.Text = "ประมวล ระหว่างวันที่"
+        '
+        'DateTimePicker1
+        '
+        Me.DateTimePicker1.Location = New System.Drawing.Point(113, 10)
+        Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.Size = New System.Drawing.Size(138, 25)
+        Me.DateTimePicker1.TabIndex = 813
+        '
+        'cmdShow2
+        '
+        Me.cmdShow2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdShow2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdShow2.Image = My.Resources.Resources.a_play3
+        Me.cmdShow2.Location = New System.Drawing.Point(842, 389)
+        Me.cmdShow2.Name = "cmdShow2"
+        Me.cmdShow2.Size = New System.Drawing.Size(142, 36)
+        Me.cmdShow2.TabIndex = 944
+        Me.cmdShow2.UseVisualStyleBackColor = True
+        '
+        'cmdPrintReport2
+        '
+        Me.cmdPrintReport2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdPrintReport2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdPrintReport2.Image = My.Resources.Resources.a_print
+        Me.cmdPrintReport2.Location = New System.Drawing.Point(843, 430)
+        Me.cmdPrintReport2.Name = "cmdPrintReport2"
+        Me.cmdPrintReport2.Size = New System.Drawing.Size(142, 36)
+        Me.cmdPrintReport2.TabIndex = 943
+        Me.cmdPrintReport2.Text = "พิมพ์รายชื่อ"
+        Me.cmdPrintReport2.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdPrintReport2.UseVisualStyleBackColor = True
+        '
+        'cmdPrintReport1
+        '
+        Me.cmdPrintReport1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdPrintReport1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdPrintReport1.Image = My.Resources.Resources.a_print
+        Me.cmdPrintReport1.Location = New System.Drawing.Point(842, 81)
+        Me.cmdPrintReport1.Name = "cmdPrintReport1"
+        Me.cmdPrintReport1.Size = New System.Drawing.Size(142, 36)
+        Me.cmdPrintReport1.TabIndex = 935
+        Me.cmdPrintReport1.Text = "พิมพ์รายงาน"
+        Me.cmdPrintReport1.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdPrintReport1.UseVisualStyleBackColor = True
+        '
+        'cmdProcess
+        '
+        Me.cmdProcess.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdProcess.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdProcess.Image = My.Resources.Resources.a_process
+        Me.cmdProcess.Location = New System.Drawing.Point(842, 15)
+        Me.cmdProcess.Name = "cmdProcess"
+        Me.cmdProcess.Size = New System.Drawing.Size(142, 36)
+        Me.cmdProcess.TabIndex = 934
+        Me.cmdProcess.Text = "ประมวลผล"
+        Me.cmdProcess.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdProcess.UseVisualStyleBackColor = True
+        '
+        'Label8
+        '
+        Me.Label8.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label8.AutoSize = True
+        Me.Label8.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label8.Location = New System.Drawing.Point(709, 610)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(30, 17)
+        Me.Label8.TabIndex = 955
+        Me.Label8.Text = "เสี่ยง"
+        '
+        'Panel1
+        '
+        Me.Panel1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel1.BackColor = System.Drawing.Color.Yellow
+        Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Panel1.Location = New System.Drawing.Point(687, 607)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(19, 19)
+        Me.Panel1.TabIndex = 954
+        '
+        'Label23
+        '
+        Me.Label23.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label23.AutoSize = True
+        Me.Label23.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label23.Location = New System.Drawing.Point(538, 610)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(69, 17)
+        Me.Label23.TabIndex = 953
+        Me.Label23.Text = "ยังไม่คัดกรอง"
+        '
+        'Panel5
+        '
+        Me.Panel5.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel5.BackColor = System.Drawing.Color.LightPink
+        Me.Panel5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel5.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Panel5.Location = New System.Drawing.Point(516, 607)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(19, 19)
+        Me.Panel5.TabIndex = 952
+        '
+        'Label22
+        '
+        Me.Label22.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label22.AutoSize = True
+        Me.Label22.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label22.Location = New System.Drawing.Point(644, 610)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(29, 17)
+        Me.Label22.TabIndex = 951
+        Me.Label22.Text = "ปกติ"
+        '
+        'Panel4
+        '
+        Me.Panel4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel4.BackColor = System.Drawing.Color.GreenYellow
+        Me.Panel4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel4.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Panel4.Location = New System.Drawing.Point(622, 607)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(19, 19)
+        Me.Panel4.TabIndex = 950
+        '
+        'Label21
+        '
+        Me.Label21.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label21.AutoSize = True
+        Me.Label21.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label21.Location = New System.Drawing.Point(776, 610)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(54, 17)
+        Me.Label21.TabIndex = 949
+        Me.Label21.Text = "ส่งสัยป่วย"
+        '
+        'Panel3
+        '
+        Me.Panel3.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel3.BackColor = System.Drawing.Color.Orange
+        Me.Panel3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel3.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Panel3.Location = New System.Drawing.Point(754, 607)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(19, 19)
+        Me.Panel3.TabIndex = 948
+        '
+        'frmHTscreen
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1000, 632)
+        Me.Controls.Add(Me.Label8)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.Label23)
+        Me.Controls.Add(Me.Panel5)
+        Me.Controls.Add(Me.Label22)
+        Me.Controls.Add(Me.Panel4)
+        Me.Controls.Add(Me.Label21)
+        Me.Controls.Add(Me.Panel3)
+        Me.Controls.Add(Me.Label17)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Panel6)
+        Me.Controls.Add(Me.cmdShow2)
+        Me.Controls.Add(Me.cmdPrintReport2)
+        Me.Controls.Add(Me.ListView2)
+        Me.Controls.Add(Me.cboVillage)
+        Me.Controls.Add(Me.chkVill)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.cmdPrintReport1)
+        Me.Controls.Add(Me.cmdProcess)
+        Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me.Panel2)
+        Me.Font = New System.Drawing.Font("Leelawadee UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmHTscreen"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "ผลการคัดกรองเความดัน อายุ 35 ปีขึ้นไป"
+        Me.Panel6.ResumeLayout(False)
+        Me.Panel6.PerformLayout()
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents optShow2_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optShow2_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optShow2_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents optShow3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optShow1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optShow2 As System.Windows.Forms.RadioButton
+    Friend WithEvents cmdShow2 As System.Windows.Forms.Button
+    Friend WithEvents cmdPrintReport2 As System.Windows.Forms.Button
+    Friend WithEvents ListView2 As System.Windows.Forms.ListView
+    Friend WithEvents cboVillage As System.Windows.Forms.ComboBox
+    Friend WithEvents chkVill As System.Windows.Forms.CheckBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmdPrintReport1 As System.Windows.Forms.Button
+    Friend WithEvents cmdProcess As System.Windows.Forms.Button
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmHomeData
+    Inherits System.Windows.Forms.Form
+
+End Class

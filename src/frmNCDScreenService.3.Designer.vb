@@ -1,0 +1,56 @@
+Partial Class frmNCDScreenService
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboPROVIDER As System.Windows.Forms.ComboBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents cboBSTEST As System.Windows.Forms.ComboBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmdSave As System.Windows.Forms.Button
+    Friend WithEvents optALCOHOL4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optSMOKE4 As System.Windows.Forms.RadioButton
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents cmdHealthStatus As System.Windows.Forms.Button
+    Friend WithEvents lblHDL As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents lblLDL As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents lblTG As System.Windows.Forms.Label
+    Friend WithEvents lblTC As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents lblCVD_Family As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents optCVD_Family2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optCVD_Family1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblCVD_Self As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Panel7 As System.Windows.Forms.Panel
+    Friend WithEvents optCVD_Self2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optCVD_Self1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents lblCVD As System.Windows.Forms.Label
+    Friend WithEvents Panel8 As System.Windows.Forms.Panel
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents txtPROVIDER As System.Windows.Forms.TextBox
+    Friend WithEvents Label94 As System.Windows.Forms.Label
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents lblSMOKE As System.Windows.Forms.Label
+    Friend WithEvents cboSMOKE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents lblAlcohol As System.Windows.Forms.Label
+    Friend WithEvents cboAlcohol As System.Windows.Forms.ComboBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents lblAlcohol2 As System.Windows.Forms.Label
+    Friend WithEvents cboAlcohol2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents lblSMOKE2 As System.Windows.Forms.Label
+    Friend WithEvents cboSmoke2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,574 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmNCDtargetAge
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmNCDtargetAge))
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.DateTimePicker2 = New System.Windows.Forms.DateTimePicker()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
+        Me.ListView1 = New System.Windows.Forms.ListView()
+        Me.cboVillage = New System.Windows.Forms.ComboBox()
+        Me.chkVill = New System.Windows.Forms.CheckBox()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.optDMHT = New System.Windows.Forms.RadioButton()
+        Me.optHT = New System.Windows.Forms.RadioButton()
+        Me.optNCDall = New System.Windows.Forms.RadioButton()
+        Me.optDM = New System.Windows.Forms.RadioButton()
+        Me.ListView2 = New System.Windows.Forms.ListView()
+        Me.optType1 = New System.Windows.Forms.RadioButton()
+        Me.optType2 = New System.Windows.Forms.RadioButton()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Panel6 = New System.Windows.Forms.Panel()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.optShow3 = New System.Windows.Forms.RadioButton()
+        Me.optShow1 = New System.Windows.Forms.RadioButton()
+        Me.optShow2 = New System.Windows.Forms.RadioButton()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.Label23 = New System.Windows.Forms.Label()
+        Me.Panel5 = New System.Windows.Forms.Panel()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.Panel4 = New System.Windows.Forms.Panel()
+        Me.cboAge = New System.Windows.Forms.ComboBox()
+        Me.chkAge = New System.Windows.Forms.CheckBox()
+        Me.cmdGraph = New System.Windows.Forms.Button()
+        Me.cmdShow2 = New System.Windows.Forms.Button()
+        Me.cmdPrintReport2 = New System.Windows.Forms.Button()
+        Me.cmdPrintReport1 = New System.Windows.Forms.Button()
+        Me.cmdProcess = New System.Windows.Forms.Button()
+        Me.Panel2.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        Me.Panel6.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Panel2
+        '
+        Me.Panel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel2.Controls.Add(Me.Label2)
+        Me.Panel2.Controls.Add(Me.DateTimePicker2)
+        Me.Panel2.Controls.Add(Me.Label9)
+        Me.Panel2.Controls.Add(Me.DateTimePicker1)
+        Me.Panel2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Panel2.Location = New System.Drawing.Point(380, 12)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(450, 45)
+        Me.Panel2.TabIndex = 874
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(254, 14)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(42, 17)
+        Me.Label2.TabIndex = 814
+        Me.Label2.Text = "ถึงวันที่"
+        '
+        'DateTimePicker2
+        '
+        Me.DateTimePicker2.Location = New System.Drawing.Point(302, 8)
+        Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.Size = New System.Drawing.Size(138, 25)
+        Me.DateTimePicker2.TabIndex = 815
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Location = New System.Drawing.Point(6, 14)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(106, 17)
+        Me.Label9.TabIndex = 812
+        Me.Label9.Text = "ประมวล ระหว่างวันที่"
+        '
+        'DateTimePicker1
+        '
+        Me.DateTimePicker1.Location = New System.Drawing.Point(113, 8)
+        Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.Size = New System.Drawing.Size(138, 25)
+        Me.DateTimePicker1.TabIndex = 813
+        '
+        'ListView1
+        '
+        Me.ListView1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ListView1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.ListView1.FullRowSelect = True
+        Me.ListView1.Location = New System.Drawing.Point(9, 79)
+        Me.ListView1.Name = "ListView1"
+        Me.ListView1.Size = New System.Drawing.Size(824, 266)
+        Me.ListView1.TabIndex = 875
+        Me.ListView1.UseCompatibleStateImageBehavior = False
+        '
+        'cboVillage
+        '
+        Me.cboVillage.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cboVillage.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cboVillage.FormattingEnabled = True
+        Me.cboVillage.Location = New System.Drawing.Point(781, 356)
+        Me.cboVillage.Name = "cboVillage"
+        Me.cboVillage.Size = New System.Drawing.Size(206, 25)
+        Me.cboVillage.TabIndex = 878
+        '
+        'chkVill
+        '
+        Me.chkVill.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.chkVill.AutoSize = True
+        Me.chkVill.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.chkVill.Location = New System.Drawing.Point(701, 358)
+        Me.chkVill.Name = "chkVill"
+        Me.chkVill.Size = New System.Drawing.Size(74, 21)
+        Me.chkVill.TabIndex = 877
+        Me.chkVill.Text = "เลือกหมู่ที่"
+        Me.chkVill.UseVisualStyleBackColor = True
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GroupBox1.Controls.Add(Me.optDMHT)
+        Me.GroupBox1.Controls.Add(Me.optHT)
+        Me.GroupBox1.Controls.Add(Me.optNCDall)
+        Me.GroupBox1.Controls.Add(Me.optDM)
+        Me.GroupBox1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.GroupBox1.Location = New System.Drawing.Point(838, 79)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(149, 112)
+        Me.GroupBox1.TabIndex = 890
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "ประเภทการคัดกรอง"
+        '
+        'optDMHT
+        '
+        Me.optDMHT.AutoSize = True
+        Me.optDMHT.Location = New System.Drawing.Point(7, 88)
+        Me.optDMHT.Name = "optDMHT"
+        Me.optDMHT.Size = New System.Drawing.Size(127, 21)
+        Me.optDMHT.TabIndex = 3
+        Me.optDMHT.Text = "เบาหวาน+ความดันฯ"
+        Me.optDMHT.UseVisualStyleBackColor = True
+        '
+        'optHT
+        '
+        Me.optHT.AutoSize = True
+        Me.optHT.Location = New System.Drawing.Point(6, 64)
+        Me.optHT.Name = "optHT"
+        Me.optHT.Size = New System.Drawing.Size(104, 21)
+        Me.optHT.TabIndex = 2
+        Me.optHT.Text = "เฉพาะความดันฯ"
+        Me.optHT.UseVisualStyleBackColor = True
+        '
+        'optNCDall
+        '
+        Me.optNCDall.AutoSize = True
+        Me.optNCDall.Checked = True
+        Me.optNCDall.Location = New System.Drawing.Point(6, 21)
+        Me.optNCDall.Name = "optNCDall"
+        Me.optNCDall.Size = New System.Drawing.Size(65, 21)
+        Me.optNCDall.TabIndex = 0
+        Me.optNCDall.TabStop = True
+        Me.optNCDall.Text = "ทั้งหมด "
+        Me.optNCDall.UseVisualStyleBackColor = True
+        '
+        'optDM
+        '
+        Me.optDM.AutoSize = True
+        Me.optDM.Location = New System.Drawing.Point(6, 42)
+        Me.optDM.Name = "optDM"
+        Me.optDM.Size = New System.Drawing.Size(100, 21)
+        Me.optDM.TabIndex = 1
+        Me.optDM.Text = "เฉพาะเบาหวาน"
+        Me.optDM.UseVisualStyleBackColor = True
+        '
+        'ListView2
+        '
+        Me.ListView2.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ListView2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.ListView2.FullRowSelect = True
+        Me.ListView2.Location = New System.Drawing.Point(9, 386)
+        Me.ListView2.Name = "ListView2"
+        Me.ListView2.Size = New System.Drawing.Size(824, 214)
+        Me.ListView2.TabIndex = 892
+        Me.ListView2.UseCompatibleStateImageBehavior = False
+        '
+        'optType1
+        '
+        Me.optType1.AutoSize = True
+        Me.optType1.Checked = True
+        Me.optType1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.optType1.Location = New System.Drawing.Point(13, 26)
+        Me.optType1.Name = "optType1"
+        Me.optType1.Size = New System.Drawing.Size(65, 21)
+        Me.optType1.TabIndex = 893
+        Me.optType1.TabStop = True
+        Me.optType1.Text = "แบบที่ 1"
+        Me.optType1.UseVisualStyleBackColor = True
+        '
+        'optType2
+        '
+        Me.optType2.AutoSize = True
+        Me.optType2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.optType2.Location = New System.Drawing.Point(87, 26)
+        Me.optType2.Name = "optType2"
+        Me.optType2.Size = New System.Drawing.Size(65, 21)
+        Me.optType2.TabIndex = 894
+        Me.optType2.Text = "แบบที่ 2"
+        Me.optType2.UseVisualStyleBackColor = True
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label5.ForeColor = System.Drawing.Color.Blue
+        Me.Label5.Location = New System.Drawing.Point(279, 62)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(107, 17)
+        Me.Label5.TabIndex = 898
+        Me.Label5.Text = "ประมวลผลตั้งแต่วันที่"
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label6.Location = New System.Drawing.Point(231, 62)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(42, 17)
+        Me.Label6.TabIndex = 897
+        Me.Label6.Text = "ถึงวันที่"
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label4.ForeColor = System.Drawing.Color.Blue
+        Me.Label4.Location = New System.Drawing.Point(120, 62)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(107, 17)
+        Me.Label4.TabIndex = 896
+        Me.Label4.Text = "ประมวลผลตั้งแต่วันที่"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label3.Location = New System.Drawing.Point(12, 62)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(107, 17)
+        Me.Label3.TabIndex = 895
+        Me.Label3.Text = "ประมวลผลตั้งแต่วันที่"
+        '
+        'Panel6
+        '
+        Me.Panel6.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel6.Controls.Add(Me.Label1)
+        Me.Panel6.Controls.Add(Me.optShow3)
+        Me.Panel6.Controls.Add(Me.optShow1)
+        Me.Panel6.Controls.Add(Me.optShow2)
+        Me.Panel6.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Panel6.Location = New System.Drawing.Point(334, 351)
+        Me.Panel6.Name = "Panel6"
+        Me.Panel6.Size = New System.Drawing.Size(360, 29)
+        Me.Panel6.TabIndex = 901
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(3, 8)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(96, 17)
+        Me.Label1.TabIndex = 814
+        Me.Label1.Text = "การแสดงผลข้อมูล"
+        '
+        'optShow3
+        '
+        Me.optShow3.AutoSize = True
+        Me.optShow3.Location = New System.Drawing.Point(262, 6)
+        Me.optShow3.Name = "optShow3"
+        Me.optShow3.Size = New System.Drawing.Size(87, 21)
+        Me.optShow3.TabIndex = 862
+        Me.optShow3.Text = "ยังไม่คัดกรอง"
+        Me.optShow3.UseVisualStyleBackColor = True
+        '
+        'optShow1
+        '
+        Me.optShow1.AutoSize = True
+        Me.optShow1.Checked = True
+        Me.optShow1.Location = New System.Drawing.Point(104, 6)
+        Me.optShow1.Name = "optShow1"
+        Me.optShow1.Size = New System.Drawing.Size(61, 21)
+        Me.optShow1.TabIndex = 857
+        Me.optShow1.TabStop = True
+        Me.optShow1.Text = "ทั้งหมด"
+        Me.optShow1.UseVisualStyleBackColor = True
+        '
+        'optShow2
+        '
+        Me.optShow2.AutoSize = True
+        Me.optShow2.Location = New System.Drawing.Point(172, 6)
+        Me.optShow2.Name = "optShow2"
+        Me.optShow2.Size = New System.Drawing.Size(84, 21)
+        Me.optShow2.TabIndex = 861
+        Me.optShow2.Text = "คัดกรองแล้ว"
+        Me.optShow2.UseVisualStyleBackColor = True
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label7.Location = New System.Drawing.Point(12, 361)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(97, 17)
+        Me.Label7.TabIndex = 902
+        Me.Label7.Text = "ตารางแสดงรายชื่อ"
+        '
+        'Label17
+        '
+        Me.Label17.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label17.AutoSize = True
+        Me.Label17.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label17.Location = New System.Drawing.Point(9, 609)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(43, 17)
+        Me.Label17.TabIndex = 907
+        Me.Label17.Text = "จำนวน"
+        '
+        'Label23
+        '
+        Me.Label23.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label23.AutoSize = True
+        Me.Label23.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label23.Location = New System.Drawing.Point(657, 609)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(69, 17)
+        Me.Label23.TabIndex = 906
+        Me.Label23.Text = "ยังไม่คัดกรอง"
+        '
+        'Panel5
+        '
+        Me.Panel5.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel5.BackColor = System.Drawing.Color.LightPink
+        Me.Panel5.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel5.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Panel5.Location = New System.Drawing.Point(635, 606)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(19, 19)
+        Me.Panel5.TabIndex = 905
+        '
+        'Label22
+        '
+        Me.Label22.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Label22.AutoSize = True
+        Me.Label22.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label22.Location = New System.Drawing.Point(763, 609)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(66, 17)
+        Me.Label22.TabIndex = 904
+        Me.Label22.Text = "คัดกรองแล้ว"
+        '
+        'Panel4
+        '
+        Me.Panel4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel4.BackColor = System.Drawing.Color.GreenYellow
+        Me.Panel4.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel4.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Panel4.Location = New System.Drawing.Point(741, 606)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(19, 19)
+        Me.Panel4.TabIndex = 903
+        '
+        'cboAge
+        '
+        Me.cboAge.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cboAge.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cboAge.FormattingEnabled = True
+        Me.cboAge.Items.AddRange(New Object() {"15 - 34 ปี", "35 - 59 ปี", "15 - 59 ปี", "60 ปีขึ้นไป"})
+        Me.cboAge.Location = New System.Drawing.Point(844, 410)
+        Me.cboAge.Name = "cboAge"
+        Me.cboAge.Size = New System.Drawing.Size(142, 25)
+        Me.cboAge.TabIndex = 908
+        '
+        'chkAge
+        '
+        Me.chkAge.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.chkAge.AutoSize = True
+        Me.chkAge.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.chkAge.Location = New System.Drawing.Point(845, 386)
+        Me.chkAge.Name = "chkAge"
+        Me.chkAge.Size = New System.Drawing.Size(90, 21)
+        Me.chkAge.TabIndex = 909
+        Me.chkAge.Text = "เลือกช่วงอายุ"
+        Me.chkAge.UseVisualStyleBackColor = True
+        '
+        'cmdGraph
+        '
+        Me.cmdGraph.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdGraph.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdGraph.Image = My.Resources.Resources.a_reports2
+        Me.cmdGraph.Location = New System.Drawing.Point(845, 254)
+        Me.cmdGraph.Name = "cmdGraph"
+        Me.cmdGraph.Size = New System.Drawing.Size(142, 36)
+        Me.cmdGraph.TabIndex = 910
+        Me.cmdGraph.Text = "แสดงแผนภูมิ"
+        Me.cmdGraph.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdGraph.UseVisualStyleBackColor = True
+        '
+        'cmdShow2
+        '
+        Me.cmdShow2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdShow2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdShow2.Image = My.Resources.Resources.a_play3
+        Me.cmdShow2.Location = New System.Drawing.Point(846, 441)
+        Me.cmdShow2.Name = "cmdShow2"
+        Me.cmdShow2.Size = New System.Drawing.Size(142, 36)
+        Me.cmdShow2.TabIndex = 900
+        Me.cmdShow2.UseVisualStyleBackColor = True
+        '
+        'cmdPrintReport2
+        '
+        Me.cmdPrintReport2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdPrintReport2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdPrintReport2.Image = My.Resources.Resources.a_print
+        Me.cmdPrintReport2.Location = New System.Drawing.Point(847, 482)
+        Me.cmdPrintReport2.Name = "cmdPrintReport2"
+        Me.cmdPrintReport2.Size = New System.Drawing.Size(142, 36)
+        Me.cmdPrintReport2.TabIndex = 899
+        Me.cmdPrintReport2.Text = "พิมพ์รายชื่อ"
+        Me.cmdPrintReport2.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdPrintReport2.UseVisualStyleBackColor = True
+        '
+        'cmdPrintReport1
+        '
+        Me.cmdPrintReport1.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdPrintReport1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdPrintReport1.Image = My.Resources.Resources.a_print
+        Me.cmdPrintReport1.Location = New System.Drawing.Point(845, 212)
+        Me.cmdPrintReport1.Name = "cmdPrintReport1"
+        Me.cmdPrintReport1.Size = New System.Drawing.Size(142, 36)
+        Me.cmdPrintReport1.TabIndex = 891
+        Me.cmdPrintReport1.Text = "พิมพ์รายงาน"
+        Me.cmdPrintReport1.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdPrintReport1.UseVisualStyleBackColor = True
+        '
+        'cmdProcess
+        '
+        Me.cmdProcess.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdProcess.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdProcess.Image = My.Resources.Resources.a_process
+        Me.cmdProcess.Location = New System.Drawing.Point(845, 16)
+        Me.cmdProcess.Name = "cmdProcess"
+        Me.cmdProcess.Size = New System.Drawing.Size(142, 36)
+        Me.cmdProcess.TabIndex = 876
+        Me.cmdProcess.Text = "ประมวลผล"
+        Me.cmdProcess.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdProcess.UseVisualStyleBackColor = True
+        '
+        'frmNCDtargetAge
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1000, 632)
+        Me.Controls.Add(Me.cmdGraph)
+        Me.Controls.Add(Me.chkAge)
+        Me.Controls.Add(Me.cboAge)
+        Me.Controls.Add(Me.Label17)
+        Me.Controls.Add(Me.Label23)
+        Me.Controls.Add(Me.Panel5)
+        Me.Controls.Add(Me.Label22)
+        Me.Controls.Add(Me.Panel4)
+        Me.Controls.Add(Me.Label7)
+        Me.Controls.Add(Me.Panel6)
+        Me.Controls.Add(Me.cmdShow2)
+        Me.Controls.Add(Me.cmdPrintReport2)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.optType2)
+        Me.Controls.Add(Me.optType1)
+        Me.Controls.Add(Me.ListView2)
+        Me.Controls.Add(Me.cmdPrintReport1)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.cboVillage)
+        Me.Controls.Add(Me.chkVill)
+        Me.Controls.Add(Me.cmdProcess)
+        Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me.Panel2)
+        Me.Font = New System.Drawing.Font("Leelawadee UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmNCDtargetAge"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "รายงานการคัดกรองความเสี่ยงแยกตามช่วงอายุ"
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.Panel6.ResumeLayout(False)
+        Me.Panel6.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents cboVillage As System.Windows.Forms.ComboBox
+    Friend WithEvents chkVill As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdProcess As System.Windows.Forms.Button
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents optDMHT As System.Windows.Forms.RadioButton
+    Friend WithEvents optHT As System.Windows.Forms.RadioButton
+    Friend WithEvents optNCDall As System.Windows.Forms.RadioButton
+    Friend WithEvents optDM As System.Windows.Forms.RadioButton
+    Friend WithEvents cmdPrintReport1 As System.Windows.Forms.Button
+    Friend WithEvents ListView2 As System.Windows.Forms.ListView
+    Friend WithEvents optType1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optType2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmdShow2 As System.Windows.Forms.Button
+    Friend WithEvents cmdPrintReport2 As System.Windows.Forms.Button
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents optShow3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optShow1 As System.Windows.Forms.RadioButton
+    Friend WithEvents optShow2 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents cboAge As System.Windows.Forms.ComboBox
+    Friend WithEvents chkAge As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdGraph As System.Windows.Forms.Button
+End Class

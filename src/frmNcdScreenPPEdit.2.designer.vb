@@ -1,0 +1,55 @@
+Partial Class frmNcdScreenPPEdit
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmdSave As System.Windows.Forms.Button
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtPROVIDER As System.Windows.Forms.TextBox
+    Friend WithEvents cboBSTEST As System.Windows.Forms.ComboBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtBSTEST As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboPROVIDER As System.Windows.Forms.ComboBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents txtBSLEVEL As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtDBP_2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtSBP_2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtDBP_1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtSBP_1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents txtWAIST_CM As System.Windows.Forms.TextBox
+    Friend WithEvents txtHEIGHT As System.Windows.Forms.TextBox
+    Friend WithEvents txtWEIGHT As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents txtHTFAMILY As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents optHTFAMILY9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optHTFAMILY2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optHTFAMILY1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtDMFAMILY As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents optDMFAMILY9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optDMFAMILY2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optDMFAMILY1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtALCOHOL As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents optALCOHOL4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optALCOHOL9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optALCOHOL3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optALCOHOL2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optALCOHOL1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtSMOKE As System.Windows.Forms.MaskedTextBox
+End Class

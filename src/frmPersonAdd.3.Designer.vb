@@ -1,0 +1,55 @@
+Partial Class frmPersonAdd
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtCID As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtPrename As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtName As System.Windows.Forms.TextBox
+    Friend WithEvents cboPrename As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLName As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents txtRHGROUP As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents optRHOGROUP2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optRHOGROUP1 As System.Windows.Forms.RadioButton
+    Friend WithEvents cboABOGROUP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents chkVHVID As System.Windows.Forms.CheckBox
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents optDISCHARGE4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optDISCHARGE3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optDISCHARGE2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optDISCHARGE1 As System.Windows.Forms.RadioButton
+    Friend WithEvents DateTimePicker3 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtDISCHARGE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents cmdDDISCHARGE As System.Windows.Forms.Button
+    Friend WithEvents txtDDISCHARGE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents txtPREGDEATH As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents GroupDeath As System.Windows.Forms.GroupBox
+    Friend WithEvents lblCDEATH As System.Windows.Forms.Label
+    Friend WithEvents txtCDEATH As System.Windows.Forms.TextBox
+    Friend WithEvents lblODISEASE As System.Windows.Forms.Label
+    Friend WithEvents txtODISEASE As System.Windows.Forms.TextBox
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents lblCDEATH_D As System.Windows.Forms.Label
+    Friend WithEvents txtCDEATH_D As System.Windows.Forms.TextBox
+    Friend WithEvents lblCDEATH_C As System.Windows.Forms.Label
+    Friend WithEvents txtCDEATH_C As System.Windows.Forms.TextBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents lblCDEATH_B As System.Windows.Forms.Label
+    Friend WithEvents txtCDEATH_B As System.Windows.Forms.TextBox
+    Friend WithEvents lblCDEATH_A As System.Windows.Forms.Label
+    Friend WithEvents txtCDEATH_A As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmPersonAdd
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents optPDEATH2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optPDEATH1 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtPDEATH As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents optPREGDEATH9 As System.Windows.Forms.RadioButton
+    Friend WithEvents optPREGDEATH4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optPREGDEATH3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optPREGDEATH2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optPREGDEATH1 As System.Windows.Forms.RadioButton
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
+    Friend WithEvents cmdWebCam As System.Windows.Forms.Button
+    Friend WithEvents cmdPicture As System.Windows.Forms.Button
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents txtINFORMANT As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboINFORMANT As System.Windows.Forms.ComboBox
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents txtSYMPTOM As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboSYMPTOM As System.Windows.Forms.ComboBox
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents txtALEVEL As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboALEVEL As System.Windows.Forms.ComboBox
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents txtTYPEDX As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboTYPEDX As System.Windows.Forms.ComboBox
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents txtDRUGALLERGY As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents DateTimePicker4 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtDATERECORD As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents cmdSearchInform As System.Windows.Forms.Button
+    Friend WithEvents lblINFORMHOSP As System.Windows.Forms.Label
+    Friend WithEvents txtINFORMHOSP As System.Windows.Forms.MaskedTextBox
+    Public WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents cmdSearchSUB As System.Windows.Forms.Button
+    Friend WithEvents lblSUB As System.Windows.Forms.Label
+    Friend WithEvents txtSUB As System.Windows.Forms.MaskedTextBox
+    Public WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents cmdSearchMAIN As System.Windows.Forms.Button
+    Friend WithEvents lblMAIN As System.Windows.Forms.Label
+    Friend WithEvents txtMAIN As System.Windows.Forms.MaskedTextBox
+    Public WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker6 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents cmdCld6 As System.Windows.Forms.Button
+End Class

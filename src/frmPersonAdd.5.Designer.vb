@@ -1,0 +1,52 @@
+Partial Class frmPersonAdd
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtEXPIREDATE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker5 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents cndCld5 As System.Windows.Forms.Button
+    Friend WithEvents txtSTARTDATE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents cboINSTYPE_OLD As System.Windows.Forms.ComboBox
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents txtINSID As System.Windows.Forms.TextBox
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents txtINSTYPE_NEW As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboINSTYPE_NEW As System.Windows.Forms.ComboBox
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents txtMSTATUS As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboMSTATUS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtRACE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboRACE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents txtEDUCATION As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboEDUCATION As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtRELIGION As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboRELIGION As System.Windows.Forms.ComboBox
+    Friend WithEvents cboTYPEAREA As System.Windows.Forms.ComboBox
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtTYPEAREA As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtNATION As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboNATION As System.Windows.Forms.ComboBox
+    Friend WithEvents txtOCCUPATION_NEW As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboOCCUPATION_NEW As System.Windows.Forms.ComboBox
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtBirth As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents cboSEX As System.Windows.Forms.ComboBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents chkNoCID As System.Windows.Forms.CheckBox
+    Friend WithEvents txtPID As System.Windows.Forms.TextBox
+    Friend WithEvents txtHN As System.Windows.Forms.TextBox
+    Friend WithEvents lblUpdate As System.Windows.Forms.Label
+    Friend WithEvents lblCIDError As System.Windows.Forms.Label
+    Friend WithEvents cboVSTATUS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+End Class

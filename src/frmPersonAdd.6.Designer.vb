@@ -1,0 +1,65 @@
+Partial Class frmPersonAdd
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtABOGROUP As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtVSTATUS As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtPASSPORT As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents txtLABOR As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents txtCOUPLE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents txtMOTHER As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents txtFATHER As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cmdCardSave As System.Windows.Forms.Button
+    Friend WithEvents cmdSaveDeath As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtFSTATUS As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents optFSTATUS2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optFSTATUS1 As System.Windows.Forms.RadioButton
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents cboLABOR As System.Windows.Forms.ComboBox
+    Friend WithEvents lblLABOR As System.Windows.Forms.Label
+    Friend WithEvents txtSEX As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents chkAutoComplete As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdRefresh As System.Windows.Forms.Button
+    Friend WithEvents txtHOUSE As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtHOUSETYPE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtCHANGWAT As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboHOUSETYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txtROOMNO As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents txtCONDO As System.Windows.Forms.TextBox
+    Friend WithEvents txtAMPUR As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents txtSOISUB As System.Windows.Forms.TextBox
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents txtTAMBON As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtSOIMAIN As System.Windows.Forms.TextBox
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents txtVILLAGE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtROAD As System.Windows.Forms.TextBox
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents lblVILLANAME As System.Windows.Forms.Label
+    Friend WithEvents txtVILLANAME As System.Windows.Forms.TextBox
+    Friend WithEvents TabPage6 As System.Windows.Forms.TabPage
+    Friend WithEvents txtHOUSENO_A As System.Windows.Forms.TextBox
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents txtHOUSETYPE_A As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtCHANGWat_A As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboHOUSETYPE_A As System.Windows.Forms.ComboBox
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+    Friend WithEvents Label72 As System.Windows.Forms.Label
+    Friend WithEvents txtROOMNO_A As System.Windows.Forms.TextBox
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+
+End Class

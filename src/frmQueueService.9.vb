@@ -1,0 +1,10 @@
+Partial Public Class frmQueueService
+    Inherits System.Windows.Forms.Form
+
+    Private Sub ad()
+        Status = "Card inserted."
+        ' Reading starts only after Status records the card insertion.
+        StartReadCard()
+    End Sub
+
+End Class

@@ -1,0 +1,238 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmRptDent1
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmRptDent1))
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.DateTimePicker2 = New System.Windows.Forms.DateTimePicker()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
+        Me.ListView1 = New System.Windows.Forms.ListView()
+        Me.cboPROVIDER = New System.Windows.Forms.ComboBox()
+        Me.CheckBox1 = New System.Windows.Forms.CheckBox()
+        Me.cmdPrint = New System.Windows.Forms.Button()
+        Me.cmdProcess = New System.Windows.Forms.Button()
+        Me.cmdPrintReport2 = New System.Windows.Forms.Button()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.cboProced = New System.Windows.Forms.ComboBox()
+        Me.ListView2 = New System.Windows.Forms.ListView()
+        Me.Panel2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Panel2
+        '
+        Me.Panel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Panel2.Controls.Add(Me.Label2)
+        Me.Panel2.Controls.Add(Me.DateTimePicker2)
+        Me.Panel2.Controls.Add(Me.Label9)
+        Me.Panel2.Controls.Add(Me.DateTimePicker1)
+        Me.Panel2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Panel2.Location = New System.Drawing.Point(223, 12)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(602, 45)
+        Me.Panel2.TabIndex = 936
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(406, 16)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(42, 17)
+        Me.Label2.TabIndex = 814
+        Me.Label2.Text = "ถึงวันที่"
+        '
+        'DateTimePicker2
+        '
+        Me.DateTimePicker2.Location = New System.Drawing.Point(454, 10)
+        Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.Size = New System.Drawing.Size(138, 25)
+        Me.DateTimePicker2.TabIndex = 815
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Location = New System.Drawing.Point(85, 13)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(171, 17)
+        Me.Label9.TabIndex = 812
+        Me.Label9.Text = "เลือกช่วงเวลาทีต้องการประมวลผล"
+        '
+        'DateTimePicker1
+        '
+        Me.DateTimePicker1.Location = New System.Drawing.Point(265, 10)
+        Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.Size = New System.Drawing.Size(138, 25)
+        Me.DateTimePicker1.TabIndex = 813
+        '
+        'ListView1
+        '
+        Me.ListView1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
+        Me.ListView1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.ListView1.FullRowSelect = True
+        Me.ListView1.Location = New System.Drawing.Point(12, 100)
+        Me.ListView1.Name = "ListView1"
+        Me.ListView1.Size = New System.Drawing.Size(958, 270)
+        Me.ListView1.TabIndex = 937
+        Me.ListView1.UseCompatibleStateImageBehavior = False
+        '
+        'cboPROVIDER
+        '
+        Me.cboPROVIDER.DropDownWidth = 316
+        Me.cboPROVIDER.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cboPROVIDER.FormattingEnabled = True
+        Me.cboPROVIDER.Location = New System.Drawing.Point(120, 69)
+        Me.cboPROVIDER.Name = "cboPROVIDER"
+        Me.cboPROVIDER.Size = New System.Drawing.Size(253, 25)
+        Me.cboPROVIDER.TabIndex = 947
+        '
+        'CheckBox1
+        '
+        Me.CheckBox1.AutoSize = True
+        Me.CheckBox1.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.CheckBox1.Location = New System.Drawing.Point(12, 71)
+        Me.CheckBox1.Name = "CheckBox1"
+        Me.CheckBox1.Size = New System.Drawing.Size(104, 21)
+        Me.CheckBox1.TabIndex = 948
+        Me.CheckBox1.Text = "เลือกผู้ให้บริการ"
+        Me.CheckBox1.UseVisualStyleBackColor = True
+        '
+        'cmdPrint
+        '
+        Me.cmdPrint.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdPrint.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdPrint.Image = My.Resources.Resources.a_print
+        Me.cmdPrint.Location = New System.Drawing.Point(865, 373)
+        Me.cmdPrint.Name = "cmdPrint"
+        Me.cmdPrint.Size = New System.Drawing.Size(105, 36)
+        Me.cmdPrint.TabIndex = 945
+        Me.cmdPrint.Text = "พิมพ์"
+        Me.cmdPrint.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdPrint.UseVisualStyleBackColor = True
+        '
+        'cmdProcess
+        '
+        Me.cmdProcess.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdProcess.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdProcess.Image = My.Resources.Resources.a_process
+        Me.cmdProcess.Location = New System.Drawing.Point(831, 12)
+        Me.cmdProcess.Name = "cmdProcess"
+        Me.cmdProcess.Size = New System.Drawing.Size(142, 41)
+        Me.cmdProcess.TabIndex = 935
+        Me.cmdProcess.Text = "ประมวลผล"
+        Me.cmdProcess.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdProcess.UseVisualStyleBackColor = True
+        '
+        'cmdPrintReport2
+        '
+        Me.cmdPrintReport2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdPrintReport2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cmdPrintReport2.Image = My.Resources.Resources.a_print
+        Me.cmdPrintReport2.Location = New System.Drawing.Point(865, 630)
+        Me.cmdPrintReport2.Name = "cmdPrintReport2"
+        Me.cmdPrintReport2.Size = New System.Drawing.Size(104, 37)
+        Me.cmdPrintReport2.TabIndex = 991
+        Me.cmdPrintReport2.Text = "พิมพ์"
+        Me.cmdPrintReport2.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.cmdPrintReport2.UseVisualStyleBackColor = True
+        '
+        'Label17
+        '
+        Me.Label17.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label17.AutoSize = True
+        Me.Label17.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Label17.Location = New System.Drawing.Point(21, 630)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(43, 17)
+        Me.Label17.TabIndex = 990
+        Me.Label17.Text = "จำนวน"
+        '
+        'cboProced
+        '
+        Me.cboProced.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.cboProced.DropDownWidth = 165
+        Me.cboProced.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.cboProced.FormattingEnabled = True
+        Me.cboProced.Items.AddRange(New Object() {"บัตรทอง", "ถอนฟัน", "อุดฟัน", "ขูดหินปูน", "รักษารากฟัน", "ใส่ฟัน(TP)", "ใส่ฟัน(CD)", "ผ่าฟันคุด", "ศัลยกรรมอื่นๆ", "เคลือบฟลูออไรด์(ชุมชน)", "เคลือบฟลูออไรด์(คลินิก)", "เคลือบหลุมร่องฟัน(ชุมชน)", "เคลือบหลุมร่องฟัน(คลินิก)", "อื่นๆ"})
+        Me.cboProced.Location = New System.Drawing.Point(12, 377)
+        Me.cboProced.Name = "cboProced"
+        Me.cboProced.Size = New System.Drawing.Size(165, 25)
+        Me.cboProced.TabIndex = 989
+        '
+        'ListView2
+        '
+        Me.ListView2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ListView2.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.ListView2.FullRowSelect = True
+        Me.ListView2.Location = New System.Drawing.Point(12, 411)
+        Me.ListView2.Name = "ListView2"
+        Me.ListView2.Size = New System.Drawing.Size(958, 213)
+        Me.ListView2.TabIndex = 988
+        Me.ListView2.UseCompatibleStateImageBehavior = False
+        '
+        'frmRptDent1
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(982, 679)
+        Me.Controls.Add(Me.cmdPrintReport2)
+        Me.Controls.Add(Me.Label17)
+        Me.Controls.Add(Me.cboProced)
+        Me.Controls.Add(Me.ListView2)
+        Me.Controls.Add(Me.CheckBox1)
+        Me.Controls.Add(Me.cboPROVIDER)
+        Me.Controls.Add(Me.cmdPrint)
+        Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.cmdProcess)
+        Me.Font = New System.Drawing.Font("Leelawadee UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmRptDent1"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "รายงานข้อมูการรับบริการทางทันตกรรม"
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents cmdProcess As System.Windows.Forms.Button
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents cmdPrint As System.Windows.Forms.Button
+    Friend WithEvents cboPROVIDER As System.Windows.Forms.ComboBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdPrintReport2 As System.Windows.Forms.Button
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents cboProced As System.Windows.Forms.ComboBox
+    Friend WithEvents ListView2 As System.Windows.Forms.ListView
+End Class

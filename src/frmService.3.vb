@@ -1,0 +1,3 @@
+Partial Public Class frmService
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmService
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboCILNIC As System.Windows.Forms.ComboBox
+    Friend WithEvents txtCLINIC As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents TabPage6 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage7 As System.Windows.Forms.TabPage
+    Friend WithEvents cmdServiceQueue As System.Windows.Forms.Button
+    Friend WithEvents cmdSearchAppoint As System.Windows.Forms.Button
+    Friend WithEvents txtHEADCIRCUM As System.Windows.Forms.TextBox
+    Friend WithEvents txtWAIST_CM As System.Windows.Forms.TextBox
+    Friend WithEvents txtHEIGHT As System.Windows.Forms.TextBox
+    Friend WithEvents txtWEIGHT As System.Windows.Forms.TextBox
+    Friend WithEvents txtRR As System.Windows.Forms.TextBox
+    Friend WithEvents txtPR As System.Windows.Forms.TextBox
+    Friend WithEvents txtDBP As System.Windows.Forms.TextBox
+    Friend WithEvents txtSBP As System.Windows.Forms.TextBox
+    Friend WithEvents txtBTEMP As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents cboTYPEIN As System.Windows.Forms.ComboBox
+    Friend WithEvents txtTYPEIN As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents editAccident As System.Windows.Forms.Button
+    Friend WithEvents editRefer As System.Windows.Forms.Button
+    Friend WithEvents chkREFERIN As System.Windows.Forms.CheckBox
+    Friend WithEvents chkACCIDENT As System.Windows.Forms.CheckBox
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents cboDIAGTYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents txtSDx As System.Windows.Forms.TextBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents lblDrugAllergy As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents cmdDrugDel As System.Windows.Forms.Button
+    Friend WithEvents cmdDrugAdd As System.Windows.Forms.Button
+    Friend WithEvents ListView4 As System.Windows.Forms.ListView
+    Friend WithEvents ListView5 As System.Windows.Forms.ListView
+End Class

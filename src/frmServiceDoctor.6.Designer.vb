@@ -1,0 +1,4 @@
+Partial Class frmServiceDoctor
+    Inherits System.Windows.Forms.Form
+
+End Class

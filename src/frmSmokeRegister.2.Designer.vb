@@ -1,0 +1,63 @@
+Partial Class frmSmokeRegister
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents txtSMOKE_DAY As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtSMOKE_TYPE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtSMOKE_YEAR As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents optSMOKE_FIRST3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optSMOKE_TYPE2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optSMOKE_TYPE1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtINCOME As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents optINCOME6 As System.Windows.Forms.RadioButton
+    Friend WithEvents optINCOME5 As System.Windows.Forms.RadioButton
+    Friend WithEvents optINCOME4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optINCOME3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optINCOME2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optINCOME1 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtCHRONIC_OTHER As System.Windows.Forms.TextBox
+    Friend WithEvents chkCHRONIC10 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCHRONIC9 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCHRONIC8 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCHRONIC7 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCHRONIC6 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCHRONIC5 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCHRONIC4 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCHRONIC3 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCHRONIC2 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkCHRONIC1 As System.Windows.Forms.CheckBox
+    Friend WithEvents optALCOHOL3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optALCOHOL2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optALCOHOL1 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtALCOHOL As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtCO As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txtPLUSE As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents txtDBP As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txtSBP As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txtWEIGHT As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents chkDRUG8 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDRUG7 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDRUG6 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDRUG5 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDRUG4 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDRUG3 As System.Windows.Forms.CheckBox
+
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmSurveilance
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblDIAGCODE As System.Windows.Forms.Label
+    Friend WithEvents Label82 As System.Windows.Forms.Label
+    Friend WithEvents lblDIAGCODE_DESC As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtILLDATE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cmdILLDATE As System.Windows.Forms.Button
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents chkHome As System.Windows.Forms.CheckBox
+    Friend WithEvents txtHOUSE As System.Windows.Forms.TextBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents txtDATE_DEATH As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cmdDATE_DEATH As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lblORGANISM As System.Windows.Forms.Label
+    Friend WithEvents cmdHospDeath As System.Windows.Forms.Button
+    Public WithEvents Label86 As System.Windows.Forms.Label
+    Friend WithEvents txtORGANISM As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents cboCOMPLICATION As System.Windows.Forms.ComboBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents txtCOMPLICATION As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents ListView1 As System.Windows.Forms.ListView
+    Friend WithEvents cmdSAVE As System.Windows.Forms.Button
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lblCODE506 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents lblSYNDROME As System.Windows.Forms.Label
+    Friend WithEvents lblSYNDROME_DESC As System.Windows.Forms.Label
+    Friend WithEvents chkDateToday As System.Windows.Forms.CheckBox
+    Friend WithEvents cboCHANGWAT As System.Windows.Forms.ComboBox
+    Friend WithEvents txtCHANGWAT As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents cboAMPHUR As System.Windows.Forms.ComboBox
+    Friend WithEvents txtAMPUR As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents cboTAMBON As System.Windows.Forms.ComboBox
+    Friend WithEvents txtTAMBON As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents txtVILLAGE As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents ListView5 As System.Windows.Forms.ListView
+    Friend WithEvents txtPTSTATUS As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents optPTSTATUS2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optPTSTATUS1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents optPTSTATUS9 As System.Windows.Forms.RadioButton
+End Class
