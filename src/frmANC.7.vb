@@ -108,12 +108,5 @@ Partial Public Class frmANC
 
 #End Region
 
-    ''' <summary>
-    ''' Only for values placed inside single quotes. Nothing is returned unchanged.
-    ''' </summary>
-    Private Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return value
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
 End Class

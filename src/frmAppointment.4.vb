@@ -396,11 +396,6 @@ Partial Public Class frmAppointment
         ShowData()
     End Sub
 
-    Private Shared Function SqlText(ByVal value As Object) As String
-        ' Convert.ToString turns Nothing into an empty string before escaping, so a missing ROWID
-        ' or remark gives '' in the SQL, not an error.
-        Return MySqlHelper.EscapeString(Convert.ToString(value))
-    End Function
 
     Private Sub txtPROVIDER_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPROVIDER.KeyDown
         Try

@@ -256,14 +256,6 @@ Partial Public Class frmCVD
         cmdDel.Enabled = False
     End Sub
 
-    ''' <summary>
-    ''' Nothing yields an empty string. Single quotes are doubled for SQL. Backslashes are doubled
-    ''' because MySQL treats them as escape characters by default.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
     ''' <summary>
     ''' Returns an invariant-culture number or the literal NULL. For example, "  140 " gives "140"

@@ -222,11 +222,5 @@ Partial Public Class frmCheckData
         End If
     End Sub
 
-    Private Function SqlText(ByVal value As Object) As String
-        ' Backslashes are doubled because MySQL treats them as escapes inside quoted literals, and
-        ' quotes are doubled to stay inside the literal. For example, a'b\c becomes a''b\\c. Null
-        ' and DBNull become an empty string.
-        Return Convert.ToString(value).Replace("\", "\\").Replace("'", "''")
-    End Function
 
 End Class

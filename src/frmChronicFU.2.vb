@@ -2,8 +2,6 @@ Imports System.Globalization
 Partial Public Class frmChronicFU
     Inherits System.Windows.Forms.Form
 
-    Dim tmpUPDATE As Boolean
-    Dim tmpRowID As String
 
     Private Sub frmChronicFU_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Chart1.Visible = False

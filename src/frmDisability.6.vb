@@ -4,9 +4,7 @@ Imports Microsoft.Reporting.WinForms
 Partial Public Class frmDisability
     Inherits System.Windows.Forms.Form
 
-    Dim tmpPID As String
 
-    Dim tmpROWID As String
 
     Private Sub ListView1Action()
         For j As Integer = 0 To (ListView1.SelectedItems.Count - 1)

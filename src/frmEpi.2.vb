@@ -21,14 +21,6 @@ Partial Public Class frmEPI
     Friend WithEvents txtSex As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
 
-    ''' <summary>
-    ''' Nothing becomes an empty string. Other values are escaped for use inside a single-quoted SQL
-    ''' literal.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return MySqlHelper.EscapeString(value)
-    End Function
 
     Private Sub SearchData()
         ' Clearing first means a CID with no match leaves the form blank. ClearData does not reset

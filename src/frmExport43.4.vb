@@ -6,10 +6,6 @@ Imports ComponentAce.Compression.ZipForge
 Partial Public Class frmExport43
     Inherits System.Windows.Forms.Form
 
-    Dim tmpFolder1 As String
-    Dim tmpFileName As String
-    Dim Path As String
-    Dim tmpAmount As String
 
     Private Sub cmdSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSend.Click
         Cursor.Current = Cursors.WaitCursor

@@ -4,7 +4,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class frmExport43
     Inherits System.Windows.Forms.Form
 
-    Dim tmpPath As String
     ''' <summary>
     ''' Every caller wraps the result in single quotes, because escaping only protects a quoted
     ''' literal. Concatenating with "" turns a null value into an empty string first.

@@ -4,10 +4,6 @@ Imports System.Data.Odbc
 Partial Public Class frmImport43FilePosgres
     Inherits System.Windows.Forms.Form
 
-    Private Shared Function SqlText(ByVal value As Object) As String
-        Dim text As String = "" & value
-        Return text.Replace("\", "\\").Replace("'", "\'")
-    End Function
 
 #Region "MoiDay43"
 

@@ -114,15 +114,5 @@ Partial Public Class frmImport43FilePosgres
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
 
-    ''' <summary>
-    ''' Nothing and DBNull become "", so missing values are stored as empty strings. Any other value
-    ''' is escaped with MySQL rules for the local statements.
-    ''' </summary>
-    Private Function EscapeValue(ByVal value As Object) As String
-        If value Is Nothing OrElse TypeOf value Is DBNull Then
-            Return ""
-        End If
-        Return MySql.Data.MySqlClient.MySqlHelper.EscapeString(CStr(value))
-    End Function
 
 End Class

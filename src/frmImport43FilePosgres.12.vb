@@ -4,13 +4,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class frmImport43FilePosgres
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Concatenating with an empty string turns Nothing and DBNull into "", so source nulls are
-    ''' stored as empty strings. The result is escaped for use inside a single-quoted MySQL literal.
-    ''' </summary>
-    Private Shared Function SqlValue(ByVal value As Object) As String
-        Return MySqlHelper.EscapeString("" & value)
-    End Function
 
     Private Sub PRENATAL()
         Cursor.Current = Cursors.WaitCursor

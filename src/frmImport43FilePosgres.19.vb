@@ -245,11 +245,5 @@ Partial Public Class frmImport43FilePosgres
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Shared Function SqlText(ByVal value As Object) As String
-        ' Backslashes are doubled because MySQL treats them as escapes inside string literals, and
-        ' quotes are doubled to close no literal early. Nothing and DBNull both become an empty
-        ' string.
-        Return Convert.ToString(value).Replace("\", "\\").Replace("'", "''")
-    End Function
 
 End Class

@@ -5,9 +5,6 @@ Imports System.IO.File
 Partial Public Class frmImport43FilePosgres
     Inherits System.Windows.Forms.Form
 
-    Private Shared Function SqlText(ByVal value As Object) As String
-        Return ("" & value).Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub EPI1()
         Cursor.Current = Cursors.WaitCursor

@@ -7,14 +7,6 @@ Partial Public Class frmImport43FilePosgres
 
 #Region "ฟังชั่นสำหรับนำเข้าข้อมูล 43"
 
-    ''' <summary>
-    ''' Null or DBNull becomes an empty string. Backslashes and single quotes are doubled so the
-    ''' value can sit inside a quoted literal in the MySQL statements below.
-    ''' </summary>
-    Private Shared Function SqlValue(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return CStr(value).Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub ANC()
         Cursor.Current = Cursors.WaitCursor 'รูปหมาแบ็ก

@@ -5,14 +5,6 @@ Imports System.Data.SqlClient
 Partial Public Class frmImport43FilePosgres
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Doubles backslashes and single quotes so a value can sit inside a single-quoted SQL literal;
-    ''' Nothing and DBNull become an empty string.
-    ''' </summary>
-    Private Function SqlValue(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return CStr(value).Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub COMMUNITY_SERVICE()
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor

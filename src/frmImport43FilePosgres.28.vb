@@ -84,9 +84,5 @@ Partial Public Class frmImport43FilePosgres
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
-    Private Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return CStr(value).Replace("\", "\\").Replace("'", "''")
-    End Function
 
 End Class

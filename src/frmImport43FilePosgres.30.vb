@@ -4,15 +4,6 @@ Imports System.Data.Odbc
 Partial Public Class frmImport43FilePosgres
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Turns a value into text for a quoted SQL literal. Nothing and DBNull become an empty string,
-    ''' so a null column is stored as ''. Backslashes are doubled along with single quotes because
-    ''' MySQL treats a backslash as an escape inside quotes.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse TypeOf value Is DBNull Then Return ""
-        Return CStr(value).Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub POSTNATAL()
 

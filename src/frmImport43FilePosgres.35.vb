@@ -158,11 +158,5 @@ Partial Public Class frmImport43FilePosgres
 
     End Sub
 
-    Private Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        ' Backslashes are doubled so they are not read as escapes, and quotes are doubled to stay
-        ' inside the literal. Null becomes an empty string.
-        Return CStr(value).Replace("\", "\\").Replace("'", "''")
-    End Function
 
 End Class

@@ -3,14 +3,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class frmImport43FilePosgres
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Returns an empty string for Nothing or DBNull. Otherwise it escapes the text for MySQL.
-    ''' Every caller wraps the result in single quotes.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse Convert.IsDBNull(value) Then Return ""
-        Return MySqlHelper.EscapeString(CStr(value))
-    End Function
 
     Private Sub NUTRITION()
         Cursor.Current = Cursors.WaitCursor

@@ -3,14 +3,6 @@ Imports System.Data.OleDb
 Partial Public Class frmImport43FilePosgres
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Nothing and DBNull become an empty string. Backslashes and single quotes are doubled so the
-    ''' value can sit inside a quoted SQL literal, e.g. O'Neil becomes O''Neil.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return value.ToString().Replace("\", "\\").Replace("'", "''")
-    End Function
 
     ''' <summary>
     ''' Copies rows changed within the date range from the remote ODBC source into

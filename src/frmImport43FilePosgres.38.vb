@@ -8,14 +8,6 @@ Imports System.Data.Odbc
 Partial Public Class frmImport43FilePosgres
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Nothing and DBNull become an empty string. Other values are escaped for use inside
-    ''' single-quoted MySQL text.
-    ''' </summary>
-    Private Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return MySql.Data.MySqlClient.MySqlHelper.EscapeString(CStr(value))
-    End Function
 #Region "ตรวจสอบข้อมูล"
     Private Sub FUNCTIONAL()
         Cursor.Current = Cursors.WaitCursor

@@ -183,13 +183,5 @@ Partial Public Class frmImport43FilePosgres
         Cursor.Current = Cursors.Default
     End Sub
 
-    ''' <summary>
-    ''' Nothing or DBNull gives an empty string. Backslashes and single quotes are doubled so the
-    ''' value stays inside a single-quoted literal. For example O'Neil\ becomes O''Neil\\.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return value.ToString().Replace("\", "\\").Replace("'", "''")
-    End Function
 
 End Class

@@ -2,10 +2,6 @@ Imports System.Data.Odbc
 Partial Public Class frmImport43FilePosgres
     Inherits System.Windows.Forms.Form
 
-    Private Shared Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return CStr(value).Replace("\", "\\").Replace("'", "\'")
-    End Function
 
     Private Sub DRUG_OPD()
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor

@@ -202,13 +202,5 @@ Partial Public Class frmImport43FilePosgres
         Cursor.Current = Cursors.Default
     End Sub
 
-    ''' <summary>
-    ''' Null and DBNull become an empty string. Backslashes and single quotes are doubled so the
-    ''' value can sit inside a quoted literal in the local SQL.
-    ''' </summary>
-    Private Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return CStr(value).Replace("\", "\\").Replace("'", "''")
-    End Function
 
 End Class

@@ -160,11 +160,6 @@ Partial Public Class frmImport43FilePosgres
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Function SqlText(ByVal value As Object) As String
-        ' Escapes the value for use inside a single-quoted MySQL literal. Nothing becomes an empty
-        ' string.
-        Return MySqlHelper.EscapeString("" & value)
-    End Function
 #End Region
 
     Private Sub chkAll_Click(sender As System.Object, e As System.EventArgs) Handles chkAll.Click

@@ -3,13 +3,6 @@ Imports System.Data.Odbc
 Partial Public Class frmImport43FilePosgres
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Doubles backslashes, which MySQL treats as escapes, and single quotes, so the value stays
-    ''' inside its quoted literal.
-    ''' </summary>
-    Private Shared Function SqlValue(ByVal value As Object) As String
-        Return ("" & value).Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub CARD()
         Cursor.Current = Cursors.WaitCursor

@@ -4,9 +4,6 @@ Imports System
 Partial Public Class frmImport43Files_JHCIS
     Inherits System.Windows.Forms.Form
 
-    Private Function SqlText(ByVal value As Object) As String
-        Return CStr("" & value).Replace("\", "\\").Replace("'", "''")
-    End Function
 
     ''' <summary>
     ''' Loads card rows into m_card. With no FILE_ID '0' row yet, it loads per person from the

@@ -4,13 +4,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class frmImport43Files_JHCIS
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Turns Nothing or DBNull into an empty string, then escapes it for use inside a single-quoted
-    ''' SQL literal. A NULL source column is stored as '' and not as NULL.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        Return MySqlHelper.EscapeString("" & value)
-    End Function
 
     ''' <summary>
     ''' Copies disability rows changed in a time window from the source database into m_disability.

@@ -8,13 +8,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class frmImport43Files_JHCIS
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Concatenating with an empty string turns Nothing into empty text before escaping.
-    ''' </summary>
-    Private Function SqlText(ByVal value As Object) As String
-        Dim text As String = "" & value
-        Return MySqlHelper.EscapeString(text)
-    End Function
 
 #Region "PRENATAL"
     ''' <summary>

@@ -92,8 +92,4 @@ Partial Public Class frmImport43Files_JHCIS
 
     End Sub
 
-    Private Shared Function SqlText(ByVal value As Object) As String
-        ' "" & value turns DBNull or Nothing into an empty string before escaping.
-        Return MySql.Data.MySqlClient.MySqlHelper.EscapeString("" & value)
-    End Function
 End Class

@@ -1,16 +1,6 @@
 Partial Public Class frmImport43Files_JHCIS
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Turns Nothing and DBNull into an empty string, so a missing source value is stored as ''
-    ''' rather than NULL. Other values are escaped for use inside a quoted SQL literal.
-    ''' </summary>
-    Private Function SqlValue(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then
-            Return ""
-        End If
-        Return MySql.Data.MySqlClient.MySqlHelper.EscapeString(CStr(value))
-    End Function
 
     Private Sub NEWBORN()
         Windows.Forms.Cursor.Current = Cursors.WaitCursor

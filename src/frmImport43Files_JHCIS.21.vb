@@ -199,10 +199,5 @@ Partial Public Class frmImport43Files_JHCIS
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Function SqlText(ByVal value As Object) As String
-        ' Escapes the value for use inside a single-quoted MySQL literal. Null and DBNull become
-        ' an empty string.
-        Return MySql.Data.MySqlClient.MySqlHelper.EscapeString(Convert.ToString(value))
-    End Function
 
 End Class

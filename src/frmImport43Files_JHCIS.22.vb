@@ -309,15 +309,5 @@ Partial Public Class frmImport43Files_JHCIS
 
     End Sub
 
-    ''' <summary>
-    ''' Null and DBNull become an empty string, so missing source values are stored as ''. Callers
-    ''' still wrap the result in single quotes.
-    ''' </summary>
-    Private Shared Function EscapeSqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then
-            Return ""
-        End If
-        Return MySqlHelper.EscapeString(value.ToString())
-    End Function
 
 End Class

@@ -1,9 +1,6 @@
 Partial Public Class frmImport43Files_JHCIS
     Inherits System.Windows.Forms.Form
 
-    Private Shared Function SqlValue(ByVal value As Object) As String
-        Return Global.MySql.Data.MySqlClient.MySqlHelper.EscapeString("" & value)
-    End Function
 
     Private Sub DRUUG_PREPARE_hosxp()
 

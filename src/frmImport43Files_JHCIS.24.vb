@@ -170,14 +170,6 @@ Partial Public Class frmImport43Files_JHCIS
         Cursor.Current = Cursors.Default
     End Sub
 
-    ''' <summary>
-    ''' Null and DBNull become an empty string. The result is escaped for use inside a quoted MySQL
-    ''' string literal only.
-    ''' </summary>
-    Private Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return Global.MySql.Data.MySqlClient.MySqlHelper.EscapeString(CStr(value))
-    End Function
 #End Region
 
 End Class

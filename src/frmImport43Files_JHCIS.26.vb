@@ -1,15 +1,6 @@
 Partial Public Class frmImport43Files_JHCIS
     Inherits System.Windows.Forms.Form
 
-    Private Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then
-            Return ""
-        End If
-        ' Makes a value fit inside a MySQL single-quoted literal. Backslashes are doubled because
-        ' MySQL reads them as escapes, and quotes are doubled as SQL requires. Nothing and DBNull
-        ' become an empty string, so a null source field is stored as ''.
-        Return CStr(value).Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub FP()
         Cursor.Current = Cursors.WaitCursor

@@ -3,14 +3,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class frmImport43Files_JHCIS
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Null and DBNull become an empty string, so source NULLs are stored as '' rather than NULL.
-    ''' Every other value is escaped before it goes between quotes.
-    ''' </summary>
-    Private Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return MySqlHelper.EscapeString(CStr(value))
-    End Function
 
     'm_ncdscreen
     Private Sub NCDSCREEN()

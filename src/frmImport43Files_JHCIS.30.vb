@@ -155,10 +155,5 @@ Partial Public Class frmImport43Files_JHCIS
         System.Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
     End Sub
 
-    Private Shared Function SqlText(ByVal value As Object) As String
-        ' Appending "" turns Nothing or DBNull into an empty string, so null source fields are
-        ' stored as ''.
-        Return MySql.Data.MySqlClient.MySqlHelper.EscapeString(CStr(value & ""))
-    End Function
 
 End Class

@@ -3,16 +3,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class frmImport43Files_JHCIS
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Turns a cell value into text for a single-quoted SQL literal. Nothing and DBNull both become
-    ''' an empty string, so a null source column is stored as '' rather than NULL.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then
-            Return ""
-        End If
-        Return MySqlHelper.EscapeString(CStr(value))
-    End Function
 
     ''' <summary>
     ''' Reads SPECIALPP rows from the source database for a time window and merges them into

@@ -3,16 +3,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class frmImport43Files_JHCIS
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' A missing or DBNull value becomes an empty string, so null source columns are stored as ''.
-    ''' Other values are escaped for use inside a quoted literal.
-    ''' </summary>
-    Private Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then
-            Return ""
-        End If
-        Return MySqlHelper.EscapeString(CStr(value))
-    End Function
 
     Private Sub APPOINTMENT(ByVal Str As String)
         Cursor.Current = Cursors.WaitCursor

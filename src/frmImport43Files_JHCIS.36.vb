@@ -170,10 +170,5 @@ Partial Public Class frmImport43Files_JHCIS
         Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
 
-    Private Function SqlText(ByVal value As Object) As String
-        ' Null and DBNull are stored as an empty string, not NULL.
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return MySqlHelper.EscapeString(CStr(value))
-    End Function
 
 End Class

@@ -1,13 +1,6 @@
 Partial Public Class frmImport43Files_JHCIS
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' This escapes a value for use inside single-quoted SQL literals, and Nothing becomes empty
-    ''' text. Every caller wraps the result in quotes.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        Return MySql.Data.MySqlClient.MySqlHelper.EscapeString("" & value)
-    End Function
 
     Private Sub E0()
         Dim rs1 As DataSet

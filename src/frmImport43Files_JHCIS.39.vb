@@ -47,14 +47,6 @@ Imports System.Globalization.CultureInfo
 Partial Public Class frmImport43Files_JHCIS
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Returns text meant to sit between single quotes in a MySQL statement. Nothing and DBNull
-    ''' both become '', so a missing value is stored as an empty string, not NULL.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return MySqlHelper.EscapeString(CStr(value))
-    End Function
 
     Private Sub LABFU2()
 

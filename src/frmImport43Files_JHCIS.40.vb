@@ -1,11 +1,6 @@
 Partial Public Class frmImport43Files_JHCIS
     Inherits System.Windows.Forms.Form
 
-    Private Function SqlText(ByVal value As Object) As String
-        ' Null and DBNull become an empty string through the "" concatenation. Backslashes are
-        ' doubled as well as quotes, so a stored backslash cannot escape the closing quote.
-        Return ("" & value).Replace("\", "\\").Replace("'", "''")
-    End Function
 #Region "frmImport43Files_JHCIS"
 
     'm_procedure_opd_XP1

@@ -168,13 +168,6 @@ Partial Public Class frmImport43Files_JHCIS
     End Sub
 
 
-    ''' <summary>
-    ''' DBNull becomes an empty string. The result is only fit for use inside a quoted SQL literal.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        If value Is DBNull.Value Then Return ""
-        Return MySqlHelper.EscapeString("" & value)
-    End Function
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim frm As New frmScript

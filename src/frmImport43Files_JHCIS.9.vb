@@ -4,15 +4,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class frmImport43Files_JHCIS
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Builds text for a single-quoted MySQL literal. Null and DBNull become an empty string.
-    ''' Backslashes are doubled because MySQL reads them as escapes, and quotes are doubled so they
-    ''' can't end the literal.
-    ''' </summary>
-    Private Function SqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return CStr(value).Replace("\", "\\").Replace("'", "''")
-    End Function
 
     ''' <summary>
     ''' Imports ADDRESS2 rows into m_address, keyed by PID and ADDRESSTYPE. A row is inserted when

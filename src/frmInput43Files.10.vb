@@ -8,13 +8,6 @@ Imports ICSharpCode.SharpZipLib.Zip
 Partial Public Class frmInput43Files
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Escapes a value for use inside a single-quoted SQL literal. Nothing and DBNull both become
-    ''' an empty string.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        Return MySqlHelper.EscapeString(Convert.ToString(value))
-    End Function
 
     ''' <summary>
     ''' Merges TMP_PERSON into m_person by PID, keeping the copy with the later D_UPDATE. It then

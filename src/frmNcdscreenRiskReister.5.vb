@@ -1,14 +1,6 @@
 Partial Public Class frmNcdscreenRiskReister
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Doubles backslashes and single quotes so a value stays inside its quoted SQL literal. Null
-    ''' or empty input is returned unchanged.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As String) As String
-        If String.IsNullOrEmpty(value) Then Return value
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub SaveData()
 

@@ -450,10 +450,6 @@ Partial Public Class frmNewborn
         End If
     End Sub
 
-    Private Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return value
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub cmdLABORSAVE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
     Handles cmdLABORSAVE.Click

@@ -15,7 +15,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class frmPersonIllness
     Inherits System.Windows.Forms.Form
 
-    Private dsRpt2 As System.Data.DataSet
 
 
     Private Sub cmdPrintMoney_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrintMoney.Click

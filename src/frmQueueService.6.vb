@@ -283,10 +283,6 @@ Partial Public Class frmQueueService
 
     End Sub
 
-    Private Shared Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return value
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
 

@@ -1,25 +1,6 @@
 Partial Public Class frmRpt0110
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Selected figures kept as text. Each stays Nothing until a positive value is found for it.
-    ''' </summary>
-    Dim F6 As String
-    Dim F21, F22, F23, F24, F25, F26, F27, F28, F29, F30, F31, F32, F33, F34, F35 As String
-    Dim F36 As String
-    Dim F38 As String
-    Dim F42 As String
-    Dim F43 As String
-    Dim F44 As String
-    Dim F45 As String
-    Dim F47 As String
-    Dim F48 As String
-    Dim F49 As String
-    Dim F50 As String
-    Dim F51 As String
-    Dim F52 As String
-    Dim F53 As String
-    Dim F54, F55, F56, F57, F58, F59 As String
 
     ''' <summary>
     ''' Fills ListView1 with one line per insurance type, then appends a totals line. While looping

@@ -1,67 +1,16 @@
 Partial Public Class frmRpt0110
     Inherits System.Windows.Forms.Form
 
-    Dim F63 As String
-    Dim F64 As String
-    Dim F65 As String
-    Dim F66 As String
-    Dim F67 As String
 
-    Dim F69 As String
-    Dim F70 As String
-    Dim F71 As String
-    Dim F72 As String
-    Dim F73 As String
 
-    Dim F75 As String
-    Dim F76 As String
-    Dim F77 As String
-    Dim F79 As String
 
-    Dim F81 As String
-    Dim F82 As String
-    Dim F83 As String
-    Dim F84 As String
-    Dim F85 As String
 
-    Dim F87 As String
-    Dim F88 As String
-    Dim F89 As String
-    Dim F90 As String
-    Dim F91 As String
 
-    Dim F93 As String
-    Dim F95 As String
-    Dim F96 As String
-    Dim F97 As String
 
-    Dim F99 As String
-    Dim F100 As String
-    Dim F101 As String
-    Dim F102 As String
 
-    Dim F105 As String
-    Dim F106 As String
-    Dim F107 As String
-    Dim F108 As String
-    Dim F109 As String
 
-    Dim F111 As String
-    Dim F112 As String
-    Dim F113 As String
-    Dim F114 As String
-    Dim F115 As String
 
-    Dim F117 As String
-    Dim F118 As String
-    Dim F120 As String
-    Dim F121 As String
 
-    Dim F123 As String
-    Dim F124 As String
-    Dim F125 As String
-    Dim F126 As String
-    Dim F127 As String
 
     ''' <summary>
     ''' Fills ListView2 with one row per insurance type and then a totals row. Each data row gets 13

@@ -4,37 +4,6 @@ Option Explicit On
 Partial Public Class frmRpt0110
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' F225–F229 hold rows 0–4 of F1 and F230 its total. F231–F236 do the same for F2, F237–F242
-    ''' for F10 and F244–F249 for F12. F243 and F250–F253 hold only the totals of F11 and F13–F16.
-    ''' </summary>
-    Private F225 As String
-    Private F226 As String
-    Private F227 As String
-    Private F228 As String
-    Private F229 As String
-    Private F230 As String
-    Private F231 As String
-    Private F232 As String
-    Private F233 As String
-    Private F235 As String
-    Private F236 As String
-    Private F237 As String
-    Private F238 As String
-    Private F239 As String
-    Private F240 As String
-    Private F241 As String
-    Private F242 As String
-    Private F244 As String
-    Private F245 As String
-    Private F246 As String
-    Private F247 As String
-    Private F248 As String
-    Private F249 As String
-    Private F250 As String
-    Private F251 As String
-    Private F252 As String
-    Private F253 As String
 
     Private Sub DisplayData4(ByVal ds As DataSet)
         Try

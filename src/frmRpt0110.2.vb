@@ -2,9 +2,6 @@ Imports System.Data
 Partial Public Class frmRpt0110
     Inherits System.Windows.Forms.Form
 
-    Dim F2 As String
-    Dim F3 As String
-    Dim F4 As String
 
 
     Private Sub frmRpt0110_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

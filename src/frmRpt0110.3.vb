@@ -1,7 +1,6 @@
 Partial Public Class frmRpt0110
     Inherits System.Windows.Forms.Form
 
-    Dim F5, F9, F10, F11, F12, F13, F14 As String
 
     ''' <summary>
     ''' This fills the refer-out columns of the section 1 rows for tmpMonth, over the picker date

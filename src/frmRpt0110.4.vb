@@ -1,8 +1,6 @@
 Partial Public Class frmRpt0110
     Inherits System.Windows.Forms.Form
 
-    Dim F7 As String
-    Dim F8 As String
 
     ''' <summary>
     ''' Numbers every antenatal visit of each pregnancy, keyed by PID and GRAVIDA, so that the

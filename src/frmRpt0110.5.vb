@@ -1,10 +1,6 @@
 Partial Public Class frmRpt0110
     Inherits System.Windows.Forms.Form
 
-    Dim F15 As String '-รับใหม่ในปี-
-    Dim F16 As String
-    Dim F17 As String
-    Dim F18 As String '-ทันตกรรม-
 
     Private Sub CountFP()
         Dim bo As ClsBusiness = ClsBusiness.Lc_Business

@@ -3,7 +3,6 @@ Imports System.Data.OleDb
 Partial Public Class frmService
     Inherits System.Windows.Forms.Form
 
-    Private Property ds As DataSet
 
 #Region "Autocomplete icd10"
 

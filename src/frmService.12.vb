@@ -9,7 +9,6 @@ Imports Microsoft.Reporting.WinForms
 Partial Public Class frmService
     Inherits System.Windows.Forms.Form
 
-    Private Property ds As DataSet
 
     ''' <summary>
     ''' Backslashes are doubled before quotes are doubled, so MySQL keeps a typed backslash as a

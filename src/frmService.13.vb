@@ -1,7 +1,6 @@
 Partial Public Class frmService
     Inherits System.Windows.Forms.Form
 
-    Private Property ds As DataSet
 
     Private Sub cmdDiagAdd_Click(sender As System.Object, e As System.EventArgs) Handles cmdDiagAdd.Click
         Dim vR As ListViewItem
@@ -225,13 +224,6 @@ Partial Public Class frmService
             End If
         End If
     End Sub
-    ''' <summary>
-    ''' Single quotes are removed before escaping, so "O'B" is searched as "OB". Matches are made on
-    ''' the stripped text, not the typed text.
-    ''' </summary>
-    Private Function SqlText(ByVal value As String) As String
-        Return MySql.Data.MySqlClient.MySqlHelper.EscapeString(value.Replace("'", ""))
-    End Function
     Private Sub DisplayDataChief(ByVal ds As DataSet)
         Dim oItm As ListViewItem
         Dim aRow As DataRow

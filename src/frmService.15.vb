@@ -1,7 +1,6 @@
 Partial Public Class frmService
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents ds As DataSet
 
     ''' <summary>
     ''' Doubles backslashes and single quotes so the text stays inside a single-quoted MySQL

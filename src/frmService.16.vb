@@ -105,7 +105,7 @@ Partial Public Class frmService
             sDATE_SERV = txtDATE_SERV.Text
             sName = txtName.Text & " " & txtLName.Text
             sPROCEDURE = txtPROCEDCODE.Text
-            Dim frmDentalAdd As New frmDentalAdd
+            Dim frmDentalAdd As New frmDental
             frmDentalAdd.ShowDialog()
         End If
 

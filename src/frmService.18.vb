@@ -6,7 +6,6 @@ Imports WebCam_Capture
 Partial Public Class frmService
     Inherits System.Windows.Forms.Form
 
-    Private Property ds As DataSet
 
 #Region "Search Dose"
     '===================== DOSE =======================

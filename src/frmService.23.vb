@@ -4,17 +4,7 @@ Imports ClsBusinessEntity
 Partial Public Class frmService
     Inherits System.Windows.Forms.Form
 
-    Private Property ds As DataSet
 
-    ''' <summary>
-    ''' Returns an empty string for Nothing, so a missing value becomes '' in SQL. The result is
-    ''' only meant to go inside single-quoted literals. Backslashes are doubled because MySQL treats
-    ''' them as escapes in string literals by default.
-    ''' </summary>
-    Private Function EscapeSqlValue(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub cmdDrugDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDrugDel.Click
 

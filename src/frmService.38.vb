@@ -415,14 +415,4 @@ Partial Public Class frmService
         dSEQ = ""
     End Sub
 
-    ''' <summary>
-    ''' Nothing becomes an empty string. Other values go through MySqlHelper.EscapeString for use
-    ''' inside quoted SQL literals.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then
-            Return ""
-        End If
-        Return MySqlHelper.EscapeString(value)
-    End Function
 End Class

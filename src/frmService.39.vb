@@ -359,7 +359,7 @@ Partial Public Class frmService
                     ' Charge item "13" opens the dental dialog, with sPROCEDURE holding the code
                     ' just added.
                     If txtCHARGEITEM.Text = "13" Then
-                        Dim wForm As New frmDentalAdd()
+                        Dim wForm As New frmDental()
                         wForm.ShowDialog()
                     End If
                 Else
@@ -410,7 +410,7 @@ Partial Public Class frmService
 
                     If txtCHARGEITEM.Text = "13" Then
 
-                        Dim wForm As New frmDentalAdd()
+                        Dim wForm As New frmDental()
                         wForm.ShowDialog()
                     End If
                 End If
@@ -512,7 +512,7 @@ Partial Public Class frmService
         pPID = txtPID.Text
         sDATE_SERV = txtDATE_SERV.Text
         sName = txtName.Text & " " & txtLName.Text
-        Dim wForm As New frmDentalAdd()
+        Dim wForm As New frmDental()
         wForm.ShowDialog()
         ' Disabled after one use, so the dental record opens only once from this button per
         ' screen.

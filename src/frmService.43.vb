@@ -16,15 +16,6 @@ Imports FenvaTro.ModVariable
 Partial Public Class frmService
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Doubles backslashes and single quotes so a value can sit inside a single-quoted MySQL
-    ''' literal. There, a backslash otherwise acts as an escape and a lone quote ends the string.
-    ''' Nothing becomes an empty string.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub Anamai55()
         If txtPID.Text = "" Then

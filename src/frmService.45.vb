@@ -9,7 +9,6 @@ Imports System.Data.SqlClient
 Partial Public Class frmService
     Inherits System.Windows.Forms.Form
 
-    Private Property ds As DataSet
 
     ''' <summary>
     ''' Doubles backslashes and single quotes so a value can sit inside a single-quoted MySQL

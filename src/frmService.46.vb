@@ -1,16 +1,7 @@
 Partial Public Class frmService
     Inherits System.Windows.Forms.Form
 
-    Private Property ds As DataSet
 
-    ''' <summary>
-    ''' Doubles backslashes and single quotes so the value fits inside a single-quoted MySQL
-    ''' literal. O'Neil becomes O''Neil and a\b becomes a\\b. Nothing becomes an empty string.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
 #Region "เมื่อมีการปุ่มใบสั่งยา"
     Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click

@@ -8,14 +8,6 @@ Partial Public Class frmService
 
 
 #Region "Search"
-    ''' <summary>
-    ''' Backslashes are doubled before quotes so that the added quote characters are not themselves
-    ''' re-escaped. Every value concatenated into a quoted SQL literal in this region goes through
-    ''' here.
-    ''' </summary>
-    Private Function SqlValue(ByVal value As String) As String
-        Return Replace(Replace(value, "\", "\\"), "'", "''")
-    End Function
 
     Private Sub CardSearch()
         Try

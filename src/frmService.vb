@@ -173,65 +173,13 @@ Partial Public Class frmService
     Friend WithEvents cmdVercodeSave As System.Windows.Forms.Button
     Friend WithEvents lblModel As System.Windows.Forms.Label
 
-    ''' <summary>
-    ''' Boolean fields start as False, so each flag reads as off until code sets it.
-    ''' </summary>
-    Private tmpEnter As Boolean
-    Private tmpLNmae As String
-    Private tmpTitle As String
-    Private tmpBDATE As String
-    Private tmpAgeM As String
-    Private tmpAgeD As String
-    Private tmpDiagDesc As String
-    Private tmpPROCEDCODE As String
-    Private icdTHAI2 As String
-    Private tmpTypeArea As String
 
-    Private tmpINSTYPE_OLD As String
-    Private tmpINSID As String
-    Private tmpMAIN As String
-    Private tmpHSUB As String
 
-    ''' <summary>
-    ''' Int32 arithmetic in Visual Basic is checked unless overflow checks are turned off for the
-    ''' project. A count passing 2,147,483,647 raises OverflowException instead of wrapping. It
-    ''' starts at 0.
-    ''' </summary>
-    Private CountProced As Int32
-    Private tmpLOT_NO As String
-    Private tmpWITHDRAW_NO As String
-    Private tmpCHARGEITEM As String
 
-    ''' <summary>
-    ''' Money and cost values here are Double, so sums carry binary rounding. For example, 0.1 + 0.2
-    ''' gives 0.30000000000000004, not 0.3. Round or format before showing a total or testing two
-    ''' totals for equality.
-    ''' </summary>
-    Private tmpDRUGPRICE As Double
-    Private tmpDRUGCOST As Double
-    Private tmpUNIT As String
-    Private tmpLABFU As String
-    Private tmpLAB_TYPE As String
-    Private tmpPROFILE As String
-    Private tmpResultType As String
-    Private tmpOtherCOST As Double
-    Private tmpOtherCHARGEITEM As String
 
-    Private tmpSumPriceAll As Double
-    Private tmpSumPayAll As Double
 
-    Private tmpLongDateSave As String
 
-    Private tmpRowID As String
-    Private tmpHEIGHT As String
-    Private tmpLAST_DATE_SERV As String
-    Private tmpServiceRemark As String
 
-    ''' <summary>
-    ''' Like CountProced, this total starts at 0 and raises OverflowException if adding to it passes
-    ''' Int32.MaxValue while overflow checks are on.
-    ''' </summary>
-    Private tmpDrugAmountTotal As Int32
     ''' <summary>
     ''' m_currentPageIndex only has meaning as an index into m_streams. Keep it within 0 to
     ''' m_streams.Count - 1 whenever a page is read, and set it back to 0 before a new run over the
@@ -240,11 +188,7 @@ Partial Public Class frmService
     Private m_currentPageIndex As Integer
     Private m_streams As IList(Of Stream)
 
-    Private tmpDOB As String
 
-    Private tmpDRUG_UPDAE As Boolean
-    Private tmpS_LOT_NO As String
-    Private tmpS_AMOUNT As String
     Private bCancelEdit As Boolean
 
     ''' <summary>
@@ -258,12 +202,8 @@ Partial Public Class frmService
 
     Private chkDrugAmount As Boolean
 
-    Private tmpDrugAllergy As Boolean
 
-    Private tmpDAmount As String
 
-    Private tmpchkProced As Boolean
 
-    Private cDrugEdit As String
 
 End Class

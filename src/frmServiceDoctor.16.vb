@@ -1,14 +1,6 @@
 Partial Public Class frmServiceDoctor
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Backslashes are doubled before quotes so that both stay literal inside a single-quoted MySQL
-    ''' string; for example, O'Brien becomes O''Brien. Nothing becomes an empty string.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub Listview7Action()
         ' With several rows selected the last one wins. With none selected, tmpPROCEDCODE keeps
@@ -411,7 +403,7 @@ Partial Public Class frmServiceDoctor
                 sumV += CDbl(ListView3.Items(iRow).SubItems(3).Text)
             Next
             txtSumPrice.Text = sumV.ToString("#,##0.00")
-            ' Charge item "13" opens frmDentalAdd. The patient and procedure are handed over
+            ' Charge item "13" opens frmDental. The patient and procedure are handed over
             ' through the shared pPID, sDATE_SERV, sName and sPROCEDURE, so this block must run
             ' before the entry fields are cleared below. pPID is emptied again once the dialog
             ' closes.
@@ -420,7 +412,7 @@ Partial Public Class frmServiceDoctor
                 sDATE_SERV = txtDATE_SERV.Text
                 sName = txtName.Text & " " & txtLName.Text
                 sPROCEDURE = txtPROCEDCODE.Text
-                Dim fct As New frmDentalAdd
+                Dim fct As New frmDental
                 fct.ShowDialog()
                 pPID = ""
             End If

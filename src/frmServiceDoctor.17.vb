@@ -85,7 +85,7 @@ Partial Public Class frmServiceDoctor
                     sPROCEDURE = stArray2 'i ADDED FOR DETECT THAT FORM whether open if dental
                     ' Charge item "13" opens the dental entry form for this code.
                     If txtCHARGEITEM.Text = "13" Then
-                        Dim dg As New frmDentalAdd
+                        Dim dg As New frmDental
                         dg.ShowDialog()
                     End If
                     sPROCEDURE = ""
@@ -144,7 +144,7 @@ Partial Public Class frmServiceDoctor
 
                     sPROCEDURE = stArray2 'i ADDED FOR DETECT THAT FORM whether open if dental
                     If txtCHARGEITEM.Text = "13" Then
-                        Dim dg As New frmDentalAdd
+                        Dim dg As New frmDental
                         dg.ShowDialog()
                     End If
                     sPROCEDURE = ""

@@ -260,14 +260,6 @@ Partial Public Class frmServiceDoctor
         End If
     End Sub
 
-    ''' <summary>
-    ''' Nothing becomes "". Other text is escaped so it can sit inside the single-quoted literals
-    ''' built in this form.
-    ''' </summary>
-    Private Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return MySql.Data.MySqlClient.MySqlHelper.EscapeString(value)
-    End Function
 
     Private Sub txtLABRESULT_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLABRESULT.KeyDown
 

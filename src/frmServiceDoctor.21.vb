@@ -399,8 +399,5 @@ Partial Public Class frmServiceDoctor
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Function SqlText(ByVal value As String) As String
-        Return MySqlHelper.EscapeString(If(value, ""))
-    End Function
 
 End Class

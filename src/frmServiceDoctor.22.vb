@@ -7,14 +7,6 @@ Imports System.Net.Mail
 Partial Public Class frmServiceDoctor
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Prepares text for a single-quoted MySQL literal by doubling backslashes and single quotes.
-    ''' Nothing becomes an empty string; % and _ pass through unchanged.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub cmdAppoint_Click(sender As System.Object, e As System.EventArgs) Handles cmdAppoint.Click
 

@@ -284,14 +284,5 @@ Partial Public Class frmServiceDoctor
         Dim frm As New frmDrugAllergyService : frm.ShowDialog() : pPID = ""
     End Sub
 
-    ''' <summary>
-    ''' Escapes text for use inside single-quoted MySQL literals. A backslash is doubled because
-    ''' MySQL treats it as an escape by default; otherwise a trailing backslash would escape the
-    ''' closing quote. A single quote is doubled. Nothing in, Nothing out.
-    ''' </summary>
-    Private Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return value
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
 End Class

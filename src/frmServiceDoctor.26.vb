@@ -413,10 +413,6 @@ Partial Public Class frmServiceDoctor
 
     End Sub
 
-    Private Shared Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return MySqlHelper.EscapeString(value)
-    End Function
 
 
 End Class

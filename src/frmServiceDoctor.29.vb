@@ -3,14 +3,6 @@ Partial Public Class frmServiceDoctor
 
 #Region "Variable"
 
-    ''' <summary>
-    ''' Escapes a value for use only inside a single-quoted MySQL literal: backslashes are doubled
-    ''' first, then quotes, and Nothing becomes an empty string.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
     ''' <summary>
     ''' Copies the selected row's columns into the form fields. With several rows selected the last

@@ -53,7 +53,7 @@ Partial Public Class frmServiceDoctor
             stream.Position = 0
         Next
     End Sub
-    Private Sub PrintPage(ByVal sender As Object, ByVal ev As Printing.PrintPageEventArgs)
+    Private Sub PrintPage(ByVal sender As Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs)
         Dim img As New System.Drawing.Imaging.Metafile(m_streams(m_currentPageIndex))
 
         'Adjust rectangular area with printer margins.

@@ -429,7 +429,7 @@ Partial Public Class frmServiceDoctor
         sDATE_SERV = Me.txtDATE_SERV.Text
         sName = txtName.Text & " " & txtLName.Text
 
-        Dim frm As New frmDentalAdd
+        Dim frm As New frmDental
         frm.ShowDialog()
         ' Disabled after the dialog closes, whatever happened inside it.
         cmdDental.Enabled = False

@@ -211,11 +211,4 @@ Partial Public Class frmServiceDoctor
         f.ShowDialog()
     End Sub
 
-    ''' <summary>
-    ''' Convert.ToString turns Nothing and DBNull into an empty string, and the result is escaped
-    ''' for use inside a MySQL quoted literal.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        Return MySql.Data.MySqlClient.MySqlHelper.EscapeString(Convert.ToString(value))
-    End Function
 End Class

@@ -1,17 +1,6 @@
 Partial Public Class frmServiceDoctor
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Backslashes are doubled before quotes, so the backslashes of the doubled quotes are not
-    ''' doubled again. MySQL reads a backslash as an escape inside quoted text, so a lone trailing
-    ''' backslash would otherwise swallow the closing quote. Nothing is returned as Nothing.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then
-            Return value
-        End If
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
     ''' <summary>
     ''' Loads the person whose CID is in tmpCID, skipping rows with STATUS_AF = '8'. Only the first

@@ -61,31 +61,6 @@ Partial Public Class frmServiceDoctor
     Friend WithEvents Button14 As System.Windows.Forms.Button
     Friend WithEvents Label29 As System.Windows.Forms.Label
 
-    Dim tmpFName As String
-    Dim tmpLNmae As String
-    Dim tmpTitle As String
-    Dim tmpAge As String
-    Dim tmpAgeD As String
-    Dim tmpDiagDesc As String
-    Dim icdTHAI2 As String
-    Dim tmpINSTYPE_OLD As String
-    Dim tmpINSID As String
-    Dim tmpMAIN As String
-    Dim tmpHSUB As String
-    Dim tmpLOT_NO As String
-    Dim tmpWITHDRAW_NO As String
-    Dim tmpCHARGEITEM As String
-    Dim tmpDRUGCOST As Double
-    Dim tmpUNIT As String
-    Dim tmpLABFU As String
-    Dim tmpResultType As String
-    Dim tmpOtherCHARGEITEM As String
-    Dim tmpSumPriceAll As Double
-    Dim tmpSumPayAll As Double
-    Dim tmpHEIGHT As String
-    Dim tmpLAST_DATE_SERV As String
-    Dim tmpServiceRemark As String
-    Dim tmpProfile As String
 
     Dim m_currentPageIndex As Integer
     ''' <summary>
@@ -93,10 +68,6 @@ Partial Public Class frmServiceDoctor
     ''' whatever fills the list must also dispose every stream once it is no longer read.
     ''' </summary>
     Dim m_streams As IList(Of Stream)
-    Dim tmpDOB As String
-    Dim tmpS_DIDSTD As String
-    Dim tmpS_LOT_NO As String
-    Dim tmpS_AMOUNT As String
 
     ''' <summary>
     ''' Boolean fields start False, so until code sets this flag the form is in the confirm state
@@ -113,6 +84,5 @@ Partial Public Class frmServiceDoctor
     Dim CurrentSB3 As System.Windows.Forms.ListViewItem.ListViewSubItem  '----used to store a Subitem when mouse is moved '----
     Dim CurrentItem As System.Windows.Forms.ListViewItem  '----used to store an Item when mouse is moved '----
     Dim chkDrugAmount As Boolean
-    Dim tmpDAmount As String
 
 End Class

@@ -4,12 +4,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class frmServiceDoctor2
     Inherits System.Windows.Forms.Form
 
-    Private Function EscapeSqlValue(ByVal value As String) As String
-        If value Is Nothing Then Return value
-        ' MySQL reads a backslash as an escape inside string literals, so it is doubled along with
-        ' single quotes. Nothing is returned unchanged.
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
     Private Sub txtDNAME_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDNAME.KeyUp
         Dim datesearch As String = CDate(txtDATE_SERV.Text).ToString("yyyyMMdd")

@@ -249,13 +249,5 @@ Partial Public Class frmServiceDoctor2
         ModVariable.pPID = ""
     End Sub
 
-    ''' <summary>
-    ''' Nothing becomes an empty string. Backslashes are doubled as well as quotes because MySQL
-    ''' treats a backslash as an escape inside quoted text by default.
-    ''' </summary>
-    Private Function EscapeSqlText(value As String) As String
-        If value Is Nothing Then Return ""
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
 End Class

@@ -52,7 +52,7 @@ Partial Public Class frmServiceDoctor2
     End Sub
     Private Sub LoadValidateResult2(ByVal strVal As String)
 
-        ' These globals are set before the empty check so the modal frmDentalAdd opened below sees
+        ' These globals are set before the empty check so the modal frmDental opened below sees
         ' the current patient and visit date.
         pPID = (txtPID.Text)
         sDATE_SERV = (txtDATE_SERV.Text)
@@ -118,7 +118,7 @@ Partial Public Class frmServiceDoctor2
                     sPROCEDURE = sCode
                     ' Charge item "13" marks a procedure that needs a dental record entry.
                     If txtCHARGEITEM.Text = "13" Then
-                        Dim Frm As New frmDentalAdd
+                        Dim Frm As New frmDental
                         Frm.ShowDialog()
                     End If
                     sPROCEDURE = ""
@@ -166,7 +166,7 @@ Partial Public Class frmServiceDoctor2
                     End If
                     sPROCEDURE = sCode
                     If txtCHARGEITEM.Text = "13" Then
-                        Dim Frm As New frmDentalAdd
+                        Dim Frm As New frmDental
                         Frm.ShowDialog()
                     End If
                     sPROCEDURE = ""
@@ -281,7 +281,7 @@ Partial Public Class frmServiceDoctor2
                 sDATE_SERV = (txtDATE_SERV.Text)
                 sName = (txtName.Text & " " & txtLName.Text)
                 sPROCEDURE = (txtPROCEDCODE.Text)
-                Dim Frm As New frmDentalAdd
+                Dim Frm As New frmDental
                 Frm.ShowDialog()
             End If
             txtPROCEDCODE.Text = ""
@@ -318,7 +318,7 @@ Partial Public Class frmServiceDoctor2
         sDATE_SERV = (txtDATE_SERV.Text)
         sName = (txtName.Text & " " & txtLName.Text)
 
-        Dim Frm As New frmDentalAdd
+        Dim Frm As New frmDental
         Frm.ShowDialog()
         ' The dental entry can be opened only once per form from this button. pPID is cleared
         ' after the dialog closes.

@@ -1,11 +1,6 @@
 Partial Public Class frmServiceDoctor2
     Inherits System.Windows.Forms.Form
 
-    Private tmpPID, tmpSex, tmpAge As String, _
-            tmpLABCOST As Double, tmpLABFU As String, _
-            tmpResultType As String, _
-            tmpUpdate As Boolean, _
-            tmpDRowID As String
 
     Private Sub ListView9action()
         For l As Integer = 0 To ListView9.SelectedItems.Count - 1

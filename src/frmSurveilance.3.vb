@@ -549,16 +549,5 @@ Partial Public Class frmSurveilance
         CheckData()
     End Sub
 
-    ''' <summary>
-    ''' This doubles single quotes and backslashes for text placed inside a quoted SQL literal, so
-    ''' O'Neil becomes O''Neil. Nothing is returned unchanged, and the &amp; operator then joins it
-    ''' as an empty string.
-    ''' </summary>
-    Private Shared Function EscapeSql(ByVal value As String) As String
-        If value Is Nothing Then
-            Return value
-        End If
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
 
 End Class
