@@ -40,7 +40,7 @@ Public Class frmCheckTableMyHosp
 
         Try
             'getServer
-            ClsDataAccess4.G_DBIPServer4 = "203.0.113.10"
+            ClsDataAccess4.G_DBIPServer4 = My.Settings.MyPcuServer
             ClsDataAccess4.G_DBPortServer4 = "3306"
             ClsDataAccess4.G_DBUserName4 = "pcu_user"
             ClsDataAccess4.G_DBPassword4 = "YOUR_PASSWORD"

@@ -68,7 +68,7 @@ Public Class frmMyPCU_Chat
         Cursor.Current = Cursors.WaitCursor
         Try
 
-            ClsDataAccess5.G_DBIPServer5 = "203.0.113.10"
+            ClsDataAccess5.G_DBIPServer5 = My.Settings.MyPcuServer
             ClsDataAccess5.G_DBPortServer5 = "3306"
             ClsDataAccess5.G_DBUserName5 = "<db-user>"
             ClsDataAccess5.G_DBPassword5 = "<db-password>"

@@ -35,7 +35,7 @@ Public Class frmUpdateLookUp
         Dim mdbNameServer As String = ""
 
         Try
-            ClsDataAccess4.G_DBIPServer4 = "203.0.113.7"
+            ClsDataAccess4.G_DBIPServer4 = My.Settings.LookupServer
             ClsDataAccess4.G_DBPortServer4 = "3306"
             ClsDataAccess4.G_DBUserName4 = "melbetor"
             ClsDataAccess4.G_DBPassword4 = "YOUR_DB_PASSWORD"

@@ -63,6 +63,24 @@ Namespace My
                 Return CType(Me("FenvaTro_th_go_nhso_ucws_RightsSearchServiceService"),String)
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")>  _
+        Public ReadOnly Property MyPcuServer() As String
+            Get
+                Return CType(Me("MyPcuServer"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")>  _
+        Public ReadOnly Property LookupServer() As String
+            Get
+                Return CType(Me("LookupServer"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
