@@ -5,7 +5,6 @@ Imports System.IO
 Imports System.Data.DataTable
 Imports System.Data.OleDb.OleDbConnection
 Imports System.Data.OleDb.OleDbException
-Imports System.Data.OleDb.OleDbDataReader
 Imports System.Data.OleDb.OleDbCommand
 Imports System.Data.OleDb.OleDbDataAdapter
 Imports System.Data.OleDb.OleDbType

@@ -343,7 +343,7 @@ Public Class frmDrugBuy
                 e.Handled = True
                 TextBox2.Hide()
             ' Escape marks the edit cancelled before hiding, so LostFocus discards it.
-            Case ControlChars.Esc    ' CANCEL key
+            Case Chr(27)    ' CANCEL key
                 bCancelEdit = True
                 e.Handled = True
                 TextBox2.Hide()

@@ -476,4 +476,62 @@ Partial Public Class frmDrugInput
         End Try
     End Sub
 
+    Private Sub txtUNIT_COST_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUNIT_COST.KeyDown
+        Try
+            If e.KeyCode = Keys.Enter Then
+                If txtUNIT_COST.Text = "" Then
+                    txtUNIT_COST.Text = "0.00"
+                End If
+                Try
+                    txtUNIT_COST.Text = CDbl(txtUNIT_COST.Text).ToString("#,##0.00")
+                Catch ex As Exception
+                    MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    txtUNIT_COST.SelectAll()
+                    Exit Sub
+                End Try
+                txtUNIT_PRICE.Select()
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub txtUNIT_COST_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtUNIT_COST.Leave
+        If txtUNIT_COST.Text = "" Then Exit Sub
+        Try
+            txtUNIT_COST.Text = CDbl(txtUNIT_COST.Text).ToString("#,##0.00")
+        Catch ex As Exception
+            MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            txtUNIT_COST.SelectAll()
+        End Try
+    End Sub
+
+    Private Sub txtUNIT_PRICE_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUNIT_PRICE.KeyDown
+        Try
+            If e.KeyCode = Keys.Enter Then
+                If txtUNIT_PRICE.Text = "" Then
+                    txtUNIT_PRICE.Text = "0.00"
+                End If
+                Try
+                    txtUNIT_PRICE.Text = CDbl(txtUNIT_PRICE.Text).ToString("#,##0.00")
+                Catch ex As Exception
+                    MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    txtUNIT_PRICE.SelectAll()
+                    Exit Sub
+                End Try
+                txtREMARK.Select()
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub txtUNIT_PRICE_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtUNIT_PRICE.Leave
+        If txtUNIT_PRICE.Text = "" Then Exit Sub
+        Try
+            txtUNIT_PRICE.Text = CDbl(txtUNIT_PRICE.Text).ToString("#,##0.00")
+        Catch ex As Exception
+            MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            txtUNIT_PRICE.SelectAll()
+        End Try
+    End Sub
+
 End Class

@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness6
 Imports DPUruNet
 
 Public Class frmFingerIdentify

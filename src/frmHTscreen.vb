@@ -579,7 +579,7 @@ Public Class frmHTscreen
                         ' birth date that is not before now gets the invalid-date text instead.
                         If firstdate < Date.Now Then
                             ts = Date.Now - firstdate
-                            secondDate = New [Date](ts.Ticks)
+                            secondDate = New Date(ts.Ticks)
                             MyYear = secondDate.Year - 1
                             MyMonth = secondDate.Month - 1
                             MyDay = secondDate.Day - 1

@@ -138,15 +138,6 @@ Partial Public Class frmHome
         End If
     End Sub
 
-    ''' <summary>
-    ''' The value is escaped for use inside single-quoted MySQL literals only. Nothing is returned
-    ''' unchanged.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As String) As String
-        If value Is Nothing Then Return value
-        Return MySql.Data.MySqlClient.MySqlHelper.EscapeString(value)
-    End Function
-
     Private Sub FillTreeFirst()
 
         Dim chw As String = ""

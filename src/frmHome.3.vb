@@ -221,14 +221,6 @@ Partial Public Class frmHome
     End Sub
 
     ''' <summary>
-    ''' Escapes a value for use inside a single-quoted SQL literal by doubling backslashes and
-    ''' quotes. For example, 12'A\ becomes 12''A\\.
-    ''' </summary>
-    Private Function SqlText(ByVal value As String) As String
-        Return value.Replace("\", "\\").Replace("'", "''")
-    End Function
-
-    ''' <summary>
     ''' Re-runs the house query filtered by the typed house-number prefix, honouring the same
     ''' chkError and CheckBox1 settings as the tree selection.
     ''' </summary>

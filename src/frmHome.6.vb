@@ -2,8 +2,6 @@ Imports System.Globalization
 Partial Public Class frmHome
     Inherits System.Windows.Forms.Form
 
-    Private Property txtFamilyVola As System.Windows.Forms.TextBox
-
 #Region "Clear Text"
     ''' <summary>
     ''' Resets the form to its no-house state. The sanitation values and the command buttons are

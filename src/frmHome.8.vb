@@ -497,4 +497,119 @@ Partial Public Class frmHome
 
 #End Region
 
+    Private Sub txtNFAMILY_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNFAMILY.KeyDown
+        Try
+            If e.KeyCode = 13 Then
+                CheckData()
+                cmdAdd.Focus()
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub txtNFAMILY_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtNFAMILY.Leave
+        CheckData()
+    End Sub
+
+    Private Sub cmdOUTDATE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOUTDATE.Click
+        ' The move-out date is entered in Panel1, which stays hidden until a date is wanted.
+        Panel1.Visible = True
+        txtOUTDATE.Select()
+    End Sub
+
+    Private Sub cldStartDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cldStartDate.Click
+        DateTimePicker2.Visible = True
+        DateTimePicker2.Select()
+    End Sub
+
+    Private Sub DateTimePicker2_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker2.LostFocus
+        txtOUTDATE.Text = DateTimePicker2.Value.ToString("dd/MM/yyyy")
+        DateTimePicker2.Visible = False
+        CheckData()
+    End Sub
+
+    Private Sub DateTimePicker2_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker2.ValueChanged
+        txtOUTDATE.Text = DateTimePicker2.Value.ToString("dd/MM/yyyy")
+    End Sub
+
+    Private Sub cmdDATE_SERV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDATE_SERV.Click
+        DateTimePicker1.Visible = True
+        DateTimePicker1.Select()
+    End Sub
+
+    Private Sub DateTimePicker1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DateTimePicker1.KeyDown
+        Try
+            If e.KeyCode = Keys.Enter Then
+                txtDATE_SERV.Text = DateTimePicker1.Value.ToString("dd/MM/yyyy")
+                DateTimePicker1.Visible = False
+                txtUNIT.Select()
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub DateTimePicker1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker1.LostFocus
+        txtDATE_SERV.Text = DateTimePicker1.Value.ToString("dd/MM/yyyy")
+        DateTimePicker1.Visible = False
+    End Sub
+
+    Private Sub DateTimePicker1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateTimePicker1.ValueChanged
+        txtDATE_SERV.Text = DateTimePicker1.Value.ToString("dd/MM/yyyy")
+    End Sub
+
+    ' A survey date that is filled in must be a valid date; an invalid one is selected again.
+    Private Function CheckDATE_SERV() As Boolean
+        If txtDATE_SERV.Text.Replace("/", "").Replace("_", "").Trim = "" Then Return True
+        If CheckDate(txtDATE_SERV.Text) = False Then
+            MessageBox.Show("บันทึกวันที่ไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            txtDATE_SERV.SelectAll()
+            Return False
+        End If
+        Return True
+    End Function
+
+    Private Sub txtDATE_SERV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDATE_SERV.KeyDown
+        Try
+            If e.KeyCode = Keys.Enter Then
+                If CheckDATE_SERV() Then txtUNIT.Select()
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub txtDATE_SERV_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDATE_SERV.Leave
+        CheckDATE_SERV()
+    End Sub
+
+    Private Sub txtUNIT_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUNIT.KeyDown
+        Try
+            If e.KeyCode = Keys.Enter Then
+                txtUNIT_FOUND.Select()
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub txtUNIT_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtUNIT.Leave
+        If txtUNIT.Text <> "" Then
+            Try
+                txtUNIT.Text = CDbl(txtUNIT.Text).ToString("0")
+            Catch ex As Exception
+                MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                txtUNIT.SelectAll()
+                Return
+            End Try
+        End If
+    End Sub
+
+    Private Sub txtUNIT_FOUND_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUNIT_FOUND.KeyDown
+        Try
+            If e.KeyCode = Keys.Enter Then
+                If cmdSave2.Enabled Then cmdSave2.Focus() Else cmdAdd2.Focus()
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
 End Class

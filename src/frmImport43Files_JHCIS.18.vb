@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness2
 Imports MySql.Data.MySqlClient
 
 Partial Public Class frmImport43Files_JHCIS

@@ -286,6 +286,65 @@ Partial Public Class frmImport43Files_JHCIS
     End Sub
 
 
+    ''' <summary>
+    ''' Pulls the VILLAGE file into m_village as COMMUNITY_ACTIVITY does: from the last imported day
+    ''' (or the chosen dates), a village not held is added and one held is replaced only when the
+    ''' source D_UPDATE is newer.
+    ''' </summary>
+    Private Sub VILLAGE()
+
+        Cursor.Current = Cursors.WaitCursor
+        Dim cols() As String = {"VID", "NTRADITIONAL", "NMONK", "NRELIGIONLEADER", "NBROADCAST", "NRADIO", "NPCHC", "NCLINIC", "NDRUGSTORE", "NCHILDCENTER", "NPSCHOOL", "NSSCHOOL", "NTEMPLE", "NRELIGIOUSPLACE", "NMARKET", "NSHOP", "NFOODSHOP", "NSTALL", "NRAINTANK", "NCHICKENFARM", "NPIGFARM", "WASTEWATER", "GARBAGE", "NFACTORY", "LATITUDE", "LONGITUDE", "OUTDATE", "NUMACTUALLY", "RISKTYPE", "NUMSTATELESS", "NEXERCISECLUB", "NOLDERLYCLUB", "NDISABLECLUB", "NNUMBERONECLUB", "D_UPDATE"}
+        Dim icount As Integer = 0
+        Dim checkLast As String = "00000000000000"
+        Dim d_update As String = tmpUpdateTime
+
+        Dim objUpdate As DataTable = DialogQuery("SELECT D_UPDATE FROM m_village WHERE IFNULL(FILE_ID,'') = '0' ORDER BY D_UPDATE DESC LIMIT 1")
+        If objUpdate.Rows.Count > 0 Then checkLast = objUpdate.Rows(0)("D_UPDATE").ToString().Substring(0, 8) & "000000"
+
+        Dim pField = "", pData_Table = "", pField_D_Update = ""
+        Dim objScript As DataTable = DialogQuery("SELECT SQL1,SQl2,D_UPDATE FROM " & If(ModVariable.vImport43 = "1", "l_script_43_p1", "l_script_43_p2") & " WHERE FILENAME = 'VILLAGE'")
+        If objScript.Rows.Count > 0 Then
+            pField = objScript.Rows(0)("SQL1")
+            pData_Table = objScript.Rows(0)("SQl2")
+            pField_D_Update = objScript.Rows(0)("D_UPDATE")
+        End If
+
+        If chkDate.Checked = True Then
+            checkLast = CInt(DateTimePicker1.Value.ToString("yyyyMMdd").Substring(0, 4)) - 543 & DateTimePicker1.Value.ToString("yyyyMMdd").Substring(4, 4) & "000000"
+            d_update = CInt(DateTimePicker2.Value.ToString("yyyyMMdd").Substring(0, 4)) - 543 & DateTimePicker2.Value.ToString("yyyyMMdd").Substring(4, 4) & "999999"
+        End If
+
+        Dim objData As DataTable = ClsDataAccess.Query(ClsDataAccess2.Conn(), " SELECT " & pField & " FROM " & pData_Table & " WHERE ((" & pField_D_Update & ") >= @p0 AND (" & pField_D_Update & ") < @p1)", checkLast, d_update).Tables(0)
+        Dim sqlInsert As String = "INSERT INTO m_village (HOSPCODE," & String.Join(",", cols) & ",USER_REC,STATUS_AF,FILE_ID) VALUES (@p0"
+        For c As Integer = 1 To cols.Length + 1
+            sqlInsert &= ",@p" & c
+        Next
+        sqlInsert &= ",'2','0')"
+
+        For i As Integer = 0 To objData.Rows.Count - 1
+            Dim row As DataRow = objData.Rows(i)
+            Dim objSel As DataTable = DialogQuery("SELECT D_UPDATE FROM m_village WHERE VID = @p0", Convert.ToString(row("VID")))
+            If objSel.Rows.Count = 0 OrElse objSel.Rows(0)("D_UPDATE") < row("D_UPDATE") Then
+                DialogExec("DELETE FROM m_village WHERE VID = @p0", Convert.ToString(row("VID")))
+                Dim values As New List(Of Object)
+                values.Add(ModVariable.vHcode)
+                For Each c As String In cols
+                    values.Add(Convert.ToString(row(c)))
+                Next
+                values.Add(ModVariable.vUSERID)
+                DialogExec(sqlInsert, values.ToArray())
+            End If
+            icount = icount + 1
+            Me.Label8.Text = "นำเข้าได้ " & icount & " รายการ"
+            Me.Label8.Refresh()
+            ProgressBar1.Value = CInt(((i + 1) * 100) / objData.Rows.Count)
+            ProgressBar1.Refresh()
+        Next
+        Cursor.Current = Cursors.Default
+
+    End Sub
+
 #End Region
 
 End Class

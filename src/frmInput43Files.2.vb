@@ -108,6 +108,105 @@ Partial Public Class frmInput43Files
 
     End Sub ' Load Form
 
+    Private Sub cmdBrowse_Click(sender As System.Object, e As System.EventArgs) Handles cmdBrowse.Click
+        ' The 43 files arrive as one zip archive of '|'-separated text files.
+        Dim dlg As New OpenFileDialog
+        dlg.Filter = "43 แฟ้ม (*.zip)|*.zip"
+        If dlg.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            txtFilename.Text = dlg.FileName
+            tmpFilename = System.IO.Path.GetFileName(dlg.FileName)
+        End If
+    End Sub
+
+    Private Sub cmdImport_Click(sender As System.Object, e As System.EventArgs) Handles cmdImport.Click
+        If txtFilename.Text = "" OrElse Not System.IO.File.Exists(txtFilename.Text) Then
+            MessageBox.Show("กรุณาเลือกไฟล์ที่ต้องการนำเข้าก่อน!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return
+        End If
+        Cursor.Current = Cursors.WaitCursor
+        Try
+            ' The archive is unpacked into Import\<zip name>; fileListUC and chkFileList are the
+            ' parallel lists of upper-case file names and paths that ImportText2 reads.
+            tmpSubDir = System.IO.Path.Combine(System.IO.Path.Combine(Application.StartupPath, "Import"), System.IO.Path.GetFileNameWithoutExtension(tmpFilename))
+            If System.IO.Directory.Exists(tmpSubDir) Then System.IO.Directory.Delete(tmpSubDir, True)
+            ClsUnzip.unzip.ExtractArchive(txtFilename.Text, tmpSubDir)
+            fileList = System.IO.Directory.GetFiles(tmpSubDir, "*.txt", System.IO.SearchOption.AllDirectories)
+            ReDim chkFileList(fileList.Length - 1)
+            ReDim fileListUC(fileList.Length - 1)
+            For i As Integer = 0 To fileList.Length - 1
+                chkFileList(i) = fileList(i)
+                fileListUC(i) = System.IO.Path.GetFileNameWithoutExtension(fileList(i)).ToUpper
+            Next
+
+            ImportText2()
+
+            ' Each file that ImportText2 logged in m_upload is merged from its TMP_ table into
+            ' the m_ table, in the order it was imported.
+            Dim dsFiles As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("FILENAME,AMOUNT", "m_upload", " WHERE UPLOAD_ID = '" & tmpROWID & "'")
+            sumALL = 0
+            For Each rw As DataRow In dsFiles.Tables(0).Rows
+                sumALL = sumALL + CInt(Val(rw("AMOUNT").ToString))
+                Select Case rw("FILENAME").ToString
+                        Case "PERSON" : CheckPERSON()
+                        Case "HOME" : CheckHome()
+                        Case "PROVIDER" : CheckProvider()
+                        Case "ADDRESS" : CheckADDRESS()
+                        Case "DRUGALLERGY" : CheckDRUGALLERGY()
+                        Case "CARD" : CheckCARD()
+                        Case "DEATH" : CheckDEATH()
+                        Case "SERVICE" : CheckSERVICE()
+                        Case "APPOINTMENT" : CheckAPPOINTMENT()
+                        Case "DIAGNOSIS_OPD" : CheckDIAGNOSIS_OPD()
+                        Case "DIAGNOSIS_IPD" : CheckDIAGNOSIS_IPD()
+                        Case "PROCEDURE_OPD" : CheckPROCEDURE_OPD()
+                        Case "PROCEDURE_IPD" : CheckPROCEDURE_IPD()
+                        Case "DRUG_OPD" : CheckDRUG_OPD()
+                        Case "DRUG_IPD" : CheckDRUG_IPD()
+                        Case "LABFU" : CheckLABFU()
+                        Case "CHARGE_OPD" : CheckCHARGE_OPD()
+                        Case "CHARGE_IPD" : CheckCHARGE_IPD()
+                        Case "EPI" : CheckEPI()
+                        Case "FP" : CheckFP()
+                        Case "PRENATAL" : CheckPRENATAL()
+                        Case "ANC" : CheckANC()
+                        Case "LABOR" : CheckLABOR()
+                        Case "NEWBORN" : CheckNEWBORN()
+                        Case "ACCIDENT" : CheckACCIDENT()
+                        Case "SURVEILLANCE" : CheckSURVEILLANCE()
+                        Case "WOMEN" : CheckWOMEN()
+                        Case "NUTRITION" : CheckNUTRITION()
+                        Case "POSTNATAL" : CheckPOSTNATAL()
+                        Case "NEWBORNCARE" : CheckNEWBORNCARE()
+                        Case "DENTAL" : CheckDENTAL()
+                        Case "SPECIALPP" : CheckSPECIALPP()
+                        Case "NCDSCREEN" : CheckNCDSCREEN()
+                        Case "CHRONIC" : CheckCHRONIC()
+                        Case "CHRONICFU" : CheckCHRONICFU()
+                        Case "COMMUNITY_SERVICE" : CheckCOMMUNITY_SERVICE()
+                        Case "DISABILITY" : CheckDISABILITY()
+                        Case "REHABILITATION" : CheckREHABILITATION()
+                        Case "VILLAGE" : CheckVILLAGE()
+                        Case "COMMUNITY_ACTIVITY" : CheckCOMMUNITY_ACTIVITY()
+                        Case "ADMISSION" : CheckADMISSION()
+                        Case "ICF" : CheckICF()
+                        Case "FUNCTIONAL" : CheckFUNCTIONAL()
+                End Select
+            Next
+            If chkClinic.Checked = True Then CheckClinic()
+
+            ClsBusinessEntity.Lc_BusinessEntity.InstTables_m_FILE_UPLOAD(tmpROWID, tmpFilename, "0", "", tmpNow2, dsFiles.Tables(0).Rows.Count, sumALL, vUSERID)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+        sbr1.Text = "นำเข้าข้อมูลเสร็จเรียบร้อยแล้ว"
+        ShowData()
+        ' The batch waits for cmdCheck, which enables Browse and Import again.
+        cmdBrowse.Enabled = False
+        cmdImport.Enabled = False
+        cmdCheck.Enabled = True
+        Cursor.Current = Cursors.Default
+    End Sub
+
 
     ''' <summary>
     ''' Reloads every upload record and shows the row count, so it is safe to call again after any

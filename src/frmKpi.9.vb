@@ -287,7 +287,7 @@ Partial Public Class frmKpi
         streamFiles.Dispose()
     End Sub
 
-    Private Sub XML_WRITE_MULTI(ByVal ds As DataSet, ByVal str1 As String, ByVal str2 As String, ByVal color2 As String)
+    Private Sub XML_WRITE_MULTI(ByVal ds As DataSet, ByVal str1 As String, ByVal str2 As String, Optional ByVal color2 As String = "")
         Dim i As Integer
         Dim dr As DataRow
         Dim strPatch As String = Application.StartupPath & "\GIS\" & "DATA.xml"

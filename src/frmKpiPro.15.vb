@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness3
 Imports System.Drawing.Imaging
 Imports System.Data.OleDb
 Imports System.Globalization

@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness3
 Imports Microsoft.Reporting.WinForms
 Imports MySql.Data.MySqlClient
 Partial Public Class frmKpiPro

@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness3
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
 Imports System.Globalization

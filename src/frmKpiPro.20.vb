@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness3
 Imports System.Globalization
 Imports ICSharpCode.SharpZipLib.Zip
 Imports MySql.Data.MySqlClient

@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness3
 Imports System.Data.OleDb
 Imports System.IO
 Imports System.Text

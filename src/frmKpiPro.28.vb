@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness3
 Imports System.Xml
 Imports ZipForge2003
 Imports ICSharpCode.SharpZipLib

@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness3
 Imports System.Globalization
 Partial Public Class frmKpiPro
     Inherits System.Windows.Forms.Form

@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness3
 Imports System.Data.OleDb
 Imports System.Drawing.Imaging
 Imports MySql.Data.MySqlClient

@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness3
 Imports System.Net.Dns
 Imports System.Web.Services
 Imports MySql.Data.MySqlClient

@@ -1,4 +1,3 @@
-Imports FenvaTro.ClsBusiness
 Imports FenvaTro.ClsBusiness3
 
 Partial Public Class frmKpiPro

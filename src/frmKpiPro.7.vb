@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness3
 Partial Public Class frmKpiPro
     Inherits System.Windows.Forms.Form
 

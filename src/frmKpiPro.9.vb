@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness3
 Imports System.IO.File
 Imports System.Xml.XPath
 Imports System.Globalization

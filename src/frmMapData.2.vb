@@ -8,14 +8,6 @@ Imports System.Drawing.Imaging
 Partial Public Class frmMapData
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Escapes a value for use inside a single-quoted SQL literal. Every value spliced into the
-    ''' statements below goes through here. A null or DBNull value becomes an empty string.
-    ''' </summary>
-    Private Shared Function SqlText(value As Object) As String
-        Return MySqlHelper.EscapeString(Convert.ToString(value))
-    End Function
-
     Private Sub cmdS1_Click(sender As System.Object, e As System.EventArgs) Handles cmdS1.Click
         ' ลงข้อมูล diag ncd
         Cursor.Current = Cursors.WaitCursor

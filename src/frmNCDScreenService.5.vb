@@ -1,6 +1,142 @@
 Partial Public Class frmNCDScreenService
     Inherits System.Windows.Forms.Form
 
+    Private Sub frmNCDScreenService_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        With ListView1
+            .Columns.Add("", 30, HorizontalAlignment.Center)
+            .Columns.Add("ROWID", 0, HorizontalAlignment.Center)
+            .Columns.Add("DATE_SERV", 0, HorizontalAlignment.Center)
+            .Columns.Add("วันที่คัดกรอง", 100, HorizontalAlignment.Center)
+            .Columns.Add("สถานที่", 80, HorizontalAlignment.Center)
+            .Columns.Add("สูบบุหรี่", 80, HorizontalAlignment.Center)
+            .Columns.Add("ดื่มสุรา", 80, HorizontalAlignment.Center)
+            .Columns.Add("เบาหวานในครอบครัว", 80, HorizontalAlignment.Center)
+            .Columns.Add("ความดันในครอบครัว", 80, HorizontalAlignment.Center)
+            .Columns.Add("น้ำหนัก", 60, HorizontalAlignment.Center)
+            .Columns.Add("ส่วนสูง", 60, HorizontalAlignment.Center)
+            .Columns.Add("เส้นรอบเอว", 60, HorizontalAlignment.Center)
+            .Columns.Add("BP1", 70, HorizontalAlignment.Center)
+            .Columns.Add("BP2", 70, HorizontalAlignment.Center)
+            .Columns.Add("ระดับน้ำตาล", 70, HorizontalAlignment.Center)
+            .Columns.Add("วิธีตรวจ", 60, HorizontalAlignment.Center)
+            .Columns.Add("ผู้ให้บริการ", 200, HorizontalAlignment.Left)
+            .Columns.Add("สถานที่คัดกรอง", 200, HorizontalAlignment.Left)
+        End With
+        ListView1.View = View.Details
+        ListView1.GridLines = True
+
+        Dim ds As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("PROVIDER,CONCAT(PROVIDER,' : ',IFNULL(B.PRENAME,''),NAME,' ',LNAME) AS PROVIDER_NAME", "m_provider A LEFT JOIN l_prename B ON(A.PRENAME = B.PRENAME_CODE)", " WHERE A.STATUS = '1' ORDER BY NAME")
+        If ds.Tables(0).Rows.Count > 0 Then
+            With cboPROVIDER
+                .DataSource = ds.Tables(0)
+                .DisplayMember = "PROVIDER_NAME"
+                .ValueMember = "PROVIDER"
+            End With
+        End If
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("BSTEST_CODE,CONCAT(BSTEST_CODE,' : ',BSTEST_DESC) AS BSTEST_DESC", "l_bstest", " WHERE STATUS = '1' ORDER BY BSTEST_CODE")
+        If ds.Tables(0).Rows.Count > 0 Then
+            With cboBSTEST
+                .DataSource = ds.Tables(0)
+                .DisplayMember = "BSTEST_DESC"
+                .ValueMember = "BSTEST_CODE"
+            End With
+        End If
+        ' The smoking and drinking combos list the special-PP codes that SaveData writes from
+        ' lblSMOKE, lblSMOKE2, lblAlcohol and lblAlcohol2.
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("PPSPECIAL_CODE,PPSPECIAL_DESC", "l_ppspecial", " WHERE STATUS = '1' AND (PPSPECIAL_CODE LIKE '1B50%' OR PPSPECIAL_CODE = '1B51' OR PPSPECIAL_CODE = '1B52') ORDER BY PPSPECIAL_CODE")
+        If ds.Tables(0).Rows.Count > 0 Then
+            With cboSMOKE
+                .DataSource = ds.Tables(0)
+                .DisplayMember = "PPSPECIAL_DESC"
+                .ValueMember = "PPSPECIAL_CODE"
+            End With
+        End If
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("PPSPECIAL_CODE,PPSPECIAL_DESC", "l_ppspecial", " WHERE STATUS = '1' AND (PPSPECIAL_CODE LIKE '1B53%' OR PPSPECIAL_CODE LIKE '1B54%' OR PPSPECIAL_CODE LIKE '1B55%' OR PPSPECIAL_CODE LIKE '1B56%') ORDER BY PPSPECIAL_CODE")
+        If ds.Tables(0).Rows.Count > 0 Then
+            With cboSmoke2
+                .DataSource = ds.Tables(0)
+                .DisplayMember = "PPSPECIAL_DESC"
+                .ValueMember = "PPSPECIAL_CODE"
+            End With
+        End If
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("PPSPECIAL_CODE,PPSPECIAL_DESC", "l_ppspecial", " WHERE STATUS = '1' AND PPSPECIAL_CODE LIKE '1B60%' ORDER BY PPSPECIAL_CODE")
+        If ds.Tables(0).Rows.Count > 0 Then
+            With cboAlcohol
+                .DataSource = ds.Tables(0)
+                .DisplayMember = "PPSPECIAL_DESC"
+                .ValueMember = "PPSPECIAL_CODE"
+            End With
+        End If
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("PPSPECIAL_CODE,PPSPECIAL_DESC", "l_ppspecial", " WHERE STATUS = '1' AND PPSPECIAL_CODE LIKE '1B61%' ORDER BY PPSPECIAL_CODE")
+        If ds.Tables(0).Rows.Count > 0 Then
+            With cboAlcohol2
+                .DataSource = ds.Tables(0)
+                .DisplayMember = "PPSPECIAL_DESC"
+                .ValueMember = "PPSPECIAL_CODE"
+            End With
+        End If
+        lblSMOKE.Text = ""
+        lblSMOKE2.Text = ""
+        lblAlcohol.Text = ""
+        lblAlcohol2.Text = ""
+
+        ' The visit (pPID, sSEQ) is the one frmService opened the form for. A screening already
+        ' saved for it is loaded for editing; otherwise the visit's measurements are copied in.
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("*", "m_ncdscreen", " WHERE PID = '" & pPID & "' AND SEQ = '" & sSEQ & "' AND STATUS_AF <> '8'")
+        If ds.Tables(0).Rows.Count > 0 Then
+            Dim dr As DataRow = ds.Tables(0).Rows(0)
+            If Not IsDBNull(dr("SMOKE")) Then txtSMOKE.Text = dr("SMOKE")
+            If Not IsDBNull(dr("ALCOHOL")) Then txtALCOHOL.Text = dr("ALCOHOL")
+            If Not IsDBNull(dr("DMFAMILY")) Then txtDMFAMILY.Text = dr("DMFAMILY")
+            If Not IsDBNull(dr("HTFAMILY")) Then txtHTFAMILY.Text = dr("HTFAMILY")
+            If Not IsDBNull(dr("WEIGHT")) Then txtWEIGHT.Text = dr("WEIGHT")
+            If Not IsDBNull(dr("HEIGHT")) Then txtHEIGHT.Text = dr("HEIGHT")
+            If Not IsDBNull(dr("WAIST_CM")) Then txtWAIST_CM.Text = dr("WAIST_CM")
+            If Not IsDBNull(dr("SBP_1")) Then txtSBP_1.Text = dr("SBP_1")
+            If Not IsDBNull(dr("DBP_1")) Then txtDBP_1.Text = dr("DBP_1")
+            If Not IsDBNull(dr("SBP_2")) Then txtSBP_2.Text = dr("SBP_2")
+            If Not IsDBNull(dr("DBP_2")) Then txtDBP_2.Text = dr("DBP_2")
+            If Not IsDBNull(dr("BSLEVEL")) Then txtBSLEVEL.Text = dr("BSLEVEL")
+            If Not IsDBNull(dr("BSTEST")) Then
+                txtBSTEST.Text = dr("BSTEST")
+                cboBSTEST.SelectedValue = txtBSTEST.Text
+            End If
+            If Not IsDBNull(dr("CVDFAMILY")) Then lblCVD_Family.Text = dr("CVDFAMILY")
+            If Not IsDBNull(dr("CVDSELF")) Then lblCVD_Self.Text = dr("CVDSELF")
+            If Not IsDBNull(dr("PROVIDER")) Then
+                txtPROVIDER.Text = dr("PROVIDER")
+                cboPROVIDER.SelectedValue = txtPROVIDER.Text
+            End If
+            tmpUPDATE = True
+        Else
+            txtWEIGHT.Text = sWEIGHT
+            txtHEIGHT.Text = sHEIGHT
+            txtWAIST_CM.Text = sWAIST_CM
+            txtSBP_1.Text = sSBP
+            txtDBP_1.Text = sDBP
+            txtSBP_2.Text = sSBP2
+            txtDBP_2.Text = sDBP2
+            txtPROVIDER.Text = sPROVIDER
+            cboPROVIDER.SelectedValue = sPROVIDER
+            tmpUPDATE = False
+        End If
+        CheckData()
+        Showdata()
+        txtSMOKE.Select()
+    End Sub
+
+    ''' <summary>
+    ''' Lists every screening of the person, newest first.
+    ''' </summary>
+    Private Sub Showdata()
+        Dim ds As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("*", "m_ncdscreen", " WHERE PID = '" & pPID & "' AND STATUS_AF <> '8' ORDER BY DATE_SERV DESC")
+        If ds.Tables(0).Rows.Count > 0 Then
+            DisplayData(ds)
+        Else
+            ListView1.Items.Clear()
+        End If
+    End Sub
+
 #Region "CVD"
     Private Sub optCVD_Family1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles optCVD_Family1.Click
         lblCVD_Family.Text = "1"

@@ -48,7 +48,7 @@ Partial Public Class frmNcdScreenPPEdit
         If nROWID <> "" Then
             ' nROWID is put into a quoted literal, so backslashes are doubled and single quotes
             ' are doubled to keep the value inside the quotes.
-            ds = lc_business.SELECT_TABLE("*", "m_ncdscreen", " WHERE ROWID = '" & Replace(Replace(nROWID, "\", "\\"), "'", "''") & "'")
+            ds = lc_business.SELECT_TABLE("*", "m_ncdscreen", " WHERE ROWID = '" & SqlText(nROWID) & "'")
             ' If no row matches nROWID, delete stays disabled and tmpUPDATE stays False. None of
             ' the new-record defaults below are applied either.
             If ds.Tables(0).Rows.Count > 0 Then

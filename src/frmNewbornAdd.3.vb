@@ -34,7 +34,7 @@ Partial Public Class frmNewbornAdd
                             MessageBox.Show("มีข้อมูลมากกว่า 1 รายการ!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                         Else
-                            MessageBox.Show("ไม่มีข้อมูล ลองค้นหาจากเงื่อนไขอื่นๆ!!!!", vProgram, vbOKOnly, MessageBoxIcon.Warning)
+                            MessageBox.Show("ไม่มีข้อมูล ลองค้นหาจากเงื่อนไขอื่นๆ!!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             Call ClearData()
                             Exit Sub
                         End If
@@ -149,7 +149,7 @@ Partial Public Class frmNewbornAdd
                                     MessageBox.Show("มีข้อมูลมากกว่า 1 รายการ!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                                 Else
-                                    MessageBox.Show("ไม่มีข้อมูล ลองค้นหาจากเงื่อนไขอื่นๆ!!!!", vProgram, vbOKOnly, MessageBoxIcon.Warning)
+                                    MessageBox.Show("ไม่มีข้อมูล ลองค้นหาจากเงื่อนไขอื่นๆ!!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
                                     Exit Sub
                                 End If
@@ -186,7 +186,7 @@ Partial Public Class frmNewbornAdd
                                     MessageBox.Show("มีข้อมูลมากกว่า 1 รายการ!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                                     Exit Sub
                                 Else
-                                    MessageBox.Show("ไม่มีข้อมูล ลองค้นหาจากเงื่อนไขอื่นๆ!!!!", vProgram, vbOKOnly, MessageBoxIcon.Warning)
+                                    MessageBox.Show("ไม่มีข้อมูล ลองค้นหาจากเงื่อนไขอื่นๆ!!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
                                     Exit Sub
                                 End If

@@ -1,7 +1,7 @@
 Partial Public Class frmPersonAdd
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
 
 
         Dim f As New frmSearchPerson
@@ -16,7 +16,7 @@ Partial Public Class frmPersonAdd
 
     End Sub
 
-    Private Sub cmdMap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdMap_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMap.Click
         If hHID <> "" Then
             Dim f As New frmHomeMap
             f.ShowDialog()

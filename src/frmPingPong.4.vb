@@ -90,6 +90,51 @@ Partial Public Class frmPingPong
             MessageBox.Show(ex.Message, "Error002", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
+    ''' <summary>
+    ''' Rebuilds r_pingpong_sum from r_pingpong: per village, sex and disease group (DMHT '1' diabetes
+    ''' only, '2' hypertension only, '3' both, '0' neither) the number in each SCREEN_TYPE and in all,
+    ''' with the processed dates. A person with no home counts under TAMBON '000000', VILLAGE '00'.
+    ''' </summary>
+    Private Sub SuumaryData()
+        ClsBusinessEntity.Lc_BusinessEntity.Turncate_table("r_pingpong_sum")
+        DialogExec("INSERT INTO r_pingpong_sum (HOSPCODE,VILLAGE,TAMBON,SEX,TYPE1,TYPE2,TYPE3,TYPE4,TYPE5,TYPE6,TYPE7,SUM_ALL,START_DATE,END_DATE,DMHT) " & _
+                   "SELECT @p0,IFNULL(C.VILLAGE,'00') AS VILL,IFNULL(CONCAT(C.CHANGWAT,C.AMPUR,C.TAMBON),'000000') AS TAM,B.SEX," & _
+                   "SUM(SCREEN_TYPE = '1'),SUM(SCREEN_TYPE = '2'),SUM(SCREEN_TYPE = '3'),SUM(SCREEN_TYPE = '4'),SUM(SCREEN_TYPE = '5'),SUM(SCREEN_TYPE = '6'),SUM(SCREEN_TYPE = '7'),COUNT(*),@p1,@p2," & _
+                   "CASE WHEN A.DM = '1' AND A.HT = '1' THEN '3' WHEN A.DM = '1' THEN '1' WHEN A.HT = '1' THEN '2' ELSE '0' END AS GRP " & _
+                   "FROM r_pingpong A LEFT JOIN m_person B ON(A.PID = B.PID) LEFT JOIN m_home C ON(B.HID = C.HID) GROUP BY VILL,TAM,B.SEX,GRP", _
+                   vHcode, DateTimePicker1.Value.ToString("yyyyMMdd").Substring(0, 4) - 543 & DateTimePicker1.Value.ToString("yyyyMMdd").Substring(4, 4), _
+                   DateTimePicker2.Value.ToString("yyyyMMdd").Substring(0, 4) - 543 & DateTimePicker2.Value.ToString("yyyyMMdd").Substring(4, 4))
+    End Sub
+
+    ''' <summary>
+    ''' Shows the summary in r_pingpong_sum for the chosen disease group, per village (and sex when
+    ''' optSex is on), with its processed dates, and readies report 1 and the name list.
+    ''' </summary>
+    Private Sub ShowData()
+        Dim byField As String = "TAMBON,VILLAGE"
+        If optSex.Checked Then byField = "TAMBON,VILLAGE,SEX"
+        Dim where As String = ""
+        If optDM.Checked Then
+            where = " WHERE DMHT = '1'"
+        ElseIf optHT.Checked Then
+            where = " WHERE DMHT = '2'"
+        ElseIf optDMHT.Checked Then
+            where = " WHERE DMHT = '3'"
+        End If
+        Dim ds As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE(byField & ",SUM(TYPE1) AS TYPE1,SUM(TYPE2) AS TYPE2,SUM(TYPE3) AS TYPE3,SUM(TYPE4) AS TYPE4,SUM(TYPE5) AS TYPE5,SUM(TYPE6) AS TYPE6,SUM(TYPE7) AS TYPE7,SUM(SUM_ALL) AS SUm_ALL", _
+                                                                 "r_pingpong_sum", where & " GROUP BY " & byField & " ORDER BY " & byField)
+        Dim dsDate As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("IFNULL(MIN(START_DATE),'') AS START_DATE,IFNULL(MAX(END_DATE),'') AS END_DATE", "r_pingpong_sum", "")
+        Label4.Text = ""
+        Label5.Text = ""
+        If dsDate.Tables(0).Rows(0)("START_DATE") <> "" Then
+            Label4.Text = Date.ParseExact(CDbl(dsDate.Tables(0).Rows(0)("START_DATE").ToString.Substring(0, 4)) + 543 & dsDate.Tables(0).Rows(0)("START_DATE").ToString.Substring(4, 4), "yyyyMMdd", CultureInfo.CurrentCulture).ToString("d MMM yyyy")
+            Label5.Text = Date.ParseExact(CDbl(dsDate.Tables(0).Rows(0)("END_DATE").ToString.Substring(0, 4)) + 543 & dsDate.Tables(0).Rows(0)("END_DATE").ToString.Substring(4, 4), "yyyyMMdd", CultureInfo.CurrentCulture).ToString("d MMM yyyy")
+        End If
+        DisplayData1(ds)
+        Print1(ds)
+        cmdAdd.Enabled = ds.Tables(0).Rows.Count > 0
+    End Sub
+
     Private Sub ShowData2()
         Dim ds As DataSet
         Dim COND1, COND2, pType1, pType2, pType3, pType4, pType5, pType6, pType7 As String

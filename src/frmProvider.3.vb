@@ -480,4 +480,16 @@ Partial Public Class frmProvider
         Return value.Replace("\", "\\").Replace("'", "''")
     End Function
 
+    Private Sub cmdDel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdDel.Click
+        If MessageBox.Show("ยืนยันการลบข้อมูล? กด Yes หากต้องการลบ กด No หากไม่ต้องการลบ ", vProgram, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.No Then
+            Exit Sub
+        End If
+        Dim bD_UPDATE As String = (CDbl(ClsBusiness.Lc_Business.MySQL_Sysdate().ToString.Substring(0, 4)) - 543) & ClsBusiness.Lc_Business.MySQL_Sysdate().ToString.Substring(4, 10)
+        ' A deleted provider is only marked with STATUS_AF 8, as the other forms delete.
+        ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_provider", "STATUS_AF = '8',D_UPDATE = '" & bD_UPDATE & "',USER_REC = '" & EscapeSqlText(vUSERID) & "'", "ROWID = '" & EscapeSqlText(tmpROWID) & "'")
+        ClearData()
+        GroupBox1.Enabled = False
+        ShowData()
+    End Sub
+
 End Class

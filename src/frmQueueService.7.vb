@@ -348,4 +348,57 @@ Partial Public Class frmQueueService
         pPID = ""
     End Sub
 
+    Private Sub cboPROVIDER_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cboPROVIDER.SelectionChangeCommitted
+        txtPROVIDER.Text = cboPROVIDER.SelectedValue
+    End Sub
+
+    Private Sub txtPROVIDER_KeyDown(sender As Object, e As KeyEventArgs) Handles txtPROVIDER.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            If CheckPROVIDER(txtPROVIDER.Text) = True Then
+                cboPROVIDER.SelectedValue = txtPROVIDER.Text
+            Else
+                MessageBox.Show("บันทึกผู้ให้บริการไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                txtPROVIDER.SelectAll() : Exit Sub
+            End If
+            cmdSave.Focus()
+        End If
+    End Sub
+
+    Private Sub txtPROVIDER_Leave(sender As Object, e As EventArgs) Handles txtPROVIDER.Leave
+        ' A blank provider is left for cmdSave to report.
+        If txtPROVIDER.Text <> "" Then
+            If CheckPROVIDER(txtPROVIDER.Text) = True Then
+                cboPROVIDER.SelectedValue = txtPROVIDER.Text
+            Else
+                MessageBox.Show("บันทึกผู้ให้บริการไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                txtPROVIDER.SelectAll()
+            End If
+        End If
+    End Sub
+
+    Private Sub cmdHealthStatus_Click(sender As Object, e As EventArgs) Handles cmdHealthStatus.Click
+        If txtPID.Text = "" Then
+            MessageBox.Show("กรุณากำหนดข้อมูลบุคคลก่อน!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        pPID = txtPID.Text
+        Dim frm As New frmPersonHealth
+        frm.ShowDialog()
+        pPID = ""
+    End Sub
+
+    Private Sub cmdPersonill_Click(sender As Object, e As EventArgs) Handles cmdPersonill.Click
+        If txtPID.Text = "" Then
+            MessageBox.Show("กรุณากำหนดข้อมูลบุคคลก่อน!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        ' frmPI reads the queue entry through qSEQ and the person through pPID.
+        pPID = txtPID.Text
+        qSEQ = tmpSEQ
+        Dim sFrm As New frmPI
+        sFrm.ShowDialog()
+        pPID = ""
+        qSEQ = ""
+    End Sub
+
 End Class

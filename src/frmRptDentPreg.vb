@@ -308,59 +308,59 @@ Public Class frmRptDentPreg
                     End Select
 
                     With ListView1.Items.Add(stra)
-                        If Not IsDBNull(.Item("P_COUNT1")) Then
-                            .SubItems.Add((CInt(.Item("P_COUNT1"))).ToString("#,##0"))
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("P_COUNT1")) Then
+                            .SubItems.Add((CInt(ds.Tables.Item(0).Rows(i).Item("P_COUNT1"))).ToString("#,##0"))
                         Else
                             .SubItems.Add("0")
                         End If
 
 
-                        If Not IsDBNull(.Item("C_COUNT1")) Then
-                            .SubItems.Add((CInt(.Item("C_COUNT1"))).ToString("#,##0"))
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("C_COUNT1")) Then
+                            .SubItems.Add((CInt(ds.Tables.Item(0).Rows(i).Item("C_COUNT1"))).ToString("#,##0"))
                         Else
                             .SubItems.Add("0")
                         End If
 
-                        If Not IsDBNull(.Item("M_COUNT1")) Then
-                            .SubItems.Add((CInt(.Item("M_COUNT1"))).ToString("#,##0"))
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("M_COUNT1")) Then
+                            .SubItems.Add((CInt(ds.Tables.Item(0).Rows(i).Item("M_COUNT1"))).ToString("#,##0"))
                         Else
                             .SubItems.Add("0")
                         End If
 
-                        If Not IsDBNull(.Item("P_COUNT2")) Then
-                            .SubItems.Add((CInt(.Item("P_COUNT2"))).ToString("#,##0"))
-                        Else
-                            .SubItems.Add("0")
-                        End If
-
-
-                        If Not IsDBNull(.Item("C_COUNT2")) Then
-                            .SubItems.Add((CInt(.Item("C_COUNT2"))).ToString("#,##0"))
-                        Else
-                            .SubItems.Add("0")
-                        End If
-
-                        If Not IsDBNull(.Item("M_COUNT2")) Then
-                            .SubItems.Add((CInt(.Item("M_COUNT2"))).ToString("#,##0"))
-                        Else
-                            .SubItems.Add("0")
-                        End If
-
-                        If Not IsDBNull(.Item("P_COUNT3")) Then
-                            .SubItems.Add((CInt(.Item("P_COUNT3"))).ToString("#,##0"))
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("P_COUNT2")) Then
+                            .SubItems.Add((CInt(ds.Tables.Item(0).Rows(i).Item("P_COUNT2"))).ToString("#,##0"))
                         Else
                             .SubItems.Add("0")
                         End If
 
 
-                        If Not IsDBNull(.Item("C_COUNT3")) Then
-                            .SubItems.Add((CInt(.Item("C_COUNT3"))).ToString("#,##0"))
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("C_COUNT2")) Then
+                            .SubItems.Add((CInt(ds.Tables.Item(0).Rows(i).Item("C_COUNT2"))).ToString("#,##0"))
                         Else
                             .SubItems.Add("0")
                         End If
 
-                        If Not IsDBNull(.Item("M_COUNT3")) Then
-                            .SubItems.Add((CInt(.Item("M_COUNT3"))).ToString("#,##0"))
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("M_COUNT2")) Then
+                            .SubItems.Add((CInt(ds.Tables.Item(0).Rows(i).Item("M_COUNT2"))).ToString("#,##0"))
+                        Else
+                            .SubItems.Add("0")
+                        End If
+
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("P_COUNT3")) Then
+                            .SubItems.Add((CInt(ds.Tables.Item(0).Rows(i).Item("P_COUNT3"))).ToString("#,##0"))
+                        Else
+                            .SubItems.Add("0")
+                        End If
+
+
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("C_COUNT3")) Then
+                            .SubItems.Add((CInt(ds.Tables.Item(0).Rows(i).Item("C_COUNT3"))).ToString("#,##0"))
+                        Else
+                            .SubItems.Add("0")
+                        End If
+
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("M_COUNT3")) Then
+                            .SubItems.Add((CInt(ds.Tables.Item(0).Rows(i).Item("M_COUNT3"))).ToString("#,##0"))
                         Else
                             .SubItems.Add("0")
                         End If
@@ -582,19 +582,19 @@ Public Class frmRptDentPreg
                     stppp = (i + 1).ToString
                     With ListView2.Items.Add(stppp)
 
-                        If Not IsDBNull(.Item("ROWID")) Then
-                            .SubItems.Add(.Item("ROWID"))
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("ROWID")) Then
+                            .SubItems.Add(ds.Tables.Item(0).Rows(i).Item("ROWID"))
                         Else
                             .SubItems.Add("")
                         End If
 
                         ' A CID that fails to decode marks the cell instead of stopping the list,
                         ' and stridcard is left blank.
-                        If Not IsDBNull(.Item("CID")) Then
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("CID")) Then
                             Try
 
-                                .SubItems.Add(ModEnCrypt.Decode(.Item("CID")))
-                                stridcard = ModEnCrypt.Decode(.Item("CID"))
+                                .SubItems.Add(ModEnCrypt.Decode(ds.Tables.Item(0).Rows(i).Item("CID")))
+                                stridcard = ModEnCrypt.Decode(ds.Tables.Item(0).Rows(i).Item("CID"))
                             Catch ex As Exception
                                 .SubItems.Add("ข้อมูลผิดพลาด")
                                 stridcard = ""
@@ -603,44 +603,44 @@ Public Class frmRptDentPreg
                             .SubItems.Add("-")
                         End If
 
-                        If Not IsDBNull(.Item("PID")) Then
-                            .SubItems.Add(.Item("PID"))
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("PID")) Then
+                            .SubItems.Add(ds.Tables.Item(0).Rows(i).Item("PID"))
                         Else
                             .SubItems.Add("-")
                         End If
 
-                        If Not IsDBNull(.Item("HN")) Then
-                            .SubItems.Add(.Item("HN"))
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("HN")) Then
+                            .SubItems.Add(ds.Tables.Item(0).Rows(i).Item("HN"))
                         Else
                             .SubItems.Add("-")
                         End If
 
-                        If Not IsDBNull(.Item("PRENAME")) Then
-                            strPrename = ClsBusiness.Lc_Business.SELECT_NAME_PRENAME(.Item("PRENAME"))
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("PRENAME")) Then
+                            strPrename = ClsBusiness.Lc_Business.SELECT_NAME_PRENAME(ds.Tables.Item(0).Rows(i).Item("PRENAME"))
                         End If
                         ' A name that fails to decode marks the cell instead of stopping the list.
                         Try
-                            .SubItems.Add(strPrename & ModEnCrypt.Decode(.Item("NAME")) & " " & ModEnCrypt.Decode(.Item("LNAME")))
-                            NQ = strPrename & ModEnCrypt.Decode(.Item("NAME")) & " " & ModEnCrypt.Decode(.Item("LNAME"))
+                            .SubItems.Add(strPrename & ModEnCrypt.Decode(ds.Tables.Item(0).Rows(i).Item("NAME")) & " " & ModEnCrypt.Decode(ds.Tables.Item(0).Rows(i).Item("LNAME")))
+                            NQ = strPrename & ModEnCrypt.Decode(ds.Tables.Item(0).Rows(i).Item("NAME")) & " " & ModEnCrypt.Decode(ds.Tables.Item(0).Rows(i).Item("LNAME"))
                         Catch ex As Exception
                             .SubItems.Add("ข้อมูลผิดพลาด")
                             NQ = ""
                         End Try
 
-                        If IsDBNull(.Item("BIRTH")) Then
+                        If IsDBNull(ds.Tables.Item(0).Rows(i).Item("BIRTH")) Then
                             .SubItems.Add("ไม่มีข้อมูล")
                         Else
-                            If .Item("BIRTH") <> "" Then
+                            If ds.Tables.Item(0).Rows(i).Item("BIRTH") <> "" Then
                                 ' BIRTH and DATE_SERV are stored as Gregorian yyyyMMdd. Adding 543
                                 ' lets ParseExact with the current culture read them the same way
                                 ' as the pickers. Both dates are shifted by the same amount, so
                                 ' the age difference does not change.
-                                Dim sBIrth As String = (.Item("BIRTH").ToString.Substring(0, 4) + 543) & .Item("BIRTH").ToString.Substring(4, 4)
+                                Dim sBIrth As String = (ds.Tables.Item(0).Rows(i).Item("BIRTH").ToString.Substring(0, 4) + 543) & ds.Tables.Item(0).Rows(i).Item("BIRTH").ToString.Substring(4, 4)
                                 Dim sc As Date = Date.ParseExact(sBIrth, "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture)
                                 If ModEnCrypt.CheckDate(sc.ToString("dd/MM/yyyy")) = False Then '-- ตรวจสอบวันเดือนปีเกิด
                                     .SubItems.Add("")
                                 Else
-                                    Dim dd As String = (.Item("DATE_SERV").ToString.Substring(0, 4) + 543) & .Item("DATE_SERV").ToString.Substring(4, 4)
+                                    Dim dd As String = (ds.Tables.Item(0).Rows(i).Item("DATE_SERV").ToString.Substring(0, 4) + 543) & ds.Tables.Item(0).Rows(i).Item("DATE_SERV").ToString.Substring(4, 4)
                                     Dim d1 As Date = Date.ParseExact(dd, "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture)
                                     Dim d2 As Date = Date.ParseExact(sBIrth, "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture)
                                     Dim nYears As Integer = 0
@@ -671,19 +671,19 @@ Public Class frmRptDentPreg
                         End If
 
 
-                        If Not IsDBNull(.Item("DATE_SERV")) Then
-                            .SubItems.Add(.Item("DATE_SERV"))
-                            .SubItems.Add(Date.ParseExact((.Item("DATE_SERV").ToString.Substring(0, 4) + 543) & .Item("DATE_SERV").ToString.Substring(4, 4), "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture).ToString("d MMM yyyy"))
-                            SDate = Date.ParseExact((.Item("DATE_SERV").ToString.Substring(0, 4) + 543) & .Item("DATE_SERV").ToString.Substring(4, 4), "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture).ToString("d MMM yy")
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("DATE_SERV")) Then
+                            .SubItems.Add(ds.Tables.Item(0).Rows(i).Item("DATE_SERV"))
+                            .SubItems.Add(Date.ParseExact((ds.Tables.Item(0).Rows(i).Item("DATE_SERV").ToString.Substring(0, 4) + 543) & ds.Tables.Item(0).Rows(i).Item("DATE_SERV").ToString.Substring(4, 4), "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture).ToString("d MMM yyyy"))
+                            SDate = Date.ParseExact((ds.Tables.Item(0).Rows(i).Item("DATE_SERV").ToString.Substring(0, 4) + 543) & ds.Tables.Item(0).Rows(i).Item("DATE_SERV").ToString.Substring(4, 4), "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture).ToString("d MMM yy")
                         Else
                             .SubItems.Add("")
                             .SubItems.Add("")
                         End If
 
-                        If Not IsDBNull(.Item("SERVPLACE")) Then
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("SERVPLACE")) Then
                             ' Only "1" counts as inside the unit. Any other non-null value is
                             ' shown as outside.
-                            If .Item("SERVPLACE") = "1" Then
+                            If ds.Tables.Item(0).Rows(i).Item("SERVPLACE") = "1" Then
                                 .SubItems.Add("ในหน่วยฯ")
                             Else
                                 .SubItems.Add("นอกหน่วยฯ")
@@ -692,10 +692,10 @@ Public Class frmRptDentPreg
                             .SubItems.Add("")
                         End If
 
-                        If Not IsDBNull(.Item("PROCEDCODE")) Then
-                            .SubItems.Add(.Item("DESC_THA") & " (" & .Item("PROCEDCODE") & ")")
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("PROCEDCODE")) Then
+                            .SubItems.Add(ds.Tables.Item(0).Rows(i).Item("DESC_THA") & " (" & ds.Tables.Item(0).Rows(i).Item("PROCEDCODE") & ")")
 
-                            Dim ds4 As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("PROCEDCODE,DESC_THA", "m_procedure_opd A JOIN l_icd9 B ON(A.PROCEDCODE = B.CODE) ", "WHERE 10TMD = 'Y' AND STATUS_AF <> '8' AND SEQ = '" & .Item("SEQ") & "'")
+                            Dim ds4 As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("PROCEDCODE,DESC_THA", "m_procedure_opd A JOIN l_icd9 B ON(A.PROCEDCODE = B.CODE) ", "WHERE 10TMD = 'Y' AND STATUS_AF <> '8' AND SEQ = '" & ds.Tables.Item(0).Rows(i).Item("SEQ") & "'")
                             If ds4.Tables.Item(0).Rows.Count > 0 Then
 
                                 For p As Integer = 0 To ds4.Tables.Item(0).Rows.Count - 1
@@ -706,21 +706,21 @@ Public Class frmRptDentPreg
                                     End If
                                 Next
                             Else
-                                strTd = "1. " & .Item("DESC_THA")
+                                strTd = "1. " & ds.Tables.Item(0).Rows(i).Item("DESC_THA")
                             End If
 
                         Else
                             .SubItems.Add("")
                         End If
 
-                        If Not IsDBNull(.Item("PROVIDER")) Then
-                            .SubItems.Add(ClsBusiness.Lc_Business.SELECT_NAME_PROVIDER(.Item("PROVIDER")))
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("PROVIDER")) Then
+                            .SubItems.Add(ClsBusiness.Lc_Business.SELECT_NAME_PROVIDER(ds.Tables.Item(0).Rows(i).Item("PROVIDER")))
                         Else
                             .SubItems.Add("")
                         End If
 
-                        If Not IsDBNull(.Item("D_UPDATE")) Then
-                            .SubItems.Add(Date.ParseExact((.Item("D_UPDATE").ToString.Substring(0, 4) + 543) & .Item("D_UPDATE").ToString.Substring(4, 4), "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture).ToString("d MMM yyyy"))
+                        If Not IsDBNull(ds.Tables.Item(0).Rows(i).Item("D_UPDATE")) Then
+                            .SubItems.Add(Date.ParseExact((ds.Tables.Item(0).Rows(i).Item("D_UPDATE").ToString.Substring(0, 4) + 543) & ds.Tables.Item(0).Rows(i).Item("D_UPDATE").ToString.Substring(4, 4), "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture).ToString("d MMM yyyy"))
                         Else
                             .SubItems.Add("")
                         End If

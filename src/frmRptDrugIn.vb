@@ -167,18 +167,18 @@ Public Class frmRptDrugIn
                 With ds.Tables(0).Rows(i)
                     Num = (i + 1).ToString
                     With ListView1.Items.Add(Num)
-                        If Not IsDBNull(.Item("DNAME")) Then .SubItems.Add(.Item("DNAME")) Else .SubItems.Add("")
-                        If Not IsDBNull(.Item("LOT_NO")) Then .SubItems.Add(.Item("LOT_NO")) Else .SubItems.Add("-")
+                        If Not IsDBNull(ds.Tables(0).Rows(i).Item("DNAME")) Then .SubItems.Add(ds.Tables(0).Rows(i).Item("DNAME")) Else .SubItems.Add("")
+                        If Not IsDBNull(ds.Tables(0).Rows(i).Item("LOT_NO")) Then .SubItems.Add(ds.Tables(0).Rows(i).Item("LOT_NO")) Else .SubItems.Add("-")
                         ' DATE_EXPIRED is yyyyMMdd text whose year is 543 lower than the year the
                         ' current culture's calendar prints. The year is shifted by 543 and parsed
                         ' in that culture. Example: "20240315" is parsed from "25670315".
-                        If .Item("DATE_EXPIRED") <> "" Then .SubItems.Add(Date.ParseExact(CDbl(.Item("DATE_EXPIRED").ToString.Substring(0, 4)) + 543 & .Item("DATE_EXPIRED").ToString.Substring(4, 4), "yyyyMMdd", Globalization.CultureInfo.CurrentCulture).ToString("d MMM yyyy")) Else .SubItems.Add("")
-                        If Not IsDBNull(.Item("AMOUNT")) Then .SubItems.Add(CInt(.Item("AMOUNT")).ToString("#,##0")) Else .SubItems.Add("")
-                        If Not IsDBNull(.Item("UNIT")) Then .SubItems.Add(ClsBusiness.Lc_Business.SELECT_NAME_UNIT(.Item("UNIT"))) Else .SubItems.Add("")
-                        If Not IsDBNull(.Item("AMOUNT_ALL")) Then .SubItems.Add(CInt(.Item("AMOUNT_ALL")).ToString("#,##0")) Else .SubItems.Add("")
-                        If Not IsDBNull(.Item("SUB_UNIT")) Then .SubItems.Add(ClsBusiness.Lc_Business.SELECT_NAME_UNIT(.Item("SUB_UNIT"))) Else .SubItems.Add("")
-                        If Not IsDBNull(.Item("COST")) Then .SubItems.Add(CDbl(.Item("COST")).ToString("#,##0.00")) Else .SubItems.Add("0.00")
-                        If Not IsDBNull(.Item("PRICE")) Then .SubItems.Add(CDbl(.Item("PRICE")).ToString("#,##0.00")) Else .SubItems.Add("0.00")
+                        If ds.Tables(0).Rows(i).Item("DATE_EXPIRED") <> "" Then .SubItems.Add(Date.ParseExact(CDbl(ds.Tables(0).Rows(i).Item("DATE_EXPIRED").ToString.Substring(0, 4)) + 543 & ds.Tables(0).Rows(i).Item("DATE_EXPIRED").ToString.Substring(4, 4), "yyyyMMdd", Globalization.CultureInfo.CurrentCulture).ToString("d MMM yyyy")) Else .SubItems.Add("")
+                        If Not IsDBNull(ds.Tables(0).Rows(i).Item("AMOUNT")) Then .SubItems.Add(CInt(ds.Tables(0).Rows(i).Item("AMOUNT")).ToString("#,##0")) Else .SubItems.Add("")
+                        If Not IsDBNull(ds.Tables(0).Rows(i).Item("UNIT")) Then .SubItems.Add(ClsBusiness.Lc_Business.SELECT_NAME_UNIT(ds.Tables(0).Rows(i).Item("UNIT"))) Else .SubItems.Add("")
+                        If Not IsDBNull(ds.Tables(0).Rows(i).Item("AMOUNT_ALL")) Then .SubItems.Add(CInt(ds.Tables(0).Rows(i).Item("AMOUNT_ALL")).ToString("#,##0")) Else .SubItems.Add("")
+                        If Not IsDBNull(ds.Tables(0).Rows(i).Item("SUB_UNIT")) Then .SubItems.Add(ClsBusiness.Lc_Business.SELECT_NAME_UNIT(ds.Tables(0).Rows(i).Item("SUB_UNIT"))) Else .SubItems.Add("")
+                        If Not IsDBNull(ds.Tables(0).Rows(i).Item("COST")) Then .SubItems.Add(CDbl(ds.Tables(0).Rows(i).Item("COST")).ToString("#,##0.00")) Else .SubItems.Add("0.00")
+                        If Not IsDBNull(ds.Tables(0).Rows(i).Item("PRICE")) Then .SubItems.Add(CDbl(ds.Tables(0).Rows(i).Item("PRICE")).ToString("#,##0.00")) Else .SubItems.Add("0.00")
 
                         If .Index Mod 2 = 0 Then .BackColor = Color.MintCream
 
@@ -187,11 +187,11 @@ Public Class frmRptDrugIn
                         ' tests run from the nearest date out, so an expired lot is never marked
                         ' orange or yellow. A lot expiring today counts as expired. These colours
                         ' override the alternating row colour.
-                        If CInt(.Item("DATE_EXPIRED")) <= CInt(Date.Now.AddYears(-543).ToString("yyyyMMdd")) Then
+                        If CInt(ds.Tables(0).Rows(i).Item("DATE_EXPIRED")) <= CInt(Date.Now.AddYears(-543).ToString("yyyyMMdd")) Then
                             .BackColor = Color.LightPink
-                        ElseIf CInt(.Item("DATE_EXPIRED")) <= CInt(Date.Now.AddYears(-543).AddMonths(3).ToString("yyyyMMdd")) Then
+                        ElseIf CInt(ds.Tables(0).Rows(i).Item("DATE_EXPIRED")) <= CInt(Date.Now.AddYears(-543).AddMonths(3).ToString("yyyyMMdd")) Then
                             .BackColor = Color.Orange
-                        ElseIf CInt(.Item("DATE_EXPIRED")) <= CInt(Date.Now.AddYears(-543).AddMonths(6).ToString("yyyyMMdd")) Then
+                        ElseIf CInt(ds.Tables(0).Rows(i).Item("DATE_EXPIRED")) <= CInt(Date.Now.AddYears(-543).AddMonths(6).ToString("yyyyMMdd")) Then
                             .BackColor = Color.Yellow
                         End If
                     End With

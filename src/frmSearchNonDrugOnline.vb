@@ -1,3 +1,4 @@
+Imports FenvaTro.ClsBusiness3
 Public Class frmSearchNonDrugOnline
     Private Sub frmSearchNonDrugOnline_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 

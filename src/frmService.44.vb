@@ -299,4 +299,141 @@ Partial Public Class frmService
     End Sub
 #End Region
 
+    Private Sub ListView4_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ListView4.MouseClick
+        ListView4Action()
+        CurrentItem = ListView4.GetItemAt(e.X, e.Y) 'ค้นหา Item ปัจจุบัน
+        If CurrentItem Is Nothing Then Exit Sub 'ไม่พบ Item ไม่ต้องทำไร
+        CurrentSB = CurrentItem.GetSubItemAt(e.X, e.Y) 'เก็บค่า SubItem ปัจจุบัน
+        Dim nColumn, nLeft, nWidth As Integer
+        nColumn = CurrentItem.SubItems.IndexOf(CurrentSB)
+        ' Only the amount column (2) and the dose column (13) open the editor. cDrugEdit tells the
+        ' Enter handler which of the two is being saved.
+        Select Case nColumn
+            Case 2
+                cDrugEdit = "1"
+            Case 13
+                cDrugEdit = "2"
+                ' Uses the drug from the last ListView4Action, so the dose list matches the row
+                ' that was just clicked.
+                Dim dsData As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("ROWID,DRUG_DOSE,DOSE_PREFIX", "d_drug_dose", " WHERE DRUG_ID = '" & SqlText(Me.tmpDIDSTD) & "' AND STATUS_AF = '1' ORDER BY DRUG_DOSE")
+                If dsData.Tables(0).Rows.Count > 0 Then
+                    ListView99.Visible = True
+                    Me.DisplayDataDose2(dsData)
+                Else
+                    ListView99.Visible = False
+                    ListView99.Items.Clear()
+                End If
+            Case Else
+                Exit Sub
+        End Select
+
+        ' Subitem bounds are relative to the ListView, so the ListView's Left and Top are added to
+        ' place the textbox in the same parent's coordinates.
+        nLeft = CurrentSB.Bounds.Left + 2 'หาตำแหน่งซ้าย
+        nWidth = CurrentSB.Bounds.Width 'หาความกว้าง
+        txtDrugAmountEdit.Visible = True
+        txtDrugAmountEdit.Text = CurrentSB.Text 'เก็บค่าเดิม
+        txtDrugAmountEdit.SetBounds(nLeft + ListView4.Left, CurrentSB.Bounds.Top + ListView4.Top, _
+                                    nWidth, CurrentSB.Bounds.Height) 'ย้ายตำแหน่ง
+        txtDrugAmountEdit.Focus() 'รับโฟกัส
+        txtDrugAmountEdit.SelectAll() 'เลือกข้อความ
+
+    End Sub
+
+    Private Sub txtDrugAmountEdit_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDrugAmountEdit.KeyPress
+        Select Case e.KeyChar
+            Case Chr(Keys.Enter) 'บันทึก
+                If cDrugEdit = "1" Then
+                    Dim ds1 As DataSet
+                    Dim tmpL As String
+                    Dim tmpA As String
+                    Dim tmpWitd As String
+                    Dim tmpDid As String
+                    Dim sysDate As String
+                    Try
+                        ' A non-integer entry throws here and lands in the Catch, which keeps the
+                        ' editor open and marks the edit as cancelled.
+                        txtDrugAmountEdit.Text = CType(txtDrugAmountEdit.Text, Integer)
+                        CurrentSB.Text = txtDrugAmountEdit.Text
+                        txtDrugAmountEdit.Hide() 'ซ่อน txt
+
+                        If tmpUpdate Then
+                            ds1 = ClsBusiness.Lc_Business.SELECT_TABLE(" LOT_NO,DIDSTD,WITHDRAW_NO,AMOUNT ", " m_drug_opd ", " WHERE ROWID = '" & SqlText(tmpDRowID) & "' AND IFNULL(LOT_NO,'') = '' AND STATUS_AF <> '8' ")
+                            If ds1.Tables(0).Rows.Count = 0 Then 'คนไข้ได้รับแล้ว ไม่ให้แก้ไขจำนวน
+                                tmpL = CType(ds1.Tables(0).Rows(0).Item("LOT_NO"), String)
+                                tmpDid = CType(ds1.Tables(0).Rows(0).Item("DIDSTD"), String)
+                                tmpWitd = CType(ds1.Tables(0).Rows(0).Item("WITHDRAW_NO"), String)
+                                tmpA = CType(ds1.Tables(0).Rows(0).Item("AMOUNT"), String)
+                                ' The first four characters of the server date are read as a year
+                                ' and reduced by 543, and the next ten characters are appended
+                                ' unchanged. This needs at least 14 characters.
+                                sysDate = (CType(ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(0, 4), Double) - 543) & ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(4, 10)
+                                ' The old amount is given back to the withdrawal lot, reducing
+                                ' both USED and REAL_USED.
+                                ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("d_drug_withdraw", "USED = USED - " & CType(tmpA, Integer) & ",REAL_USED = REAL_USED - " & CType(tmpA, Integer) & "", " DRUG_ID = '" & SqlText(tmpDid) & "' AND LOT_NO = '" & _
+                                                                SqlText(tmpL) & "' AND WITHDRAW_NO = '" & SqlText(tmpWitd) & "'")
+                                ' Stock is credited with the old amount before the new amount is
+                                ' debited, so the net change is old minus new. For example, 10
+                                ' changed to 6 gives +10 then -6, a net +4.
+                                ClsBusinessEntity.Lc_BusinessEntity.Updatem_table(" d_drug_amount", "AMOUNT = AMOUNT + " & CType(tmpA, Integer) & "", " DRUG_ID = '" & SqlText(tmpDid) & "'")
+                                ClsBusinessEntity.Lc_BusinessEntity.Updatem_table(" d_drug_amount", "AMOUNT = AMOUNT - " & CType(txtDrugAmountEdit.Text, Integer) & "", " DRUG_ID = '" & SqlText(tmpDid) & "'")
+                                ' The row drops its lot and withdrawal links and goes to STATUS_AF
+                                ' '2', so stock must be drawn again for it.
+                                ClsBusinessEntity.Lc_BusinessEntity.Updatem_table(" m_drug_opd ", " AMOUNT = '" & CType(txtDrugAmountEdit.Text, Integer) & "',D_UPDATE = '" & sysDate & "',LOT_NO = '',WITHDRAW_NO = '',USER_REC = '" & SqlText(CStr(vUSERID)) & "',D_UPDATE = '" & sysDate & "',STATUS_AF = '2',FILE_ID = '' ", " ROWID = '" & SqlText(tmpDRowID) & "' ")
+                                ' Reloads the whole visit so the list shows the saved values.
+                                ds1 = ClsBusiness.Lc_Business.SELECT_TABLE("*", " m_drug_opd ", " WHERE SEQ = '" & SqlText(CStr(sSEQ)) & "' AND PID = '" & SqlText(txtPID.Text) & "' AND STATUS_AF <> '8'")
+                                If ds1.Tables(0).Rows.Count > 0 Then
+                                    Me.DisplayDataView4(ds1)
+                                    Me.cmdPrintDrug.Enabled = True
+                                    Me.tmpDRUG_UPDAE = True
+                                    Me.cmdDrugDel.Enabled = False
+                                Else
+                                    ListView4.Items.Clear()
+                                End If
+                            Else
+                                sysDate = (CType(ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(0, 4), Double) - 543) & ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(4, 10)
+                                ClsBusinessEntity.Lc_BusinessEntity.Updatem_table(" m_drug_opd ", " AMOUNT = '" & CType(txtDrugAmountEdit.Text, Integer) & "',D_UPDATE = '" & sysDate & "'", " ROWID = '" & SqlText(tmpDRowID) & "' ")
+                            End If
+                            ' Cleared so a later Enter cannot write to the same row again without
+                            ' a new selection.
+                            tmpDRowID = ""
+                        End If
+                    Catch ex As Exception
+                        MessageBox.Show("กรุณาใส่ตัวเลขให้ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        bCancelEdit = True
+                        txtDrugAmountEdit.Select()
+                        txtDrugAmountEdit.SelectAll()
+                        Exit Sub
+                    End Try
+
+                Else
+                    Try
+                        If CheckDRUG_DOSE(Me.tmpS_DIDSTD, txtDrugAmountEdit.Text) = False Then
+                            MessageBox.Show("บันทึกไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            bCancelEdit = True
+                            ListView99.Visible = False
+                            Exit Sub
+                        Else
+                            CurrentSB.Text = txtDrugAmountEdit.Text
+
+                            txtDrugAmountEdit.Hide() 'ซ่อน txt
+                        End If
+
+                    Catch ex As Exception
+                        MessageBox.Show("กรุณาใส่ข้อมูลให้ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        bCancelEdit = True
+                        txtDrugAmountEdit.Select()
+                        txtDrugAmountEdit.SelectAll()
+                        Exit Sub
+                    End Try
+                End If
+            ' bCancelEdit stops LostFocus from copying the typed text back into the cell. Handled
+            ' keeps the key from reaching the textbox.
+            Case Chr(Keys.Escape) 'ยกเลิก
+                bCancelEdit = True
+                e.Handled = True
+                txtDrugAmountEdit.Hide() 'ซ่อน txt
+        End Select
+    End Sub
+
 End Class

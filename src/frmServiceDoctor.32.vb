@@ -19,7 +19,7 @@ Partial Public Class frmServiceDoctor
     Private Sub Print_2()
         If m_streams Is Nothing OrElse m_streams.Count = 0 Then _
         Throw New Exception("Error: no stream to print.")
-        Dim printDoc As New Printing.PrintDocument
+        Dim printDoc As New Drawing.Printing.PrintDocument
         If Not printDoc.PrinterSettings.IsValid Then
             Throw New Exception("Error: cannot find the default printer.")
         Else
@@ -276,7 +276,7 @@ Partial Public Class frmServiceDoctor
     Private Sub Print()
         If m_streams Is Nothing OrElse m_streams.Count = 0 Then _
         Throw New Exception("Error: no stream to print.")
-        Dim printDoc As New Printing.PrintDocument
+        Dim printDoc As New Drawing.Printing.PrintDocument
         If Not printDoc.PrinterSettings.IsValid Then
             Throw New Exception("Error: cannot find the default printer.")
         Else

@@ -287,7 +287,6 @@ Public Class frmSurveil01
         Dim tmpPID As String = ""
         Dim tmpCID As String = ""
         Dim tmpAge As String = ""
-        Dim tmpDates As String = ""
 
         Dim tmpDateS As String = ""
         Dim tmpDateF As String = ""

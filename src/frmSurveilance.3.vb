@@ -79,7 +79,7 @@ Partial Public Class frmSurveilance
                 End If
 
                 If IsDBNull(drow("DIAGCODE")) = False Then
-                    item.SubItems.Add(Lc_Business.SELECT_NAME_ICD10(drow("DIAGCODE"), ModVariable.icdTHAI))
+                    item.SubItems.Add(Lc_Business.SELECT_NAME_ICD10(drow("DIAGCODE"), icdTHAI))
                 Else
                     item.SubItems.Add("-")
                 End If

@@ -160,5 +160,26 @@ Partial Public Class frmThaiRefer
 
     End Sub
 
+    Private Sub ListView1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.Click
+        ' Shows the drugs of the visit clicked; its SEQ is in the first column.
+        If ListView1.SelectedItems.Count = 0 Then Exit Sub
+        Dim dsp As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("DNAME,AMOUNT,UNIT,IFNULL(DRUG_DOSE,'') AS DRUG_DOSE", "m_drug_opd", "WHERE SEQ = '" & ListView1.SelectedItems(0).SubItems(0).Text & "' AND STATUS_AF <> '8' ORDER BY DNAME")
+        ListView2.Items.Clear()
+        For i As Integer = 0 To dsp.Tables(0).Rows.Count - 1
+            Dim lvi As ListViewItem = ListView2.Items.Add(dsp.Tables(0).Rows(i)("DNAME").ToString)
+            lvi.SubItems.Add(dsp.Tables(0).Rows(i)("AMOUNT") & " " & ClsBusiness.Lc_Business.SELECT_NAME_UNIT(dsp.Tables(0).Rows(i)("UNIT")))
+            lvi.SubItems.Add(ClsBusiness.Lc_Business.SELECT_NAME_DRUG_DOSE(dsp.Tables(0).Rows(i)("DRUG_DOSE")))
+        Next
+    End Sub
+
+    Private Sub ListView3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView3.Click
+        ' Shows the procedures of the visit clicked; its SEQ is in the first column.
+        If ListView3.SelectedItems.Count = 0 Then Exit Sub
+        Dim dsp As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("PROCEDCODE", "m_procedure_opd", "WHERE SEQ = '" & ListView3.SelectedItems(0).SubItems(0).Text & "' AND STATUS_AF <> '8' ORDER BY PROCEDCODE")
+        ListView4.Items.Clear()
+        For i As Integer = 0 To dsp.Tables(0).Rows.Count - 1
+            ListView4.Items.Add(ClsBusiness.Lc_Business.SELECT_NAME_ICD9(dsp.Tables(0).Rows(i)("PROCEDCODE"), "1"))
+        Next
+    End Sub
 
 End Class

@@ -336,4 +336,40 @@ Partial Public Class frmWomen
         End Try
 
     End Sub
+    Private Sub txtLName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLName.KeyDown
+        Dim form As frmNameSearch
+        Dim vSql As DataSet
+
+        Try
+            If e.KeyCode = Keys.Enter Then
+                ' The surname search runs under the same conditions as the name search.
+                If txtPID.Text = "" And txtCID.Text.Replace("_", "").Replace(" ", "") = "" And SearchForm = "" Then
+                    If txtLName.Text <> "" Then
+                        vLname = txtLName.Text
+                        vName = txtName.Text
+                        form = New frmNameSearch
+                        form.ShowDialog()
+                        vLname = ""
+                        vName = ""
+                        If pPID <> "" Then
+                            vSql = Lc_Business.SELECT_DATA("m_person", "WHERE PID = '" & MySqlHelper.EscapeString(pPID) & "' AND STATUS_AF <> '8' ")
+                            If vSql.Tables(0).Rows.Count = 1 Then
+                                tmpCID = vSql.Tables(0).Rows(0)("CID").ToString
+                                SearchData()
+                            ElseIf vSql.Tables(0).Rows.Count > 1 Then
+                                MessageBox.Show("มีข้อมูลมากกว่า 1 รายการ!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                Exit Sub
+                            Else
+                                MessageBox.Show("ไม่มีข้อมูล ลองค้นหาจากเงื่อนไขอื่นๆ!!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                                Exit Sub
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
 End Class

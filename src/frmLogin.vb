@@ -1,0 +1,36 @@
+Public Class frmLogin
+    ' Signs a user of l_user in and sets the signed-in state that every form reads.
+    Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        If Trim(txtUserID.Text) = "" Or txtPassword.Text = "" Then
+            MessageBox.Show("กรุณาระบุชื่อผู้ใช้งานและรหัสผ่าน", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        ' Active users are few; the user and password are matched here, the password in its Encode()d form.
+        Dim ds As DataSet = ClsBusiness.Lc_Business.SELECT_USER("WHERE STATUS = '1'")
+        Dim row As DataRow = Nothing
+        For Each r As DataRow In ds.Tables(0).Rows
+            If r("USER_ID").ToString = Trim(txtUserID.Text) And r("PASSWORD").ToString = Encode(txtPassword.Text) Then row = r
+        Next
+        If row Is Nothing Then
+            MessageBox.Show("ชื่อผู้ใช้งานหรือรหัสผ่านไม่ถูกต้อง", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            txtPassword.Clear()
+            Exit Sub
+        End If
+        vUSERID = row("USER_ID").ToString
+        vNAME_USER = row("FNAME").ToString & " " & row("LNAME").ToString
+        vPROVIDER_ID = row("PROVIDER").ToString
+        Dim dsH As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("HOSPCODE,IFNULL(HMAIN,'') AS HMAIN", "l_confighcode", "")
+        If dsH.Tables(0).Rows.Count > 0 Then
+            vHcode = dsH.Tables(0).Rows(0)("HOSPCODE").ToString
+            vHmain = dsH.Tables(0).Rows(0)("HMAIN").ToString
+        End If
+        vHname = ClsBusiness.Lc_Business.SELECT_NAME_HOSPITAL(vHcode)
+        Me.DialogResult = DialogResult.OK
+        Me.Close()
+    End Sub
+
+    Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
+        Me.DialogResult = DialogResult.Cancel
+        Me.Close()
+    End Sub
+End Class
