@@ -89,6 +89,8 @@ Partial Public Class frmPersonIllness
             cmdLAB.Enabled = False
             ShearchPerson()
             CardSearch()
+            ' A new entry is served today: the appointment search reads today's date (Buddhist-era yyyyMMdd).
+            qDATESERV = Lc_Business.MySQL_Sysdate.ToString.Substring(0, 8)
             SearchAppoint()
         End If
     End Sub

@@ -8,6 +8,8 @@ Public Module Dialogs
     Public Answer As String = "Yes"
     Public ReadOnly Shown As New List(Of String)
     Public ReadOnly CloseForms As New List(Of String)
+    ''' <summary>Closes every modal form a job opens, as a user who only looks would.</summary>
+    Public CloseAnyModal As Boolean
     Private Ticker As Timer
 
     Public Sub Answering(Optional ByVal reply As String = "Yes")
@@ -29,7 +31,7 @@ Public Module Dialogs
                 Dim b As Button = buttons.FirstOrDefault(Function(x) x.Text = Answer)
                 If b Is Nothing Then b = buttons.First()
                 b.PerformClick()
-            ElseIf CloseForms.Contains(f.GetType().Name) AndAlso f.Modal Then
+            ElseIf (CloseAnyModal OrElse CloseForms.Contains(f.GetType().Name)) AndAlso f.Modal Then
                 f.Close()
             End If
         Next

@@ -1,0 +1,60 @@
+Imports System.Reflection
+Imports MySql.Data.MySqlClient
+
+''' <summary>
+''' Makes his43 once a run through the program's own install job (frmSetup, Run), gives the unit its
+''' settings and signs the default user in through frmLogin, as the program starts.
+''' </summary>
+Public Module Db
+    Private Installed As Boolean
+
+    Public Sub Install()
+        ConfigUpdate = "2"
+        If Not Dialogs.CloseForms.Contains("frmHospConfig") Then Dialogs.CloseForms.Add("frmHospConfig")
+        Dialogs.Answering("Yes")
+        Dim f As New frmSetup
+        For Each pair In {({"txtHost", "127.0.0.1"}), ({"txtPort", "3306"}), ({"txtUserID", "fenvatro"}), ({"txtPassword", "fenvatro"})}
+            CType(f.GetType().GetProperty(pair(0), BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), TextBox).Text = pair(1)
+        Next
+        f.GetType().GetMethod("cmdRun_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+        f.Dispose()
+        Installed = True
+        Run("INSERT INTO l_hospitals (HOSPCODE,HOSPNAME,PROVINCE_ID,STATUS) VALUES ('10999','รพ.สต.บ้านทดลอง','10','1'),('10666','โรงพยาบาลแม่ข่าย','10','1')")
+        Run("INSERT INTO l_confighcode (HOSPCODE,HOSPNAME,PROVINCE_ID,HMAIN) VALUES ('10999','รพ.สต.บ้านทดลอง','10','10666')")
+    End Sub
+
+    Public Sub Ready()
+        If Not Installed Then Install()
+        Assert.True(ClsDataAccess.Lc_DataAcc.getDB_Conn())
+        Dim f As New frmLogin
+        f.Show()
+        f.txtUserID.Text = "admin"
+        f.txtPassword.Text = "admin"
+        f.cmdOK.PerformClick()
+        Assert.Equal("admin", vUSERID)
+        Dialogs.Answering("Yes")
+    End Sub
+
+    ''' <summary>Test data that a user would enter through another screen.</summary>
+    Public Sub Run(ByVal sql As String, ByVal ParamArray values() As Object)
+        Using cn As New MySqlConnection("Data Source=127.0.0.1;Port=3306;User Id=fenvatro;Pwd=fenvatro;Database=his43;CharSet=utf8mb4")
+            cn.Open()
+            Dim cmd As New MySqlCommand(sql, cn)
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Public Function Scalar(ByVal sql As String, ByVal ParamArray values() As Object) As String
+        Using cn As New MySqlConnection("Data Source=127.0.0.1;Port=3306;User Id=fenvatro;Pwd=fenvatro;Database=his43;CharSet=utf8mb4")
+            cn.Open()
+            Dim cmd As New MySqlCommand(sql, cn)
+            For i As Integer = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
+            Return Convert.ToString(cmd.ExecuteScalar())
+        End Using
+    End Function
+End Module
