@@ -3,23 +3,14 @@ Imports MySql.Data.MySqlClient
 
 ''' <summary>
 ''' The read, write and load paths of the data layer, called as the forms call them, against his43
-''' on the MariaDB at 127.0.0.1 (Config\ConfigDB.xml). When his43 is not there yet it is made from
-''' Script\installstructure.sql, as frmSetup makes it. Rows written here carry test codes and are
+''' on the MariaDB at 127.0.0.1 (Config\ConfigDB.xml), made by the install job (Db). Rows written here carry test codes and are
 ''' removed again.
 ''' </summary>
 Public Class DataLayerTests
 
     Public Sub New()
+        Db.Ready()
         Dialogs.Answering("OK")
-        Using cn As New MySqlConnection("Data Source=127.0.0.1;Port=3306;User Id=fenvatro;Pwd=fenvatro;")
-            cn.Open()
-            If New MySqlCommand("SHOW DATABASES LIKE 'his43'", cn).ExecuteScalar() Is Nothing Then
-                Call New MySqlCommand("CREATE DATABASE his43 DEFAULT CHARACTER SET tis620 DEFAULT COLLATE tis620_thai_ci", cn).ExecuteNonQuery()
-                cn.ChangeDatabase("his43")
-                Call New MySqlScript(cn, File.ReadAllText(Path.Combine(Application.StartupPath, "Script", "installstructure.sql"))).Execute()
-            End If
-        End Using
-        Assert.True(ClsDataAccess.Lc_DataAcc.getDB_Conn())
     End Sub
 
     <Fact>

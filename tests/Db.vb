@@ -7,13 +7,15 @@ Imports MySql.Data.MySqlClient
 ''' </summary>
 Public Module Db
     Private Installed As Boolean
+    ' The MariaDB port: 3306 unless FENVATRO_DB_PORT names another server on this machine.
+    Public ReadOnly Port As String = If(Environment.GetEnvironmentVariable("FENVATRO_DB_PORT"), "3306")
 
     Public Sub Install()
         ConfigUpdate = "2"
         If Not Dialogs.CloseForms.Contains("frmHospConfig") Then Dialogs.CloseForms.Add("frmHospConfig")
         Dialogs.Answering("Yes")
         Dim f As New frmSetup
-        For Each pair In {({"txtHost", "127.0.0.1"}), ({"txtPort", "3306"}), ({"txtUserID", "fenvatro"}), ({"txtPassword", "fenvatro"})}
+        For Each pair In {({"txtHost", "127.0.0.1"}), ({"txtPort", Port}), ({"txtUserID", "fenvatro"}), ({"txtPassword", "fenvatro"})}
             CType(f.GetType().GetProperty(pair(0), BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), TextBox).Text = pair(1)
         Next
         f.GetType().GetMethod("cmdRun_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
@@ -37,7 +39,7 @@ Public Module Db
 
     ''' <summary>Test data that a user would enter through another screen.</summary>
     Public Sub Run(ByVal sql As String, ByVal ParamArray values() As Object)
-        Using cn As New MySqlConnection("Data Source=127.0.0.1;Port=3306;User Id=fenvatro;Pwd=fenvatro;Database=his43;CharSet=utf8mb4")
+        Using cn As New MySqlConnection("Data Source=127.0.0.1;Port=" & Port & ";User Id=fenvatro;Pwd=fenvatro;Database=his43;CharSet=utf8mb4")
             cn.Open()
             Dim cmd As New MySqlCommand(sql, cn)
             For i As Integer = 0 To values.Length - 1
@@ -48,7 +50,7 @@ Public Module Db
     End Sub
 
     Public Function Scalar(ByVal sql As String, ByVal ParamArray values() As Object) As String
-        Using cn As New MySqlConnection("Data Source=127.0.0.1;Port=3306;User Id=fenvatro;Pwd=fenvatro;Database=his43;CharSet=utf8mb4")
+        Using cn As New MySqlConnection("Data Source=127.0.0.1;Port=" & Port & ";User Id=fenvatro;Pwd=fenvatro;Database=his43;CharSet=utf8mb4")
             cn.Open()
             Dim cmd As New MySqlCommand(sql, cn)
             For i As Integer = 0 To values.Length - 1
