@@ -31,7 +31,7 @@ Partial Public Class frmPhysicalExamDoctor
     Friend WithEvents ListView5 As System.Windows.Forms.ListView
     Friend WithEvents Label7 As System.Windows.Forms.Label
 
-    Private Sub frmPhysicalExamDoctor_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub frmPhysicalExamDoctor_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ShearchPerson()
         Panel7.Visible = False
         Label7.Text = ""

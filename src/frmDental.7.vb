@@ -10,7 +10,7 @@ Partial Public Class frmDental
                 If CheckCLASS(txtCLASS.Text, txtSCHOOLTYPE.Text) = True Then
                     cboCLASS.SelectedValue = txtCLASS.Text
                 Else
-                    MessageBox.Show("บันทึกระดับศึกษาไม่ถูกต้อง!!!", vProgram, vbOKOnly, vbCritical)
+                    MessageBox.Show("บันทึกระดับศึกษาไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     txtCLASS.SelectAll()
                     ' Leaving on an invalid class exits before CheckData, so the check result is
                     ' not refreshed.
@@ -34,7 +34,7 @@ Partial Public Class frmDental
                     If CheckPROVIDER(txtPROVIDER.Text) = True Then
                         cboPROVIDER.SelectedValue = txtPROVIDER.Text
                     Else
-                        MessageBox.Show("บันทึกผู้ให้บริการไม่ถูกต้อง!!!", vProgram, vbOKOnly, vbCritical)
+                        MessageBox.Show("บันทึกผู้ให้บริการไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         txtPROVIDER.SelectAll()
                         Exit Sub
                     End If
@@ -55,7 +55,7 @@ Partial Public Class frmDental
             If CheckPROVIDER(txtPROVIDER.Text) = True Then
                 cboPROVIDER.SelectedValue = txtPROVIDER.Text
             Else
-                MessageBox.Show("บันทึกผู้ให้บริการไม่ถูกต้อง!!!", vProgram, vbOKOnly, vbCritical)
+                MessageBox.Show("บันทึกผู้ให้บริการไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 txtPROVIDER.SelectAll()
                 Exit Sub
             End If
@@ -103,7 +103,7 @@ Partial Public Class frmDental
         ' A record cannot be saved without a service-recipient type. This check runs before any
         ' other field is read.
         If txtDENTTYPE.Text.Replace("_", "") = "" Then
-            MessageBox.Show("กรุณากำหนดประเภทผู้รับบริการก่อน!!!", vProgram, vbOKOnly, vbCritical)
+            MessageBox.Show("กรุณากำหนดประเภทผู้รับบริการก่อน!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
 
@@ -139,7 +139,7 @@ Partial Public Class frmDental
 
         If dGUM <> "" Then
             If dGUM.ToString().Length <> 6 Then
-                MessageBox.Show("กรุณาบันทึกการตรวจทันตปริทันต์ ให้ครบ!!!", vProgram, vbOKOnly, vbCritical)
+                MessageBox.Show("กรุณาบันทึกการตรวจทันตปริทันต์ ให้ครบ!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
         End If
@@ -171,7 +171,7 @@ Partial Public Class frmDental
             M_DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("ROWID ", "m_dental", " WHERE PID = '" & pPID & "' AND DATE_SERV = '" & ModVariable.sDATE_SERV & "'")
 
             If M_DataSet.Tables(0).Rows.Count > 0 Then
-                MessageBox.Show("ไม่สามารถบันทึกได้เนื่องจากมีการบันทึกแล้ว!!!", vProgram, vbOKOnly, vbCritical)
+                MessageBox.Show("ไม่สามารถบันทึกได้เนื่องจากมีการบันทึกแล้ว!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
 
@@ -196,7 +196,7 @@ Partial Public Class frmDental
                 ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_dental", "" & _
                     " DENTTYPE = '" & SqlText(dDENTTYPE) & "',PTEETH = '" & SqlText(dPTEETH) & "',PCARIES = '" & SqlText(dPCARIES) & "',PFILLING  = '" & SqlText(dPFILLING) & "',PEXTRACT = '" & SqlText(dPEXTRACT) & "',DTEETH = '" & SqlText(dDTEETH) & "',DCARIES = '" & SqlText(dDCARIES) & "',DFILLING  = '" & SqlText(dDFILLING) & "',DEXTRACT = '" & SqlText(dDEXTRACT) & "',NEED_FLUORIDE = '" & SqlText(dNEED_FLUORIDE) & "',NEED_SCALING = '" & SqlText(dNEED_SCALING) & "',NEED_SEALANT = '" & SqlText(dNEED_SEALANT) & "',NEED_PFILLING  = '" & SqlText(dNEED_PFILLING) & "',NEED_DFILLING = '" & SqlText(dNEED_DFILLING) & "',NEED_PEXTRACT = '" & SqlText(dNEED_PEXTRACT) & "',NEED_DEXTRACT = '" & SqlText(dNEED_DEXTRACT) & "',NPROSTHESIS = '" & SqlText(dNPROSTHESIS) & "',PERMANENT_PERMA  = '" & SqlText(dPERMANENT_PERMA) & "',PERMANENT_PROST = '" & SqlText(dPERMANENT_PROST) & "',PROSTHESIS_PROST = '" & SqlText(dPROSTHESIS_PROST) & "',GUM = '" & SqlText(dGUM) & "',SCHOOLTYPE = '" & SqlText(dSCHOOLTYPE) & "',CLASS = '" & SqlText(dCLASS) & "',PROVIDER = '" & SqlText(dPROVIDER) & "',D_UPDATE = '" & dD_UPDATE & "', STATUS_AF = '" & dSTATUS_AF & "' " & _
                         "", "(PID = '" & pPID & "' AND SEQ = '" & sSEQ & "') OR ROWID = '" & pROWID & "'")
-                MessageBox.Show("บันทึกข้อมูลเรียบร้อยแล้ว", vProgram, vbOKOnly, vbInformation)
+                MessageBox.Show("บันทึกข้อมูลเรียบร้อยแล้ว", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex
 
             End Try
@@ -261,7 +261,7 @@ Partial Public Class frmDental
 
     Private Sub cmdDel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDel.Click
 
-        If MessageBox.Show("ยืนยันการลบข้อมูล? กด Yes หากต้องการลบ กด No หากไม่ต้องการลบ ", vProgram, vbYesNo, vbExclamation) = Windows.Forms.DialogResult.No Then
+        If MessageBox.Show("ยืนยันการลบข้อมูล? กด Yes หากต้องการลบ กด No หากไม่ต้องการลบ ", vProgram, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.No Then
             Exit Sub
         End If
 

@@ -149,8 +149,8 @@ Partial Public Class frmHome
                 txtHOUSE_ID.Text = Nothing
             End If
             If Not IsDBNull(dt.Tables(0).Rows(0).Item("HEADID")) Then
-                Dim tmpHEADID As String = dt.Tables(0).Rows(0).Item("HEADID").ToString
-                lblHEADID.Text = Lc_Business.SELECT_NAME_PERSON(tmpHEADID)
+                hHEADID = dt.Tables(0).Rows(0).Item("HEADID").ToString
+                lblHEADID.Text = Lc_Business.SELECT_NAME_PERSON(hHEADID)
             Else
                 lblHEADID.Text = ""
             End If

@@ -94,6 +94,10 @@ Partial Class frmHome
         Me.lblWarnning = New System.Windows.Forms.Label()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.cmdAddPerson = New System.Windows.Forms.Button()
+        Me.cmdPicture = New System.Windows.Forms.Button()
+        Me.cmdCaptre = New System.Windows.Forms.Button()
+        Me.cmdHEADID = New System.Windows.Forms.Button()
+        Me.cmdVHVID = New System.Windows.Forms.Button()
         Me.Label26 = New System.Windows.Forms.Label()
         Me.TextBox1 = New System.Windows.Forms.TextBox()
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
@@ -116,6 +120,7 @@ Partial Class frmHome
         Me.Button3 = New System.Windows.Forms.Button()
         Me.txtFamilyVola = New System.Windows.Forms.TextBox()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
         Me.lblHID = New System.Windows.Forms.Label()
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.TabPage1 = New System.Windows.Forms.TabPage()
@@ -456,6 +461,24 @@ Partial Class frmHome
         Me.lblVHVID.Size = New System.Drawing.Size(230, 22)
         Me.lblVHVID.TabIndex = 27
         '
+        'cmdHEADID
+        '
+        Me.cmdHEADID.Location = New System.Drawing.Point(730, 66)
+        Me.cmdHEADID.Name = "cmdHEADID"
+        Me.cmdHEADID.Size = New System.Drawing.Size(115, 27)
+        Me.cmdHEADID.TabIndex = 28
+        Me.cmdHEADID.Text = "หัวหน้าครอบครัว"
+        Me.cmdHEADID.UseVisualStyleBackColor = True
+        '
+        'cmdVHVID
+        '
+        Me.cmdVHVID.Location = New System.Drawing.Point(851, 66)
+        Me.cmdVHVID.Name = "cmdVHVID"
+        Me.cmdVHVID.Size = New System.Drawing.Size(110, 27)
+        Me.cmdVHVID.TabIndex = 29
+        Me.cmdVHVID.Text = "เลือก อสม."
+        Me.cmdVHVID.UseVisualStyleBackColor = True
+        '
         'PictureBox1
         '
         Me.PictureBox1.Location = New System.Drawing.Point(6, 201)
@@ -492,6 +515,24 @@ Partial Class frmHome
         Me.cmdAddPerson.Text = "เพิ่มคน"
         Me.cmdAddPerson.UseVisualStyleBackColor = True
         '
+        'cmdPicture
+        '
+        Me.cmdPicture.Location = New System.Drawing.Point(490, 6)
+        Me.cmdPicture.Name = "cmdPicture"
+        Me.cmdPicture.Size = New System.Drawing.Size(110, 27)
+        Me.cmdPicture.TabIndex = 32
+        Me.cmdPicture.Text = "รูปบ้าน"
+        Me.cmdPicture.UseVisualStyleBackColor = True
+        '
+        'cmdCaptre
+        '
+        Me.cmdCaptre.Location = New System.Drawing.Point(606, 6)
+        Me.cmdCaptre.Name = "cmdCaptre"
+        Me.cmdCaptre.Size = New System.Drawing.Size(110, 27)
+        Me.cmdCaptre.TabIndex = 33
+        Me.cmdCaptre.Text = "ถ่ายภาพ"
+        Me.cmdCaptre.UseVisualStyleBackColor = True
+        '
         'Label26
         '
         Me.Label26.Location = New System.Drawing.Point(246, 22)
@@ -512,6 +553,8 @@ Partial Class frmHome
         'TabPage4
         '
         Me.TabPage4.Controls.Add(Me.cmdAddPerson)
+        Me.TabPage4.Controls.Add(Me.cmdPicture)
+        Me.TabPage4.Controls.Add(Me.cmdCaptre)
         Me.TabPage4.Controls.Add(Me.TextBox1)
         Me.TabPage4.Controls.Add(Me.Label13)
         Me.TabPage4.Controls.Add(Me.ListView2)
@@ -759,6 +802,8 @@ Partial Class frmHome
         Me.TabPage2.Controls.Add(Me.Label18)
         Me.TabPage2.Controls.Add(Me.lblHEADID)
         Me.TabPage2.Controls.Add(Me.lblVHVID)
+        Me.TabPage2.Controls.Add(Me.cmdHEADID)
+        Me.TabPage2.Controls.Add(Me.cmdVHVID)
         Me.TabPage2.Controls.Add(Me.txtFamilyVola)
         Me.TabPage2.Controls.Add(Me.Label17)
         Me.TabPage2.Controls.Add(Me.txtLATITUDE)

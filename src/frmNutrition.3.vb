@@ -164,7 +164,7 @@ Partial Public Class frmNutrition
                 ' not checked.
                 If txtDATE_SERV.Text.Replace("/", "").Replace("_", "") <> "" Then
                     If CheckDate(txtDATE_SERV.Text) = False Then
-                        MessageBox.Show("บันทึกวันที่ไม่ถูกต้อง!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                        MessageBox.Show("บันทึกวันที่ไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         ' The field is cleared before CheckData runs. CheckData does not test the
                         ' date, so the form's valid state does not depend on it.
                         txtDATE_SERV.Clear()
@@ -182,7 +182,7 @@ Partial Public Class frmNutrition
                         ' and is passed on as "20240615".
                         Dim xAd As Date = xAs.AddYears(-543)
                         If CheckDateToday(xAd.ToString("yyyyMMdd")) = False Then
-                            MessageBox.Show("บันทึกวันที่มากกว่าวันปัจจุบัน!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                            MessageBox.Show("บันทึกวันที่มากกว่าวันปัจจุบัน!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                             txtDATE_SERV.Clear()
                             txtDATE_SERV.Select()
                             CheckData()
@@ -205,7 +205,7 @@ Partial Public Class frmNutrition
         If txtDATE_SERV.Text.Replace("/", "").Replace("_", "") <> "" Then
 
             If CheckDate(txtDATE_SERV.Text) = False Then
-                MessageBox.Show("บันทึกวันที่ไม่ถูกต้อง!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                MessageBox.Show("บันทึกวันที่ไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 txtDATE_SERV.Clear()
                 CheckData()
                 Exit Sub
@@ -214,7 +214,7 @@ Partial Public Class frmNutrition
                 xAs = txtDATE_SERV.Text
                 Dim xAd As Date = xAs.AddYears(-543)
                 If CheckDateToday(xAd.ToString("yyyyMMdd")) = False Then
-                    MessageBox.Show("บันทึกวันที่มากกว่าวันปัจจุบัน!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                    MessageBox.Show("บันทึกวันที่มากกว่าวันปัจจุบัน!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     txtDATE_SERV.Clear()
                     CheckData()
                     Exit Sub
@@ -268,7 +268,7 @@ Partial Public Class frmNutrition
                     ' state stay as they were.
                     txtWEIGHT.Text = CDbl(txtWEIGHT.Text).ToString("##0.0")
                 Catch ex As Exception
-                    MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                    MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     txtWEIGHT.SelectAll()
                     Exit Sub
                 End Try
@@ -293,7 +293,7 @@ Partial Public Class frmNutrition
             CheckData()
 
         Catch ex As Exception
-            MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+            MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
             txtWEIGHT.SelectAll()
             Exit Sub
         End Try
@@ -312,19 +312,19 @@ Partial Public Class frmNutrition
                     ' values pass this step, and CheckData then marks them invalid because they
                     ' are not above 0.
                     If CInt(txtHEIGHT.Text) > 300 Then
-                        MessageBox.Show("ส่วนสูงมากกว่า 3 เมตร!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                        MessageBox.Show("ส่วนสูงมากกว่า 3 เมตร!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         txtHEIGHT.SelectAll()
                         Exit Sub
                     End If
 
                     If CInt(txtHEIGHT.Text) > 0 And CInt(txtHEIGHT.Text) < 20 Then
-                        MessageBox.Show("ส่วนสูงน้อยกว่า 20 เซนติเมตร!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                        MessageBox.Show("ส่วนสูงน้อยกว่า 20 เซนติเมตร!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         txtHEIGHT.SelectAll()
                         Exit Sub
                     End If
 
                 Catch ex As Exception
-                    MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                    MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     txtHEIGHT.SelectAll()
                     Exit Sub
                 End Try
@@ -344,13 +344,13 @@ Partial Public Class frmNutrition
             txtHEIGHT.Text = CInt(txtHEIGHT.Text).ToString("##0")
 
             If CInt(txtHEIGHT.Text) > 300 Then
-                MessageBox.Show("ส่วนสูงมากกว่า 3 เมตร!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                MessageBox.Show("ส่วนสูงมากกว่า 3 เมตร!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 txtHEIGHT.SelectAll()
                 Exit Sub
             End If
 
             If CInt(txtHEIGHT.Text) > 0 And CInt(txtHEIGHT.Text) < 20 Then
-                MessageBox.Show("ส่วนสูงน้อยกว่า 20 เซนติเมตร!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                MessageBox.Show("ส่วนสูงน้อยกว่า 20 เซนติเมตร!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 txtHEIGHT.SelectAll()
                 Exit Sub
             End If
@@ -358,7 +358,7 @@ Partial Public Class frmNutrition
             CheckData()
 
         Catch ex As Exception
-            MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+            MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
             txtHEIGHT.SelectAll()
             Exit Sub
         End Try
@@ -374,7 +374,7 @@ Partial Public Class frmNutrition
                     txtHEADCIRCUM.Text = CInt(txtHEADCIRCUM.Text).ToString("##0")
                     CheckData()
                 Catch ex As Exception
-                    MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                    MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     txtHEADCIRCUM.SelectAll()
                     Exit Sub
                 End Try
@@ -394,7 +394,7 @@ Partial Public Class frmNutrition
             txtHEADCIRCUM.Text = CInt(txtHEADCIRCUM.Text).ToString("##0")
             CheckData()
         Catch ex As Exception
-            MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+            MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
             txtHEADCIRCUM.SelectAll()
             Exit Sub
         End Try
@@ -487,7 +487,7 @@ Partial Public Class frmNutrition
                 ' And does not short-circuit, so CheckHOSP is called even for an empty code. Its
                 ' result only matters when text is present.
                 If txtPPPLACE.Text.Replace("_", "") <> "" And CheckHOSP(txtPPPLACE.Text) = False Then
-                    MessageBox.Show("บันทึกรหัสหน่วยบริการไม่ถูกต้อง!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                    MessageBox.Show("บันทึกรหัสหน่วยบริการไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     txtPPPLACE.BackColor = Color.LightPink
                     txtPPPLACE.Select()
                     txtPPPLACE.SelectAll()
@@ -507,7 +507,7 @@ Partial Public Class frmNutrition
 
     Private Sub txtPPPLACE_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPPPLACE.Leave
         If txtPPPLACE.Text.Replace("_", "") <> "" And CheckHOSP(txtPPPLACE.Text) = False Then
-            MessageBox.Show("บันทึกรหัสหน่วยบริการไม่ถูกต้อง!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+            MessageBox.Show("บันทึกรหัสหน่วยบริการไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
             txtPPPLACE.BackColor = Color.LightPink
             txtPPPLACE.Select()
             txtPPPLACE.SelectAll()
@@ -527,7 +527,7 @@ Partial Public Class frmNutrition
                     If CheckPROVIDER(txtPROVIDER.Text) = True Then
                         cboPROVIDER.SelectedValue = txtPROVIDER.Text
                     Else
-                        MessageBox.Show("บันทึกผู้ให้บริการไม่ถูกต้อง!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                        MessageBox.Show("บันทึกผู้ให้บริการไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         txtPROVIDER.SelectAll()
                         Exit Sub
                     End If
@@ -553,7 +553,7 @@ Partial Public Class frmNutrition
             If CheckPROVIDER(txtPROVIDER.Text) = True Then
                 cboPROVIDER.SelectedValue = txtPROVIDER.Text
             Else
-                MessageBox.Show("บันทึกผู้ให้บริการไม่ถูกต้อง!!!", vProgram, vbOKOnly, MessageBoxIcon.Error)
+                MessageBox.Show("บันทึกผู้ให้บริการไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 txtPROVIDER.SelectAll()
                 Exit Sub
             End If

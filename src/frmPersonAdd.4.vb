@@ -524,13 +524,13 @@ Partial Public Class frmPersonAdd
     End Sub
 
     ''' <summary>
-    ''' Only a MaskedTextBox or TextBox placed directly on the person tab is cleared. The
+    ''' Only a MaskedTextBox or TextBox placed directly on the person tab or the form is cleared. The
     ''' exact-type test skips subclasses. Combos and nested containers keep their values, so labels
     ''' are reset by hand below.
     ''' </summary>
     Private Sub ClearData()
 
-        For Each c As Control In TabPage1.Controls
+        For Each c As Control In TabPage1.Controls.Cast(Of Control)().Concat(Controls.Cast(Of Control)())
             Dim m1 As MaskedTextBox = Nothing
             If c.GetType Is GetType(MaskedTextBox) Then
                 m1 = DirectCast(c, MaskedTextBox)
@@ -1523,8 +1523,8 @@ Partial Public Class frmPersonAdd
                         chkDelete.Checked = False
                         Exit Sub
                     End If
-                    ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_death", " STATUS_AF = '8', D_UPDATE = '" & date1 & "',USER_REC = '" & vUSERID & "' ", "PID = '" & pPID & "'")
-                    ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_person", " DISCHARGE = '9',DDISCHARGE = '', D_UPDATE = '" & date1 & "',USER_REC = '" & vUSERID & "' ", "PID = '" & pPID & "'")
+                    ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_death", " STATUS_AF = '8', D_UPDATE = '" & date1 & "',USER_REC = '" & vUSERID & "' ", "PID = '" & SqlText(txtPID.Text) & "'")
+                    ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_person", " DISCHARGE = '9',DDISCHARGE = '', D_UPDATE = '" & date1 & "',USER_REC = '" & vUSERID & "' ", "PID = '" & SqlText(txtPID.Text) & "'")
                     strQuery = "{#HOSPCODE#:#" & vHcode & "#,#PID#:#" & txtPID.Text & "#,#EDITOR_CID#:#" & strProviderCID & "#}"
                     ClsBusinessEntity.Lc_BusinessEntity.Insertm_table("m_data_correct (HOSPCODE,TABLENAME,DATA_CORRECT,D_UPDATE,STATUS_AF)", "'" & vHcode & "','DEATH','" & SqlText(strQuery) & "','" & date1 & "','1'")
                     Call ClearDataDeath()
@@ -1568,15 +1568,15 @@ Partial Public Class frmPersonAdd
                 End If
                 'txtDDISCHARGE
                 dateDIPCH = ""
-                ClsBusinessEntity.Lc_BusinessEntity.Delete_table("m_death", " WHERE ROWID = '" & pROWID & "'")
-                If tmpUpdate <> True Then
+                ' The person's own death row decides between insert and update on this form.
+                Dim dsDeath As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("PID", "m_death", " WHERE PID = '" & SqlText(txtPID.Text) & "' AND STATUS_AF <> '8'")
+                If dsDeath.Tables(0).Rows.Count = 0 Then
                     ClsBusinessEntity.Lc_BusinessEntity.Insertm_table("m_death (HOSPCODE,PID,HOSPDEATH,DDEATH,CDEATH_A,CDEATH_B,CDEATH_C,CDEATH_D,ODISEASE,CDEATH,PREGDEATH,PDEATH,PROVIDER,D_UPDATE,USER_REC,STATUS_AF)", "'" & vHcode & "','" & SqlText(txtPID.Text) & "','" & strHOSPDEATH & "','" & dateDDEATH & "','" & ICD10_A & "','" & ICD10_B & "','" & ICD10_C & "','" & ICD10_D & "','" & ICD10_E & "','" & strSTATUS_DATA & "','" & strPREGDEATH & "','" & strPDEATH & "','" & strPROVIDER & "','" & date1 & "','" & vUSERID & "','2'")
                     ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_person", "DISCHARGE = '1',DDISCHARGE = '" & dateCDEATH & "',USER_REC = '" & vUSERID & "',D_UPDATE = '" & date1 & "',STATUS_AF = '2'", "PID = '" & SqlText(txtPID.Text) & "'")
                     ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_chronic A JOIN m_death B ON(A.PID = B.PID) ", "TYPEDISCH = '02',DATE_DISCH = DDEATH,A.STATUS_AF  = '2' ", " A.PID = B.PID AND A.PID = '" & SqlText(txtPID.Text) & "' ")
-                    tmpUpdate = True
                 Else
                     ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_death", "HOSPDEATH = '" & strHOSPDEATH & "',DDEATH = '" & dateDDEATH & "',CDEATH_A = '" & ICD10_A & "',CDEATH_B = '" & ICD10_B & "',CDEATH_C = '" & ICD10_C & "',CDEATH_D = '" & ICD10_D & "',ODISEASE = '" & ICD10_E & "',CDEATH = '" & strSTATUS_DATA & "',PREGDEATH = '" & strPREGDEATH & "',PDEATH = '" & strPDEATH & "',PROVIDER = '" & strPROVIDER & "',USER_REC = '" & vUSERID & "',D_UPDATE = '" & date1 & "',STATUS_AF = '2'", "PID = '" & SqlText(txtPID.Text) & "'")
-                    ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_person", "DISCHARGE = '1',DDISCHARGE = '" & dateCDEATH & "',USER_REC = '" & vUSERID & "',D_UPDATE = '" & date1 & "',STATUS_AF = '2'", "PID = '" & pPID & "'")
+                    ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_person", "DISCHARGE = '1',DDISCHARGE = '" & dateCDEATH & "',USER_REC = '" & vUSERID & "',D_UPDATE = '" & date1 & "',STATUS_AF = '2'", "PID = '" & SqlText(txtPID.Text) & "'")
                     ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_chronic A JOIN m_death B ON(A.PID = B.PID) ", "TYPEDISCH = '02',DATE_DISCH = DDEATH,A.STATUS_AF  = '2' ", " A.PID = B.PID AND A.PID = '" & SqlText(txtPID.Text) & "' ")
                 End If
                 MessageBox.Show("บันทึกข้อมูลเรียบร้อยแล้ว", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1591,10 +1591,8 @@ Partial Public Class frmPersonAdd
         Dim ds1 As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("*", "m_drugallergy A JOIN m_person B ON(A.PID = B.PID)", " WHERE A.PID = '" & SqlText(txtPID.Text) & "' AND  A.STATUS_AF <> '8' ")
         If ds1.Tables(0).Rows.Count > 0 Then
             Call DisplayDataDrug(ds1)
-            ' "#,##0" groups thousands, so 1234 shows as 1,234.
-            Label2.Text = "จำนวน " + (ds1.Tables(0).Rows.Count).ToString("#,##0") + " รายการ"
         Else
-            Label2.Text = "จำนวน 0 รายการ"
+            ListView1.Items.Clear()
         End If
 
     End Sub
@@ -2336,8 +2334,8 @@ Partial Public Class frmPersonAdd
                     ' Same year conversion as in SaveData: the sysdate year minus 543, followed by
                     ' the remaining 10 digits.
                     Dim vDay As String = (CDbl(ClsBusiness.Lc_Business.MySQL_Sysdate().ToString.Substring(0, 4)) - 543) & ClsBusiness.Lc_Business.MySQL_Sysdate().ToString.Substring(4, 10)
-                    ' Imported rows are stored under this facility's code and pPID, with STATUS_AF
-                    ' '1'.
+                    ' Imported rows are stored under this facility's code and the person's PID,
+                    ' with STATUS_AF '1'.
                     Call ClsBusinessEntity.Lc_BusinessEntity.Insertm_table("m_drugallergy (HOSPCODE,PID,DATERECORD,DRUGALLERGY,DNAME,TYPEDX,ALEVEL,SYMPTOM,INFORMANT,INFORMHOSP,D_UPDATE,USER_REC,STATUS_AF)", "" & _
                                                          "'" & SqlText(ModVariable.vHcode) & "','" & SqlText(txtPID.Text) & "','" & SqlText(ds1.Tables(0).Rows(j).Item("DATERECORD")) & "','" & SqlText(ds1.Tables(0).Rows(j).Item("DRUGALLERGY")) & "','" & SqlText(ds1.Tables(0).Rows(j).Item("DNAME")) & "','" & SqlText(ds1.Tables(0).Rows(j).Item("TYPEDX")) & "'" & _
                                                                        ",'" & SqlText(ds1.Tables(0).Rows(j).Item("ALEVEL")) & "','" & SqlText(ds1.Tables(0).Rows(j).Item("SYMPTOM")) & "','" & SqlText(ds1.Tables(0).Rows(j).Item("INFORMANT")) & "','" & SqlText(ds1.Tables(0).Rows(j).Item("INFORMHOSP")) & "','" & vDay & "','" & SqlText(ModVariable.vUSERID) & "','1'")
@@ -2381,7 +2379,6 @@ Partial Public Class frmPersonAdd
         ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_drugallergy", " STATUS_AF = '8', D_UPDATE = '" & DT & "',USER_REC = '" & vUSERID & "' ", "ROWID = '" & tmpROWID & "'")
 
         ' After a delete, only adding stays enabled until another row is loaded.
-        cmdSave.Enabled = False
         cmdDelDrug.Enabled = False
         cmdAddDrug.Enabled = True
 
@@ -2765,8 +2762,8 @@ Partial Public Class frmPersonAdd
             ' characters (MMddHHmmss) are kept. Example: "25670115093000" becomes
             ' "20240115093000".
             Dim vSysDate As String = ((ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(0, 4)) - 543) & ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(4, 10)
-            ' Update versus insert is decided again here from rows not marked STATUS_AF '8', not
-            ' from the flag set by ShowData.
+            ' Update versus insert is decided here from the person's rows not marked STATUS_AF
+            ' '8'.
             Dim ds As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("PID", "m_card", " WHERE PID= '" & MySqlHelper.EscapeString(txtPID.Text) & "' AND STATUS_AF <> '8' ")
             If ds.Tables(0).Rows.Count > 0 Then
                 tmpCardUpdate = True
@@ -2775,7 +2772,7 @@ Partial Public Class frmPersonAdd
             End If
             If tmpCardUpdate Then
                 Try
-                    ' The update is keyed on the ROWID remembered by ShowData.
+                    ' The update is keyed on the person's card row.
                     ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_card", " INSTYPE_NEW = '" & vINSTYPE_NEW & "' " & _
                                                                 ",INSTYPE_OLD = '" & vINSTYPE_OLD & "'" & _
                                                                 ",INSID = '" & vINSID & "'" & _
@@ -2785,7 +2782,7 @@ Partial Public Class frmPersonAdd
                                                                 ",SUB = '" & vSUB & "'" & _
                                                                 ",D_UPDATE = '" & vSysDate & "'" & _
                                                                 ",USER_REC = '" & MySqlHelper.EscapeString(vUSERID) & "'" & _
-                                                                ",STATUS_AF = '2'", "ROWID = '" & MySqlHelper.EscapeString(tmpRowCardID) & "'")
+                                                                ",STATUS_AF = '2'", "PID = '" & MySqlHelper.EscapeString(txtPID.Text) & "' AND STATUS_AF <> '8'")
 
                     MessageBox.Show("บันทึกข้อมูลเรียบร้อยแล้ว", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Information)
 

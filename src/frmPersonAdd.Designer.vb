@@ -1107,4 +1107,1534 @@ Partial Class frmPersonAdd
         Me.txtALEVEL.HidePromptOnLeave = True
         Me.txtALEVEL.Location = New System.Drawing.Point(177, 99)
     End Sub
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'The designer code stands in four parts; InitializeComponent runs them in order.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        InitializeComponentPart1()
+        InitializeComponentPart2()
+        InitializeComponentPart3()
+        InitializeComponentPart4()
+    End Sub
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponentPart1()
+        Me.components = New System.ComponentModel.Container()
+        Me.txtCHILD = New System.Windows.Forms.MaskedTextBox()
+        Me.cmdDelChild = New System.Windows.Forms.Button()
+        Me.cmdAddChild = New System.Windows.Forms.Button()
+        Me.Button10 = New System.Windows.Forms.Button()
+        Me.cmdMap = New System.Windows.Forms.Button()
+        Me.TabControl1 = New System.Windows.Forms.TabControl()
+        Me.TabPage1 = New System.Windows.Forms.TabPage()
+        Me.Label25 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.txtCID = New System.Windows.Forms.MaskedTextBox()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.txtPrename = New System.Windows.Forms.MaskedTextBox()
+        Me.txtName = New System.Windows.Forms.TextBox()
+        Me.cboPrename = New System.Windows.Forms.ComboBox()
+        Me.txtLName = New System.Windows.Forms.TextBox()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.Label27 = New System.Windows.Forms.Label()
+        Me.txtRHGROUP = New System.Windows.Forms.MaskedTextBox()
+        Me.optRHOGROUP2 = New System.Windows.Forms.RadioButton()
+        Me.optRHOGROUP1 = New System.Windows.Forms.RadioButton()
+        Me.cboABOGROUP = New System.Windows.Forms.ComboBox()
+        Me.Label26 = New System.Windows.Forms.Label()
+        Me.chkVHVID = New System.Windows.Forms.CheckBox()
+        Me.TabPage3 = New System.Windows.Forms.TabPage()
+        Me.optDISCHARGE4 = New System.Windows.Forms.RadioButton()
+        Me.optDISCHARGE3 = New System.Windows.Forms.RadioButton()
+        Me.optDISCHARGE2 = New System.Windows.Forms.RadioButton()
+        Me.optDISCHARGE1 = New System.Windows.Forms.RadioButton()
+        Me.DateTimePicker3 = New System.Windows.Forms.DateTimePicker()
+        Me.txtDISCHARGE = New System.Windows.Forms.MaskedTextBox()
+        Me.Label22 = New System.Windows.Forms.Label()
+        Me.cmdDDISCHARGE = New System.Windows.Forms.Button()
+        Me.txtDDISCHARGE = New System.Windows.Forms.MaskedTextBox()
+        Me.Label31 = New System.Windows.Forms.Label()
+        Me.TabPage4 = New System.Windows.Forms.TabPage()
+        Me.txtPREGDEATH = New System.Windows.Forms.MaskedTextBox()
+        Me.Label45 = New System.Windows.Forms.Label()
+        Me.GroupDeath = New System.Windows.Forms.GroupBox()
+        Me.lblCDEATH = New System.Windows.Forms.Label()
+        Me.txtCDEATH = New System.Windows.Forms.TextBox()
+        Me.lblODISEASE = New System.Windows.Forms.Label()
+        Me.txtODISEASE = New System.Windows.Forms.TextBox()
+        Me.Label43 = New System.Windows.Forms.Label()
+        Me.Label44 = New System.Windows.Forms.Label()
+        Me.lblCDEATH_D = New System.Windows.Forms.Label()
+        Me.txtCDEATH_D = New System.Windows.Forms.TextBox()
+        Me.lblCDEATH_C = New System.Windows.Forms.Label()
+        Me.txtCDEATH_C = New System.Windows.Forms.TextBox()
+        Me.Label39 = New System.Windows.Forms.Label()
+        Me.Label40 = New System.Windows.Forms.Label()
+        Me.lblCDEATH_B = New System.Windows.Forms.Label()
+        Me.txtCDEATH_B = New System.Windows.Forms.TextBox()
+        Me.lblCDEATH_A = New System.Windows.Forms.Label()
+        Me.txtCDEATH_A = New System.Windows.Forms.TextBox()
+        Me.Label34 = New System.Windows.Forms.Label()
+        Me.Label33 = New System.Windows.Forms.Label()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.optPDEATH2 = New System.Windows.Forms.RadioButton()
+        Me.optPDEATH1 = New System.Windows.Forms.RadioButton()
+        Me.txtPDEATH = New System.Windows.Forms.MaskedTextBox()
+        Me.Label46 = New System.Windows.Forms.Label()
+        Me.optPREGDEATH9 = New System.Windows.Forms.RadioButton()
+        Me.optPREGDEATH4 = New System.Windows.Forms.RadioButton()
+        Me.optPREGDEATH3 = New System.Windows.Forms.RadioButton()
+        Me.optPREGDEATH2 = New System.Windows.Forms.RadioButton()
+        Me.optPREGDEATH1 = New System.Windows.Forms.RadioButton()
+        Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.TabPage5 = New System.Windows.Forms.TabPage()
+        Me.cmdPicture = New System.Windows.Forms.Button()
+        Me.ListView1 = New System.Windows.Forms.ListView()
+        Me.txtINFORMANT = New System.Windows.Forms.MaskedTextBox()
+        Me.cboINFORMANT = New System.Windows.Forms.ComboBox()
+        Me.Label53 = New System.Windows.Forms.Label()
+        Me.txtSYMPTOM = New System.Windows.Forms.MaskedTextBox()
+        Me.cboSYMPTOM = New System.Windows.Forms.ComboBox()
+        Me.Label52 = New System.Windows.Forms.Label()
+        Me.txtALEVEL = New System.Windows.Forms.MaskedTextBox()
+        Me.cboALEVEL = New System.Windows.Forms.ComboBox()
+        Me.Label51 = New System.Windows.Forms.Label()
+        Me.txtTYPEDX = New System.Windows.Forms.MaskedTextBox()
+        Me.cboTYPEDX = New System.Windows.Forms.ComboBox()
+        Me.Label50 = New System.Windows.Forms.Label()
+        Me.txtDRUGALLERGY = New System.Windows.Forms.MaskedTextBox()
+        Me.DateTimePicker4 = New System.Windows.Forms.DateTimePicker()
+        Me.txtDATERECORD = New System.Windows.Forms.MaskedTextBox()
+        Me.Label48 = New System.Windows.Forms.Label()
+        Me.Label47 = New System.Windows.Forms.Label()
+        Me.Label32 = New System.Windows.Forms.Label()
+        Me.cmdSearchInform = New System.Windows.Forms.Button()
+        Me.lblINFORMHOSP = New System.Windows.Forms.Label()
+        Me.txtINFORMHOSP = New System.Windows.Forms.MaskedTextBox()
+        Me.Label54 = New System.Windows.Forms.Label()
+        Me.cmdSearchSUB = New System.Windows.Forms.Button()
+        Me.lblSUB = New System.Windows.Forms.Label()
+        Me.txtSUB = New System.Windows.Forms.MaskedTextBox()
+        Me.Label63 = New System.Windows.Forms.Label()
+        Me.cmdSearchMAIN = New System.Windows.Forms.Button()
+        Me.lblMAIN = New System.Windows.Forms.Label()
+        Me.txtMAIN = New System.Windows.Forms.MaskedTextBox()
+        Me.Label61 = New System.Windows.Forms.Label()
+        Me.DateTimePicker6 = New System.Windows.Forms.DateTimePicker()
+        Me.cmdCld6 = New System.Windows.Forms.Button()
+        Me.txtEXPIREDATE = New System.Windows.Forms.MaskedTextBox()
+        Me.Label59 = New System.Windows.Forms.Label()
+        Me.DateTimePicker5 = New System.Windows.Forms.DateTimePicker()
+        Me.cndCld5 = New System.Windows.Forms.Button()
+        Me.txtSTARTDATE = New System.Windows.Forms.MaskedTextBox()
+        Me.Label58 = New System.Windows.Forms.Label()
+        Me.cboINSTYPE_OLD = New System.Windows.Forms.ComboBox()
+        Me.Label57 = New System.Windows.Forms.Label()
+        Me.txtINSID = New System.Windows.Forms.TextBox()
+        Me.Label56 = New System.Windows.Forms.Label()
+        Me.txtINSTYPE_NEW = New System.Windows.Forms.MaskedTextBox()
+        Me.cboINSTYPE_NEW = New System.Windows.Forms.ComboBox()
+        Me.Label55 = New System.Windows.Forms.Label()
+        Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.txtMSTATUS = New System.Windows.Forms.MaskedTextBox()
+        Me.cboMSTATUS = New System.Windows.Forms.ComboBox()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.txtRACE = New System.Windows.Forms.MaskedTextBox()
+        Me.cboRACE = New System.Windows.Forms.ComboBox()
+        Me.Label15 = New System.Windows.Forms.Label()
+        Me.txtEDUCATION = New System.Windows.Forms.MaskedTextBox()
+        Me.cboEDUCATION = New System.Windows.Forms.ComboBox()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.txtRELIGION = New System.Windows.Forms.MaskedTextBox()
+        Me.cboRELIGION = New System.Windows.Forms.ComboBox()
+        Me.cboTYPEAREA = New System.Windows.Forms.ComboBox()
+        Me.Label30 = New System.Windows.Forms.Label()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.txtTYPEAREA = New System.Windows.Forms.MaskedTextBox()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.txtNATION = New System.Windows.Forms.MaskedTextBox()
+        Me.cboNATION = New System.Windows.Forms.ComboBox()
+        Me.txtOCCUPATION_NEW = New System.Windows.Forms.MaskedTextBox()
+        Me.cboOCCUPATION_NEW = New System.Windows.Forms.ComboBox()
+        Me.DateTimePicker1 = New System.Windows.Forms.DateTimePicker()
+        Me.txtBirth = New System.Windows.Forms.MaskedTextBox()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.cboSEX = New System.Windows.Forms.ComboBox()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.chkNoCID = New System.Windows.Forms.CheckBox()
+        Me.txtPID = New System.Windows.Forms.TextBox()
+        Me.txtHN = New System.Windows.Forms.TextBox()
+        Me.lblUpdate = New System.Windows.Forms.Label()
+        Me.lblCIDError = New System.Windows.Forms.Label()
+        Me.cboVSTATUS = New System.Windows.Forms.ComboBox()
+        Me.Label21 = New System.Windows.Forms.Label()
+        Me.txtABOGROUP = New System.Windows.Forms.MaskedTextBox()
+        Me.txtVSTATUS = New System.Windows.Forms.MaskedTextBox()
+        Me.txtPASSPORT = New System.Windows.Forms.MaskedTextBox()
+        Me.Label29 = New System.Windows.Forms.Label()
+        Me.Label28 = New System.Windows.Forms.Label()
+        Me.txtLABOR = New System.Windows.Forms.MaskedTextBox()
+        Me.Label18 = New System.Windows.Forms.Label()
+        Me.txtCOUPLE = New System.Windows.Forms.MaskedTextBox()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.txtMOTHER = New System.Windows.Forms.MaskedTextBox()
+        Me.Label16 = New System.Windows.Forms.Label()
+        Me.txtFATHER = New System.Windows.Forms.MaskedTextBox()
+        Me.cmdCardSave = New System.Windows.Forms.Button()
+        Me.cmdSaveDeath = New System.Windows.Forms.Button()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.txtFSTATUS = New System.Windows.Forms.MaskedTextBox()
+        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.optFSTATUS2 = New System.Windows.Forms.RadioButton()
+        Me.optFSTATUS1 = New System.Windows.Forms.RadioButton()
+        Me.TabPage2 = New System.Windows.Forms.TabPage()
+        Me.cboLABOR = New System.Windows.Forms.ComboBox()
+        Me.txtSEX = New System.Windows.Forms.MaskedTextBox()
+        Me.chkAutoComplete = New System.Windows.Forms.CheckBox()
+        Me.cmdRefresh = New System.Windows.Forms.Button()
+        Me.txtHOUSE = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.txtHOUSETYPE = New System.Windows.Forms.MaskedTextBox()
+        Me.txtCHANGWAT = New System.Windows.Forms.MaskedTextBox()
+        Me.cboHOUSETYPE = New System.Windows.Forms.ComboBox()
+        Me.Label19 = New System.Windows.Forms.Label()
+        Me.Label20 = New System.Windows.Forms.Label()
+        Me.txtROOMNO = New System.Windows.Forms.TextBox()
+        Me.Label23 = New System.Windows.Forms.Label()
+        Me.Label24 = New System.Windows.Forms.Label()
+        Me.txtCONDO = New System.Windows.Forms.TextBox()
+        Me.txtAMPUR = New System.Windows.Forms.MaskedTextBox()
+        Me.Label64 = New System.Windows.Forms.Label()
+        Me.Label65 = New System.Windows.Forms.Label()
+        Me.txtSOISUB = New System.Windows.Forms.TextBox()
+        Me.Label66 = New System.Windows.Forms.Label()
+        Me.txtTAMBON = New System.Windows.Forms.MaskedTextBox()
+        Me.txtSOIMAIN = New System.Windows.Forms.TextBox()
+        Me.Label67 = New System.Windows.Forms.Label()
+        Me.Label68 = New System.Windows.Forms.Label()
+        Me.txtVILLAGE = New System.Windows.Forms.MaskedTextBox()
+        Me.txtROAD = New System.Windows.Forms.TextBox()
+        Me.Label69 = New System.Windows.Forms.Label()
+        Me.lblVILLANAME = New System.Windows.Forms.Label()
+        Me.txtVILLANAME = New System.Windows.Forms.TextBox()
+        Me.TabPage6 = New System.Windows.Forms.TabPage()
+        Me.txtHOUSENO_A = New System.Windows.Forms.TextBox()
+        Me.Label70 = New System.Windows.Forms.Label()
+        Me.txtHOUSETYPE_A = New System.Windows.Forms.MaskedTextBox()
+        Me.txtCHANGWat_A = New System.Windows.Forms.MaskedTextBox()
+        Me.cboHOUSETYPE_A = New System.Windows.Forms.ComboBox()
+        Me.Label71 = New System.Windows.Forms.Label()
+        Me.Label72 = New System.Windows.Forms.Label()
+        Me.txtROOMNO_A = New System.Windows.Forms.TextBox()
+        Me.Label73 = New System.Windows.Forms.Label()
+        Me.Label74 = New System.Windows.Forms.Label()
+        Me.txtCONDO_A = New System.Windows.Forms.TextBox()
+        Me.txtAMPUR_A = New System.Windows.Forms.MaskedTextBox()
+        Me.Label75 = New System.Windows.Forms.Label()
+        Me.Label76 = New System.Windows.Forms.Label()
+        Me.txtSOISUB_A = New System.Windows.Forms.TextBox()
+        Me.Label77 = New System.Windows.Forms.Label()
+        Me.txtTAMBON_A = New System.Windows.Forms.MaskedTextBox()
+        Me.txtSOIMAIN_A = New System.Windows.Forms.TextBox()
+        Me.Label78 = New System.Windows.Forms.Label()
+        Me.Label79 = New System.Windows.Forms.Label()
+        Me.txtVILLAGE_A = New System.Windows.Forms.MaskedTextBox()
+        Me.txtROAD_A = New System.Windows.Forms.TextBox()
+        Me.Label80 = New System.Windows.Forms.Label()
+        Me.Label81 = New System.Windows.Forms.Label()
+        Me.txtVILLANAME_A = New System.Windows.Forms.TextBox()
+        Me.Label82 = New System.Windows.Forms.Label()
+        Me.txtEMAIL = New System.Windows.Forms.TextBox()
+        Me.txtMOBILE = New System.Windows.Forms.MaskedTextBox()
+        Me.Label83 = New System.Windows.Forms.Label()
+        Me.txtTELEPHONE = New System.Windows.Forms.MaskedTextBox()
+        Me.Label84 = New System.Windows.Forms.Label()
+        Me.lblCHANGWat_A = New System.Windows.Forms.Label()
+        Me.lblAMPUR_A = New System.Windows.Forms.Label()
+        Me.lblTAMBON_A = New System.Windows.Forms.Label()
+        Me.lblCHANGWAT = New System.Windows.Forms.Label()
+        Me.lblAMPUR = New System.Windows.Forms.Label()
+        Me.lblTAMBON = New System.Windows.Forms.Label()
+        Me.cmdEditHome = New System.Windows.Forms.Button()
+        Me.cmdEditAddress = New System.Windows.Forms.Button()
+        Me.Label85 = New System.Windows.Forms.Label()
+        Me.txtADDRESSTYPE = New System.Windows.Forms.MaskedTextBox()
+        Me.optADDRESSTYPE2 = New System.Windows.Forms.RadioButton()
+        Me.optADDRESSTYPE1 = New System.Windows.Forms.RadioButton()
+        Me.cmdDelDrug = New System.Windows.Forms.Button()
+        Me.cmdAddDrug = New System.Windows.Forms.Button()
+        Me.cmdSearchDrugs = New System.Windows.Forms.Button()
+        Me.txtDNAME = New System.Windows.Forms.TextBox()
+        Me.Label49 = New System.Windows.Forms.Label()
+        Me.cmdMovin = New System.Windows.Forms.Button()
+        Me.DateTimePicker2 = New System.Windows.Forms.DateTimePicker()
+        Me.txtMOVEIN = New System.Windows.Forms.MaskedTextBox()
+        Me.Label60 = New System.Windows.Forms.Label()
+        Me.cmdAddPerson2 = New System.Windows.Forms.Button()
+        Me.cmdSave = New System.Windows.Forms.Button()
+        Me.chkHN = New System.Windows.Forms.CheckBox()
+        Me.cmdCDEATH = New System.Windows.Forms.Button()
+        Me.cmdODISEASE = New System.Windows.Forms.Button()
+        Me.cmdCDEATH_D = New System.Windows.Forms.Button()
+        Me.cmdCDEATH_C = New System.Windows.Forms.Button()
+        Me.cmdCDEATH_B = New System.Windows.Forms.Button()
+        Me.cmdCDEATH_A = New System.Windows.Forms.Button()
+        Me.DateTimePicker7 = New System.Windows.Forms.DateTimePicker()
+        Me.lblHOSPDEATH = New System.Windows.Forms.Label()
+        Me.txtDDEATH = New System.Windows.Forms.MaskedTextBox()
+        Me.txtHOSPDEATH = New System.Windows.Forms.MaskedTextBox()
+        Me.Label87 = New System.Windows.Forms.Label()
+        Me.Label86 = New System.Windows.Forms.Label()
+        Me.cmdDDEATH = New System.Windows.Forms.Button()
+        Me.cmdHospDeath = New System.Windows.Forms.Button()
+        Me.Label88 = New System.Windows.Forms.Label()
+        Me.txtOCCUPATION_OLD = New System.Windows.Forms.MaskedTextBox()
+        Me.cboOCCUPATION_OLD = New System.Windows.Forms.ComboBox()
+        Me.cmdSaveDischarge = New System.Windows.Forms.Button()
+        Me.txtPROVIDER = New System.Windows.Forms.TextBox()
+        Me.cboPROVIDER = New System.Windows.Forms.ComboBox()
+        Me.Label35 = New System.Windows.Forms.Label()
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
+        Me.chkDelete = New System.Windows.Forms.CheckBox()
+        Me.cmdRight = New System.Windows.Forms.Button()
+        Me.ListView2 = New System.Windows.Forms.ListView()
+        Me.Label37 = New System.Windows.Forms.Label()
+        Me.Label38 = New System.Windows.Forms.Label()
+        Me.cmdNHSO = New System.Windows.Forms.Button()
+        Me.txtOcupationDesc = New System.Windows.Forms.TextBox()
+        Me.txtINSTYPE_OLD = New System.Windows.Forms.TextBox()
+        Me.Button2 = New System.Windows.Forms.Button()
+        Me.Label41 = New System.Windows.Forms.Label()
+        Me.Button3 = New System.Windows.Forms.Button()
+        Me.lblCOUPLE = New System.Windows.Forms.TextBox()
+        Me.lblMOTHER = New System.Windows.Forms.TextBox()
+        Me.lblFATHER = New System.Windows.Forms.TextBox()
+        Me.ListView8 = New System.Windows.Forms.ListView()
+        Me.Label89 = New System.Windows.Forms.Label()
+        Me.txtRx_Remark = New System.Windows.Forms.TextBox()
+        Me.cmdHealthStatus = New System.Windows.Forms.Button()
+        Me.Label62 = New System.Windows.Forms.Label()
+        Me.Label90 = New System.Windows.Forms.Label()
+        Me.Label42 = New System.Windows.Forms.Label()
+        Me.Button4 = New System.Windows.Forms.Button()
+        Me.cmdOnline = New System.Windows.Forms.Button()
+        Me.Label91 = New System.Windows.Forms.Label()
+        Me.txtTel = New System.Windows.Forms.TextBox()
+        Me.txtProvider2 = New System.Windows.Forms.TextBox()
+        Me.cboProvider2 = New System.Windows.Forms.ComboBox()
+        Me.Label92 = New System.Windows.Forms.Label()
+        Me.cmdFinger = New System.Windows.Forms.Button()
+        Me.TabPage7 = New System.Windows.Forms.TabPage()
+        Me.Label93 = New System.Windows.Forms.Label()
+        Me.Label94 = New System.Windows.Forms.Label()
+        Me.ListView3 = New System.Windows.Forms.ListView()
+        Me.Button9 = New System.Windows.Forms.Button()
+        Me.txtCHILD_NAME = New System.Windows.Forms.TextBox()
+        Me.Label95 = New System.Windows.Forms.Label()
+        Me.TabControl1.SuspendLayout()
+        Me.TabPage1.SuspendLayout()
+        Me.TabPage2.SuspendLayout()
+        Me.TabPage3.SuspendLayout()
+        Me.TabPage4.SuspendLayout()
+        Me.TabPage5.SuspendLayout()
+        Me.TabPage6.SuspendLayout()
+        Me.TabPage7.SuspendLayout()
+        Me.GroupDeath.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'TabControl1
+        '
+        Me.TabControl1.Controls.Add(Me.TabPage1)
+        Me.TabControl1.Controls.Add(Me.TabPage2)
+        Me.TabControl1.Controls.Add(Me.TabPage3)
+        Me.TabControl1.Controls.Add(Me.TabPage4)
+        Me.TabControl1.Controls.Add(Me.TabPage5)
+        Me.TabControl1.Controls.Add(Me.TabPage6)
+        Me.TabControl1.Controls.Add(Me.TabPage7)
+        Me.TabControl1.ImageList = Me.ImageList1
+        Me.TabControl1.Location = New System.Drawing.Point(12, 150)
+        Me.TabControl1.Name = "TabControl1"
+        Me.TabControl1.SelectedIndex = 0
+        Me.TabControl1.Size = New System.Drawing.Size(861, 532)
+        Me.TabControl1.TabIndex = 20
+        '
+        'TabPage1
+        '
+        Me.TabPage1.Controls.Add(Me.txtSEX)
+        Me.TabPage1.Controls.Add(Me.Label8)
+        Me.TabPage1.Controls.Add(Me.txtOcupationDesc)
+        Me.TabPage1.Controls.Add(Me.Label88)
+        Me.TabPage1.Controls.Add(Me.txtOCCUPATION_OLD)
+        Me.TabPage1.Controls.Add(Me.cboOCCUPATION_OLD)
+        Me.TabPage1.Controls.Add(Me.Label7)
+        Me.TabPage1.Controls.Add(Me.txtMSTATUS)
+        Me.TabPage1.Controls.Add(Me.cboMSTATUS)
+        Me.TabPage1.Controls.Add(Me.Label15)
+        Me.TabPage1.Controls.Add(Me.txtEDUCATION)
+        Me.TabPage1.Controls.Add(Me.cboEDUCATION)
+        Me.TabPage1.Controls.Add(Me.Label13)
+        Me.TabPage1.Controls.Add(Me.txtNATION)
+        Me.TabPage1.Controls.Add(Me.cboNATION)
+        Me.TabPage1.Controls.Add(Me.Label9)
+        Me.TabPage1.Controls.Add(Me.txtRACE)
+        Me.TabPage1.Controls.Add(Me.cboRACE)
+        Me.TabPage1.Controls.Add(Me.Label14)
+        Me.TabPage1.Controls.Add(Me.txtRELIGION)
+        Me.TabPage1.Controls.Add(Me.cboRELIGION)
+        Me.TabPage1.Controls.Add(Me.Label30)
+        Me.TabPage1.Controls.Add(Me.txtTYPEAREA)
+        Me.TabPage1.Controls.Add(Me.cboTYPEAREA)
+        Me.TabPage1.Controls.Add(Me.Label21)
+        Me.TabPage1.Controls.Add(Me.txtVSTATUS)
+        Me.TabPage1.Controls.Add(Me.cboVSTATUS)
+        Me.TabPage1.Controls.Add(Me.Label1)
+        Me.TabPage1.Controls.Add(Me.txtFSTATUS)
+        Me.TabPage1.Controls.Add(Me.Panel2)
+        Me.TabPage1.Controls.Add(Me.txtABOGROUP)
+        Me.TabPage1.Controls.Add(Me.Label18)
+        Me.TabPage1.Controls.Add(Me.txtLABOR)
+        Me.TabPage1.Controls.Add(Me.cboLABOR)
+        Me.TabPage1.Controls.Add(Me.Label28)
+        Me.TabPage1.Controls.Add(Me.txtPASSPORT)
+        Me.TabPage1.Controls.Add(Me.Label60)
+        Me.TabPage1.Controls.Add(Me.txtMOVEIN)
+        Me.TabPage1.Controls.Add(Me.cmdMovin)
+        Me.TabPage1.Controls.Add(Me.DateTimePicker2)
+        Me.TabPage1.Controls.Add(Me.Label16)
+        Me.TabPage1.Controls.Add(Me.txtFATHER)
+        Me.TabPage1.Controls.Add(Me.lblFATHER)
+        Me.TabPage1.Controls.Add(Me.Label17)
+        Me.TabPage1.Controls.Add(Me.txtMOTHER)
+        Me.TabPage1.Controls.Add(Me.lblMOTHER)
+        Me.TabPage1.Controls.Add(Me.Label29)
+        Me.TabPage1.Controls.Add(Me.txtCOUPLE)
+        Me.TabPage1.Controls.Add(Me.lblCOUPLE)
+        Me.TabPage1.Controls.Add(Me.Button10)
+        Me.TabPage1.Controls.Add(Me.Label91)
+        Me.TabPage1.Controls.Add(Me.txtTel)
+        Me.TabPage1.Controls.Add(Me.cmdHealthStatus)
+        Me.TabPage1.Controls.Add(Me.txtOCCUPATION_NEW)
+        Me.TabPage1.Controls.Add(Me.cboOCCUPATION_NEW)
+        Me.TabPage1.Controls.Add(Me.DateTimePicker1)
+        Me.TabPage1.Controls.Add(Me.txtBirth)
+        Me.TabPage1.Controls.Add(Me.Label11)
+        Me.TabPage1.Controls.Add(Me.cboSEX)
+        Me.TabPage1.Controls.Add(Me.Label12)
+        Me.TabPage1.Controls.Add(Me.chkVHVID)
+        Me.TabPage1.Controls.Add(Me.Label27)
+        Me.TabPage1.Controls.Add(Me.txtRHGROUP)
+        Me.TabPage1.Controls.Add(Me.optRHOGROUP2)
+        Me.TabPage1.Controls.Add(Me.optRHOGROUP1)
+        Me.TabPage1.Controls.Add(Me.cboABOGROUP)
+        Me.TabPage1.Controls.Add(Me.Label26)
+        Me.TabPage1.ImageIndex = 0
+        Me.TabPage1.Location = New System.Drawing.Point(4, 26)
+        Me.TabPage1.Name = "TabPage1"
+        Me.TabPage1.Size = New System.Drawing.Size(853, 502)
+        Me.TabPage1.TabIndex = 0
+        Me.TabPage1.Text = "ข้อมูลบุคคล"
+        Me.TabPage1.UseVisualStyleBackColor = True
+        '
+        'txtSEX
+        '
+        Me.txtSEX.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtSEX.HidePromptOnLeave = True
+        Me.txtSEX.Location = New System.Drawing.Point(137, 11)
+        Me.txtSEX.Mask = "0"
+        Me.txtSEX.Name = "txtSEX"
+        Me.txtSEX.Size = New System.Drawing.Size(45, 25)
+        Me.txtSEX.TabIndex = 100
+        Me.txtSEX.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label8
+        '
+        Me.Label8.Location = New System.Drawing.Point(10, 46)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(123, 20)
+        Me.Label8.TabIndex = 101
+        Me.Label8.Text = "อาชีพ (ใหม่)"
+        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtOcupationDesc
+        '
+        Me.txtOcupationDesc.Location = New System.Drawing.Point(187, 43)
+        Me.txtOcupationDesc.Name = "txtOcupationDesc"
+        Me.txtOcupationDesc.Size = New System.Drawing.Size(240, 25)
+        Me.txtOcupationDesc.TabIndex = 102
+        '
+        'Label88
+        '
+        Me.Label88.Location = New System.Drawing.Point(10, 75)
+        Me.Label88.Name = "Label88"
+        Me.Label88.Size = New System.Drawing.Size(123, 20)
+        Me.Label88.TabIndex = 103
+        Me.Label88.Text = "อาชีพ (เดิม)"
+        Me.Label88.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtOCCUPATION_OLD
+        '
+        Me.txtOCCUPATION_OLD.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtOCCUPATION_OLD.HidePromptOnLeave = True
+        Me.txtOCCUPATION_OLD.Location = New System.Drawing.Point(137, 72)
+        Me.txtOCCUPATION_OLD.Mask = "000"
+        Me.txtOCCUPATION_OLD.Name = "txtOCCUPATION_OLD"
+        Me.txtOCCUPATION_OLD.Size = New System.Drawing.Size(45, 25)
+        Me.txtOCCUPATION_OLD.TabIndex = 104
+        Me.txtOCCUPATION_OLD.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cboOCCUPATION_OLD
+        '
+        Me.cboOCCUPATION_OLD.FormattingEnabled = True
+        Me.cboOCCUPATION_OLD.Location = New System.Drawing.Point(187, 72)
+        Me.cboOCCUPATION_OLD.Name = "cboOCCUPATION_OLD"
+        Me.cboOCCUPATION_OLD.Size = New System.Drawing.Size(400, 25)
+        Me.cboOCCUPATION_OLD.TabIndex = 105
+        '
+        'Label7
+        '
+        Me.Label7.Location = New System.Drawing.Point(10, 104)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(123, 20)
+        Me.Label7.TabIndex = 106
+        Me.Label7.Text = "สถานะสมรส"
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtMSTATUS
+        '
+        Me.txtMSTATUS.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtMSTATUS.HidePromptOnLeave = True
+        Me.txtMSTATUS.Location = New System.Drawing.Point(137, 101)
+        Me.txtMSTATUS.Mask = "0"
+        Me.txtMSTATUS.Name = "txtMSTATUS"
+        Me.txtMSTATUS.Size = New System.Drawing.Size(45, 25)
+        Me.txtMSTATUS.TabIndex = 107
+        Me.txtMSTATUS.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cboMSTATUS
+        '
+        Me.cboMSTATUS.FormattingEnabled = True
+        Me.cboMSTATUS.Items.AddRange(New Object() {"1 : โสด", "2 : คู่", "3 : ม่าย", "4 : หย่า", "5 : แยกกันอยู่", "6 : สมณะ", "9 : ไม่ทราบ"})
+        Me.cboMSTATUS.Location = New System.Drawing.Point(187, 101)
+        Me.cboMSTATUS.Name = "cboMSTATUS"
+        Me.cboMSTATUS.Size = New System.Drawing.Size(140, 25)
+        Me.cboMSTATUS.TabIndex = 108
+        '
+        'Label15
+        '
+        Me.Label15.Location = New System.Drawing.Point(330, 104)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(103, 20)
+        Me.Label15.TabIndex = 109
+        Me.Label15.Text = "การศึกษา"
+        Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtEDUCATION
+        '
+        Me.txtEDUCATION.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtEDUCATION.HidePromptOnLeave = True
+        Me.txtEDUCATION.Location = New System.Drawing.Point(437, 101)
+        Me.txtEDUCATION.Mask = "00"
+        Me.txtEDUCATION.Name = "txtEDUCATION"
+        Me.txtEDUCATION.Size = New System.Drawing.Size(45, 25)
+        Me.txtEDUCATION.TabIndex = 110
+        Me.txtEDUCATION.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cboEDUCATION
+        '
+        Me.cboEDUCATION.FormattingEnabled = True
+        Me.cboEDUCATION.Location = New System.Drawing.Point(487, 101)
+        Me.cboEDUCATION.Name = "cboEDUCATION"
+        Me.cboEDUCATION.Size = New System.Drawing.Size(300, 25)
+        Me.cboEDUCATION.TabIndex = 111
+        '
+        'Label13
+        '
+        Me.Label13.Location = New System.Drawing.Point(10, 133)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(123, 20)
+        Me.Label13.TabIndex = 112
+        Me.Label13.Text = "สัญชาติ"
+        Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtNATION
+        '
+        Me.txtNATION.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtNATION.HidePromptOnLeave = True
+        Me.txtNATION.Location = New System.Drawing.Point(137, 130)
+        Me.txtNATION.Mask = "000"
+        Me.txtNATION.Name = "txtNATION"
+        Me.txtNATION.Size = New System.Drawing.Size(45, 25)
+        Me.txtNATION.TabIndex = 113
+        Me.txtNATION.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cboNATION
+        '
+        Me.cboNATION.FormattingEnabled = True
+        Me.cboNATION.Location = New System.Drawing.Point(187, 130)
+        Me.cboNATION.Name = "cboNATION"
+        Me.cboNATION.Size = New System.Drawing.Size(140, 25)
+        Me.cboNATION.TabIndex = 114
+        '
+        'Label9
+        '
+        Me.Label9.Location = New System.Drawing.Point(330, 133)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(103, 20)
+        Me.Label9.TabIndex = 115
+        Me.Label9.Text = "เชื้อชาติ"
+        Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtRACE
+        '
+        Me.txtRACE.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtRACE.HidePromptOnLeave = True
+        Me.txtRACE.Location = New System.Drawing.Point(437, 130)
+        Me.txtRACE.Mask = "000"
+        Me.txtRACE.Name = "txtRACE"
+        Me.txtRACE.Size = New System.Drawing.Size(45, 25)
+        Me.txtRACE.TabIndex = 116
+        Me.txtRACE.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cboRACE
+        '
+        Me.cboRACE.FormattingEnabled = True
+        Me.cboRACE.Location = New System.Drawing.Point(487, 130)
+        Me.cboRACE.Name = "cboRACE"
+        Me.cboRACE.Size = New System.Drawing.Size(300, 25)
+        Me.cboRACE.TabIndex = 117
+        '
+        'Label14
+        '
+        Me.Label14.Location = New System.Drawing.Point(10, 162)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(123, 20)
+        Me.Label14.TabIndex = 118
+        Me.Label14.Text = "ศาสนา"
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtRELIGION
+        '
+        Me.txtRELIGION.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtRELIGION.HidePromptOnLeave = True
+        Me.txtRELIGION.Location = New System.Drawing.Point(137, 159)
+        Me.txtRELIGION.Mask = "00"
+        Me.txtRELIGION.Name = "txtRELIGION"
+        Me.txtRELIGION.Size = New System.Drawing.Size(45, 25)
+        Me.txtRELIGION.TabIndex = 119
+        Me.txtRELIGION.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cboRELIGION
+        '
+        Me.cboRELIGION.FormattingEnabled = True
+        Me.cboRELIGION.Location = New System.Drawing.Point(187, 159)
+        Me.cboRELIGION.Name = "cboRELIGION"
+        Me.cboRELIGION.Size = New System.Drawing.Size(140, 25)
+        Me.cboRELIGION.TabIndex = 120
+        '
+        'Label30
+        '
+        Me.Label30.Location = New System.Drawing.Point(330, 162)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Size = New System.Drawing.Size(103, 20)
+        Me.Label30.TabIndex = 121
+        Me.Label30.Text = "สถานะบุคคล"
+        Me.Label30.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtTYPEAREA
+        '
+        Me.txtTYPEAREA.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtTYPEAREA.HidePromptOnLeave = True
+        Me.txtTYPEAREA.Location = New System.Drawing.Point(437, 159)
+        Me.txtTYPEAREA.Mask = "0"
+        Me.txtTYPEAREA.Name = "txtTYPEAREA"
+        Me.txtTYPEAREA.Size = New System.Drawing.Size(45, 25)
+        Me.txtTYPEAREA.TabIndex = 122
+        Me.txtTYPEAREA.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cboTYPEAREA
+        '
+        Me.cboTYPEAREA.FormattingEnabled = True
+        Me.cboTYPEAREA.Location = New System.Drawing.Point(487, 159)
+        Me.cboTYPEAREA.Name = "cboTYPEAREA"
+        Me.cboTYPEAREA.Size = New System.Drawing.Size(300, 25)
+        Me.cboTYPEAREA.TabIndex = 123
+        '
+        'Label21
+        '
+        Me.Label21.Location = New System.Drawing.Point(10, 190)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(123, 20)
+        Me.Label21.TabIndex = 124
+        Me.Label21.Text = "สถานะในชุมชน"
+        Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtVSTATUS
+        '
+        Me.txtVSTATUS.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtVSTATUS.HidePromptOnLeave = True
+        Me.txtVSTATUS.Location = New System.Drawing.Point(137, 187)
+        Me.txtVSTATUS.Mask = "0"
+        Me.txtVSTATUS.Name = "txtVSTATUS"
+        Me.txtVSTATUS.Size = New System.Drawing.Size(45, 25)
+        Me.txtVSTATUS.TabIndex = 125
+        Me.txtVSTATUS.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cboVSTATUS
+        '
+        Me.cboVSTATUS.FormattingEnabled = True
+        Me.cboVSTATUS.Location = New System.Drawing.Point(187, 187)
+        Me.cboVSTATUS.Name = "cboVSTATUS"
+        Me.cboVSTATUS.Size = New System.Drawing.Size(140, 25)
+        Me.cboVSTATUS.TabIndex = 126
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(330, 190)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(103, 20)
+        Me.Label1.TabIndex = 127
+        Me.Label1.Text = "สถานะในครอบครัว"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtFSTATUS
+        '
+        Me.txtFSTATUS.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtFSTATUS.HidePromptOnLeave = True
+        Me.txtFSTATUS.Location = New System.Drawing.Point(437, 187)
+        Me.txtFSTATUS.Mask = "0"
+        Me.txtFSTATUS.Name = "txtFSTATUS"
+        Me.txtFSTATUS.Size = New System.Drawing.Size(45, 25)
+        Me.txtFSTATUS.TabIndex = 128
+        Me.txtFSTATUS.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Panel2
+        '
+        Me.Panel2.Controls.Add(Me.optFSTATUS1)
+        Me.Panel2.Controls.Add(Me.optFSTATUS2)
+        Me.Panel2.Location = New System.Drawing.Point(487, 186)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(300, 27)
+        Me.Panel2.TabIndex = 129
+        '
+        'optFSTATUS1
+        '
+        Me.optFSTATUS1.AutoSize = True
+        Me.optFSTATUS1.Location = New System.Drawing.Point(3, 3)
+        Me.optFSTATUS1.Name = "optFSTATUS1"
+        Me.optFSTATUS1.Size = New System.Drawing.Size(110, 21)
+        Me.optFSTATUS1.TabIndex = 130
+        Me.optFSTATUS1.TabStop = True
+        Me.optFSTATUS1.Text = "1 = เจ้าบ้าน"
+        Me.optFSTATUS1.UseVisualStyleBackColor = True
+        '
+        'optFSTATUS2
+        '
+        Me.optFSTATUS2.AutoSize = True
+        Me.optFSTATUS2.Location = New System.Drawing.Point(120, 3)
+        Me.optFSTATUS2.Name = "optFSTATUS2"
+        Me.optFSTATUS2.Size = New System.Drawing.Size(110, 21)
+        Me.optFSTATUS2.TabIndex = 131
+        Me.optFSTATUS2.TabStop = True
+        Me.optFSTATUS2.Text = "2 = ผู้อาศัย"
+        Me.optFSTATUS2.UseVisualStyleBackColor = True
+        '
+        'txtABOGROUP
+        '
+        Me.txtABOGROUP.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtABOGROUP.HidePromptOnLeave = True
+        Me.txtABOGROUP.Location = New System.Drawing.Point(137, 215)
+        Me.txtABOGROUP.Mask = "0"
+        Me.txtABOGROUP.Name = "txtABOGROUP"
+        Me.txtABOGROUP.Size = New System.Drawing.Size(45, 25)
+        Me.txtABOGROUP.TabIndex = 132
+        Me.txtABOGROUP.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label18
+        '
+        Me.Label18.Location = New System.Drawing.Point(10, 247)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(123, 20)
+        Me.Label18.TabIndex = 133
+        Me.Label18.Text = "ความเป็นคนต่างด้าว"
+        Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtLABOR
+        '
+        Me.txtLABOR.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtLABOR.HidePromptOnLeave = True
+        Me.txtLABOR.Location = New System.Drawing.Point(137, 244)
+        Me.txtLABOR.Mask = "00"
+        Me.txtLABOR.Name = "txtLABOR"
+        Me.txtLABOR.Size = New System.Drawing.Size(45, 25)
+        Me.txtLABOR.TabIndex = 134
+        Me.txtLABOR.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cboLABOR
+        '
+        Me.cboLABOR.FormattingEnabled = True
+        Me.cboLABOR.Location = New System.Drawing.Point(187, 244)
+        Me.cboLABOR.Name = "cboLABOR"
+        Me.cboLABOR.Size = New System.Drawing.Size(180, 25)
+        Me.cboLABOR.TabIndex = 135
+        '
+        'Label28
+        '
+        Me.Label28.Location = New System.Drawing.Point(10, 278)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Size = New System.Drawing.Size(123, 20)
+        Me.Label28.TabIndex = 136
+        Me.Label28.Text = "เลขที่หนังสือเดินทาง"
+        Me.Label28.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtPASSPORT
+        '
+        Me.txtPASSPORT.Location = New System.Drawing.Point(137, 275)
+        Me.txtPASSPORT.Name = "txtPASSPORT"
+        Me.txtPASSPORT.Size = New System.Drawing.Size(160, 25)
+        Me.txtPASSPORT.TabIndex = 137
+        '
+        'Label60
+        '
+        Me.Label60.Location = New System.Drawing.Point(330, 278)
+        Me.Label60.Name = "Label60"
+        Me.Label60.Size = New System.Drawing.Size(103, 20)
+        Me.Label60.TabIndex = 138
+        Me.Label60.Text = "วันที่ย้ายเข้า"
+        Me.Label60.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtMOVEIN
+        '
+        Me.txtMOVEIN.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtMOVEIN.Location = New System.Drawing.Point(437, 275)
+        Me.txtMOVEIN.Mask = "00/00/0000"
+        Me.txtMOVEIN.Name = "txtMOVEIN"
+        Me.txtMOVEIN.Size = New System.Drawing.Size(90, 25)
+        Me.txtMOVEIN.TabIndex = 139
+        Me.txtMOVEIN.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.txtMOVEIN.TextMaskFormat = System.Windows.Forms.MaskFormat.IncludePromptAndLiterals
+        Me.txtMOVEIN.ValidatingType = GetType(Date)
+        '
+        'cmdMovin
+        '
+        Me.cmdMovin.Location = New System.Drawing.Point(531, 275)
+        Me.cmdMovin.Name = "cmdMovin"
+        Me.cmdMovin.Size = New System.Drawing.Size(30, 25)
+        Me.cmdMovin.TabIndex = 140
+        Me.cmdMovin.Text = "..."
+        Me.cmdMovin.UseVisualStyleBackColor = True
+        '
+        'DateTimePicker2
+        '
+        Me.DateTimePicker2.Location = New System.Drawing.Point(565, 275)
+        Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.Size = New System.Drawing.Size(20, 25)
+        Me.DateTimePicker2.TabIndex = 141
+        '
+        'Label16
+        '
+        Me.Label16.Location = New System.Drawing.Point(10, 309)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(123, 20)
+        Me.Label16.TabIndex = 142
+        Me.Label16.Text = "บิดา (เลขประชาชน)"
+        Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtFATHER
+        '
+        Me.txtFATHER.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtFATHER.HidePromptOnLeave = True
+        Me.txtFATHER.Location = New System.Drawing.Point(137, 306)
+        Me.txtFATHER.Mask = "0000000000000"
+        Me.txtFATHER.Name = "txtFATHER"
+        Me.txtFATHER.Size = New System.Drawing.Size(130, 25)
+        Me.txtFATHER.TabIndex = 143
+        Me.txtFATHER.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'lblFATHER
+        '
+        Me.lblFATHER.Location = New System.Drawing.Point(272, 306)
+        Me.lblFATHER.Name = "lblFATHER"
+        Me.lblFATHER.Size = New System.Drawing.Size(350, 25)
+        Me.lblFATHER.TabIndex = 144
+        '
+        'Label17
+        '
+        Me.Label17.Location = New System.Drawing.Point(10, 340)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(123, 20)
+        Me.Label17.TabIndex = 145
+        Me.Label17.Text = "มารดา (เลขประชาชน)"
+        Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtMOTHER
+        '
+        Me.txtMOTHER.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtMOTHER.HidePromptOnLeave = True
+        Me.txtMOTHER.Location = New System.Drawing.Point(137, 337)
+        Me.txtMOTHER.Mask = "0000000000000"
+        Me.txtMOTHER.Name = "txtMOTHER"
+        Me.txtMOTHER.Size = New System.Drawing.Size(130, 25)
+        Me.txtMOTHER.TabIndex = 146
+        Me.txtMOTHER.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'lblMOTHER
+        '
+        Me.lblMOTHER.Location = New System.Drawing.Point(272, 337)
+        Me.lblMOTHER.Name = "lblMOTHER"
+        Me.lblMOTHER.Size = New System.Drawing.Size(350, 25)
+        Me.lblMOTHER.TabIndex = 147
+        '
+        'Label29
+        '
+        Me.Label29.Location = New System.Drawing.Point(10, 371)
+        Me.Label29.Name = "Label29"
+        Me.Label29.Size = New System.Drawing.Size(123, 20)
+        Me.Label29.TabIndex = 148
+        Me.Label29.Text = "คู่สมรส (เลขประชาชน)"
+        Me.Label29.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtCOUPLE
+        '
+        Me.txtCOUPLE.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtCOUPLE.HidePromptOnLeave = True
+        Me.txtCOUPLE.Location = New System.Drawing.Point(137, 368)
+        Me.txtCOUPLE.Mask = "0000000000000"
+        Me.txtCOUPLE.Name = "txtCOUPLE"
+        Me.txtCOUPLE.Size = New System.Drawing.Size(130, 25)
+        Me.txtCOUPLE.TabIndex = 149
+        Me.txtCOUPLE.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'lblCOUPLE
+        '
+        Me.lblCOUPLE.Location = New System.Drawing.Point(272, 368)
+        Me.lblCOUPLE.Name = "lblCOUPLE"
+        Me.lblCOUPLE.Size = New System.Drawing.Size(350, 25)
+        Me.lblCOUPLE.TabIndex = 150
+        '
+        'Button10
+        '
+        Me.Button10.Location = New System.Drawing.Point(627, 368)
+        Me.Button10.Name = "Button10"
+        Me.Button10.Size = New System.Drawing.Size(30, 25)
+        Me.Button10.TabIndex = 151
+        Me.Button10.Text = "..."
+        Me.Button10.UseVisualStyleBackColor = True
+        '
+        'Label91
+        '
+        Me.Label91.Location = New System.Drawing.Point(10, 402)
+        Me.Label91.Name = "Label91"
+        Me.Label91.Size = New System.Drawing.Size(123, 20)
+        Me.Label91.TabIndex = 152
+        Me.Label91.Text = "เบอร์โทรศัพท์"
+        Me.Label91.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtTel
+        '
+        Me.txtTel.Location = New System.Drawing.Point(137, 399)
+        Me.txtTel.Name = "txtTel"
+        Me.txtTel.Size = New System.Drawing.Size(200, 25)
+        Me.txtTel.TabIndex = 153
+        '
+        'cmdHealthStatus
+        '
+        Me.cmdHealthStatus.Location = New System.Drawing.Point(137, 432)
+        Me.cmdHealthStatus.Name = "cmdHealthStatus"
+        Me.cmdHealthStatus.Size = New System.Drawing.Size(150, 30)
+        Me.cmdHealthStatus.TabIndex = 154
+        Me.cmdHealthStatus.Text = "ภาวะสุขภาพ"
+        Me.cmdHealthStatus.UseVisualStyleBackColor = True
+        '
+        'txtOCCUPATION_NEW
+        '
+        Me.txtOCCUPATION_NEW.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtOCCUPATION_NEW.HidePromptOnLeave = True
+        Me.txtOCCUPATION_NEW.Location = New System.Drawing.Point(137, 43)
+        Me.txtOCCUPATION_NEW.Mask = "0000"
+        Me.txtOCCUPATION_NEW.Name = "txtOCCUPATION_NEW"
+        Me.txtOCCUPATION_NEW.Size = New System.Drawing.Size(45, 25)
+        Me.txtOCCUPATION_NEW.TabIndex = 155
+        Me.txtOCCUPATION_NEW.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+    End Sub
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponentPart4()
+        Me.txtCID.HidePromptOnLeave = True
+        Me.txtCID.Location = New System.Drawing.Point(142, 51)
+        Me.txtCID.Mask = "0000000000000"
+        Me.txtCID.Name = "txtCID"
+        Me.txtCID.Size = New System.Drawing.Size(130, 25)
+        Me.txtCID.TabIndex = 2
+        Me.txtCID.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'txtPID
+        '
+        Me.txtPID.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.txtPID.Location = New System.Drawing.Point(142, 14)
+        Me.txtPID.Name = "txtPID"
+        Me.txtPID.Size = New System.Drawing.Size(120, 25)
+        Me.txtPID.TabIndex = 3
+        '
+        'txtHN
+        '
+        Me.txtHN.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.txtHN.Location = New System.Drawing.Point(397, 14)
+        Me.txtHN.Name = "txtHN"
+        Me.txtHN.Size = New System.Drawing.Size(110, 25)
+        Me.txtHN.TabIndex = 4
+        '
+        'chkHN
+        '
+        Me.chkHN.AutoSize = True
+        Me.chkHN.Location = New System.Drawing.Point(515, 16)
+        Me.chkHN.Name = "chkHN"
+        Me.chkHN.Size = New System.Drawing.Size(140, 21)
+        Me.chkHN.TabIndex = 5
+        Me.chkHN.Text = "สร้าง HN ใหม่"
+        Me.chkHN.UseVisualStyleBackColor = True
+        '
+        'chkNoCID
+        '
+        Me.chkNoCID.AutoSize = True
+        Me.chkNoCID.Location = New System.Drawing.Point(278, 53)
+        Me.chkNoCID.Name = "chkNoCID"
+        Me.chkNoCID.Size = New System.Drawing.Size(130, 21)
+        Me.chkNoCID.TabIndex = 6
+        Me.chkNoCID.Text = "ไม่มีเลขประชาชน"
+        Me.chkNoCID.UseVisualStyleBackColor = True
+        '
+        'lblCIDError
+        '
+        Me.lblCIDError.AutoSize = True
+        Me.lblCIDError.ForeColor = System.Drawing.Color.Red
+        Me.lblCIDError.Location = New System.Drawing.Point(420, 55)
+        Me.lblCIDError.Name = "lblCIDError"
+        Me.lblCIDError.Size = New System.Drawing.Size(130, 17)
+        Me.lblCIDError.TabIndex = 7
+        Me.lblCIDError.Text = "เลขประชาชนไม่ถูกต้อง"
+        Me.lblCIDError.Visible = False
+        '
+        'cmdFinger
+        '
+        Me.cmdFinger.Location = New System.Drawing.Point(580, 50)
+        Me.cmdFinger.Name = "cmdFinger"
+        Me.cmdFinger.Size = New System.Drawing.Size(120, 28)
+        Me.cmdFinger.TabIndex = 8
+        Me.cmdFinger.Text = "ลายนิ้วมือ"
+        Me.cmdFinger.UseVisualStyleBackColor = True
+        '
+        'Label5
+        '
+        Me.Label5.Location = New System.Drawing.Point(10, 91)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(128, 20)
+        Me.Label5.TabIndex = 9
+        Me.Label5.Text = "คำนำหน้า"
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtPrename
+        '
+        Me.txtPrename.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
+        Me.txtPrename.HidePromptOnLeave = True
+        Me.txtPrename.Location = New System.Drawing.Point(142, 88)
+        Me.txtPrename.Mask = "000"
+        Me.txtPrename.Name = "txtPrename"
+        Me.txtPrename.Size = New System.Drawing.Size(40, 25)
+        Me.txtPrename.TabIndex = 10
+        Me.txtPrename.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'cboPrename
+        '
+        Me.cboPrename.FormattingEnabled = True
+        Me.cboPrename.Location = New System.Drawing.Point(186, 88)
+        Me.cboPrename.Name = "cboPrename"
+        Me.cboPrename.Size = New System.Drawing.Size(112, 25)
+        Me.cboPrename.TabIndex = 11
+        '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(302, 91)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(33, 20)
+        Me.Label4.TabIndex = 12
+        Me.Label4.Text = "ชื่อ"
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtName
+        '
+        Me.txtName.Location = New System.Drawing.Point(338, 88)
+        Me.txtName.Name = "txtName"
+        Me.txtName.Size = New System.Drawing.Size(150, 25)
+        Me.txtName.TabIndex = 13
+        '
+        'Label6
+        '
+        Me.Label6.Location = New System.Drawing.Point(492, 91)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(53, 20)
+        Me.Label6.TabIndex = 14
+        Me.Label6.Text = "นามสกุล"
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'txtLName
+        '
+        Me.txtLName.Location = New System.Drawing.Point(548, 88)
+        Me.txtLName.Name = "txtLName"
+        Me.txtLName.Size = New System.Drawing.Size(150, 25)
+        Me.txtLName.TabIndex = 15
+        '
+        'chkAutoComplete
+        '
+        Me.chkAutoComplete.AutoSize = True
+        Me.chkAutoComplete.Location = New System.Drawing.Point(142, 120)
+        Me.chkAutoComplete.Name = "chkAutoComplete"
+        Me.chkAutoComplete.Size = New System.Drawing.Size(180, 21)
+        Me.chkAutoComplete.TabIndex = 16
+        Me.chkAutoComplete.Text = "ช่วยเติมชื่อ-นามสกุล"
+        Me.chkAutoComplete.UseVisualStyleBackColor = True
+        '
+        'lblUpdate
+        '
+        Me.lblUpdate.AutoSize = True
+        Me.lblUpdate.ForeColor = System.Drawing.Color.Blue
+        Me.lblUpdate.Location = New System.Drawing.Point(330, 122)
+        Me.lblUpdate.Name = "lblUpdate"
+        Me.lblUpdate.Size = New System.Drawing.Size(10, 17)
+        Me.lblUpdate.TabIndex = 17
+        Me.lblUpdate.Text = ""
+        '
+        'PictureBox1
+        '
+        Me.PictureBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.PictureBox1.Location = New System.Drawing.Point(745, 8)
+        Me.PictureBox1.Name = "PictureBox1"
+        Me.PictureBox1.Size = New System.Drawing.Size(120, 110)
+        Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.PictureBox1.TabIndex = 18
+        '
+        'cmdPicture
+        '
+        Me.cmdPicture.Location = New System.Drawing.Point(745, 120)
+        Me.cmdPicture.Name = "cmdPicture"
+        Me.cmdPicture.Size = New System.Drawing.Size(120, 25)
+        Me.cmdPicture.TabIndex = 19
+        Me.cmdPicture.Text = "เลือกรูป"
+        Me.cmdPicture.UseVisualStyleBackColor = True
+        '
+        'cmdAddPerson2
+        '
+        Me.cmdAddPerson2.Location = New System.Drawing.Point(12, 690)
+        Me.cmdAddPerson2.Name = "cmdAddPerson2"
+        Me.cmdAddPerson2.Size = New System.Drawing.Size(130, 32)
+        Me.cmdAddPerson2.TabIndex = 20
+        Me.cmdAddPerson2.Text = "เพิ่มบุคคลใหม่"
+        Me.cmdAddPerson2.UseVisualStyleBackColor = True
+        '
+        'cmdSave
+        '
+        Me.cmdSave.Location = New System.Drawing.Point(148, 690)
+        Me.cmdSave.Name = "cmdSave"
+        Me.cmdSave.Size = New System.Drawing.Size(130, 32)
+        Me.cmdSave.TabIndex = 21
+        Me.cmdSave.Text = "บันทึก"
+        Me.cmdSave.UseVisualStyleBackColor = True
+        '
+        'cmdRefresh
+        '
+        Me.cmdRefresh.Location = New System.Drawing.Point(284, 690)
+        Me.cmdRefresh.Name = "cmdRefresh"
+        Me.cmdRefresh.Size = New System.Drawing.Size(130, 32)
+        Me.cmdRefresh.TabIndex = 22
+        Me.cmdRefresh.Text = "ดึงข้อมูลใหม่"
+        Me.cmdRefresh.UseVisualStyleBackColor = True
+        '
+        'cmdNHSO
+        '
+        Me.cmdNHSO.Location = New System.Drawing.Point(420, 690)
+        Me.cmdNHSO.Name = "cmdNHSO"
+        Me.cmdNHSO.Size = New System.Drawing.Size(130, 32)
+        Me.cmdNHSO.TabIndex = 23
+        Me.cmdNHSO.Text = "สิทธิ สปสช."
+        Me.cmdNHSO.UseVisualStyleBackColor = True
+        '
+        'cmdMap
+        '
+        Me.cmdMap.Location = New System.Drawing.Point(295, 24)
+        Me.cmdMap.Name = "cmdMap"
+        Me.cmdMap.Size = New System.Drawing.Size(80, 28)
+        Me.cmdMap.TabIndex = 900
+        Me.cmdMap.Text = "แผนที่"
+        Me.cmdMap.UseVisualStyleBackColor = True
+        '
+        'cmdEditHome
+        '
+        Me.cmdEditHome.Location = New System.Drawing.Point(30, 340)
+        Me.cmdEditHome.Name = "cmdEditHome"
+        Me.cmdEditHome.Size = New System.Drawing.Size(115, 30)
+        Me.cmdEditHome.TabIndex = 901
+        Me.cmdEditHome.Text = "แก้ไข"
+        Me.cmdEditHome.UseVisualStyleBackColor = True
+        '
+        'Button3
+        '
+        Me.Button3.Location = New System.Drawing.Point(380, 350)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(150, 30)
+        Me.Button3.TabIndex = 902
+        Me.Button3.Text = "ยกเลิกที่อยู่"
+        Me.Button3.UseVisualStyleBackColor = True
+        '
+        'cmdDDISCHARGE
+        '
+        Me.cmdDDISCHARGE.Location = New System.Drawing.Point(298, 18)
+        Me.cmdDDISCHARGE.Name = "cmdDDISCHARGE"
+        Me.cmdDDISCHARGE.Size = New System.Drawing.Size(30, 25)
+        Me.cmdDDISCHARGE.TabIndex = 903
+        Me.cmdDDISCHARGE.Text = "..."
+        Me.cmdDDISCHARGE.UseVisualStyleBackColor = True
+        '
+        'cmdSaveDischarge
+        '
+        Me.cmdSaveDischarge.Location = New System.Drawing.Point(620, 48)
+        Me.cmdSaveDischarge.Name = "cmdSaveDischarge"
+        Me.cmdSaveDischarge.Size = New System.Drawing.Size(170, 30)
+        Me.cmdSaveDischarge.TabIndex = 904
+        Me.cmdSaveDischarge.Text = "บันทึกการจำหน่าย"
+        Me.cmdSaveDischarge.UseVisualStyleBackColor = True
+        '
+        'cmdHospDeath
+        '
+        Me.cmdHospDeath.Location = New System.Drawing.Point(630, 18)
+        Me.cmdHospDeath.Name = "cmdHospDeath"
+        Me.cmdHospDeath.Size = New System.Drawing.Size(30, 25)
+        Me.cmdHospDeath.TabIndex = 905
+        Me.cmdHospDeath.Text = "..."
+        Me.cmdHospDeath.UseVisualStyleBackColor = True
+        '
+        'cmdDDEATH
+        '
+        Me.cmdDDEATH.Location = New System.Drawing.Point(324, 49)
+        Me.cmdDDEATH.Name = "cmdDDEATH"
+        Me.cmdDDEATH.Size = New System.Drawing.Size(30, 25)
+        Me.cmdDDEATH.TabIndex = 906
+        Me.cmdDDEATH.Text = "..."
+        Me.cmdDDEATH.UseVisualStyleBackColor = True
+        '
+        'cmdCDEATH_A
+        '
+        Me.cmdCDEATH_A.Location = New System.Drawing.Point(765, 78)
+        Me.cmdCDEATH_A.Name = "cmdCDEATH_A"
+        Me.cmdCDEATH_A.Size = New System.Drawing.Size(30, 25)
+        Me.cmdCDEATH_A.TabIndex = 907
+        Me.cmdCDEATH_A.Text = "..."
+        Me.cmdCDEATH_A.UseVisualStyleBackColor = True
+        '
+        'cmdCDEATH_B
+        '
+        Me.cmdCDEATH_B.Location = New System.Drawing.Point(765, 108)
+        Me.cmdCDEATH_B.Name = "cmdCDEATH_B"
+        Me.cmdCDEATH_B.Size = New System.Drawing.Size(30, 25)
+        Me.cmdCDEATH_B.TabIndex = 908
+        Me.cmdCDEATH_B.Text = "..."
+        Me.cmdCDEATH_B.UseVisualStyleBackColor = True
+        '
+        'cmdCDEATH_C
+        '
+        Me.cmdCDEATH_C.Location = New System.Drawing.Point(765, 138)
+        Me.cmdCDEATH_C.Name = "cmdCDEATH_C"
+        Me.cmdCDEATH_C.Size = New System.Drawing.Size(30, 25)
+        Me.cmdCDEATH_C.TabIndex = 909
+        Me.cmdCDEATH_C.Text = "..."
+        Me.cmdCDEATH_C.UseVisualStyleBackColor = True
+        '
+        'cmdCDEATH_D
+        '
+        Me.cmdCDEATH_D.Location = New System.Drawing.Point(765, 168)
+        Me.cmdCDEATH_D.Name = "cmdCDEATH_D"
+        Me.cmdCDEATH_D.Size = New System.Drawing.Size(30, 25)
+        Me.cmdCDEATH_D.TabIndex = 910
+        Me.cmdCDEATH_D.Text = "..."
+        Me.cmdCDEATH_D.UseVisualStyleBackColor = True
+        '
+        'cmdODISEASE
+        '
+        Me.cmdODISEASE.Location = New System.Drawing.Point(765, 200)
+        Me.cmdODISEASE.Name = "cmdODISEASE"
+        Me.cmdODISEASE.Size = New System.Drawing.Size(30, 25)
+        Me.cmdODISEASE.TabIndex = 911
+        Me.cmdODISEASE.Text = "..."
+        Me.cmdODISEASE.UseVisualStyleBackColor = True
+        '
+        'cmdCDEATH
+        '
+        Me.cmdCDEATH.Location = New System.Drawing.Point(765, 230)
+        Me.cmdCDEATH.Name = "cmdCDEATH"
+        Me.cmdCDEATH.Size = New System.Drawing.Size(30, 25)
+        Me.cmdCDEATH.TabIndex = 912
+        Me.cmdCDEATH.Text = "..."
+        Me.cmdCDEATH.UseVisualStyleBackColor = True
+        '
+        'chkDelete
+        '
+        Me.GroupDeath.Controls.Add(Me.chkDelete)
+        Me.chkDelete.AutoSize = True
+        Me.chkDelete.Location = New System.Drawing.Point(680, 316)
+        Me.chkDelete.Name = "chkDelete"
+        Me.chkDelete.Size = New System.Drawing.Size(100, 21)
+        Me.chkDelete.TabIndex = 913
+        Me.chkDelete.Text = "ลบข้อมูล"
+        Me.chkDelete.UseVisualStyleBackColor = True
+        '
+        'cmdSaveDeath
+        '
+        Me.cmdSaveDeath.Location = New System.Drawing.Point(645, 345)
+        Me.cmdSaveDeath.Name = "cmdSaveDeath"
+        Me.cmdSaveDeath.Size = New System.Drawing.Size(150, 32)
+        Me.cmdSaveDeath.TabIndex = 914
+        Me.cmdSaveDeath.Text = "บันทึกการเสียชีวิต"
+        Me.cmdSaveDeath.UseVisualStyleBackColor = True
+        '
+        'cmdSearchDrugs
+        '
+        Me.cmdSearchDrugs.Location = New System.Drawing.Point(765, 42)
+        Me.cmdSearchDrugs.Name = "cmdSearchDrugs"
+        Me.cmdSearchDrugs.Size = New System.Drawing.Size(80, 25)
+        Me.cmdSearchDrugs.TabIndex = 915
+        Me.cmdSearchDrugs.Text = "ค้นหา"
+        Me.cmdSearchDrugs.UseVisualStyleBackColor = True
+        '
+        'cmdSearchInform
+        '
+        Me.cmdSearchInform.Location = New System.Drawing.Point(603, 183)
+        Me.cmdSearchInform.Name = "cmdSearchInform"
+        Me.cmdSearchInform.Size = New System.Drawing.Size(30, 25)
+        Me.cmdSearchInform.TabIndex = 916
+        Me.cmdSearchInform.Text = "..."
+        Me.cmdSearchInform.UseVisualStyleBackColor = True
+        '
+        'cmdAddDrug
+        '
+        Me.cmdAddDrug.Location = New System.Drawing.Point(177, 243)
+        Me.cmdAddDrug.Name = "cmdAddDrug"
+        Me.cmdAddDrug.Size = New System.Drawing.Size(100, 30)
+        Me.cmdAddDrug.TabIndex = 917
+        Me.cmdAddDrug.Text = "บันทึก"
+        Me.cmdAddDrug.UseVisualStyleBackColor = True
+        '
+        'cmdDelDrug
+        '
+        Me.cmdDelDrug.Location = New System.Drawing.Point(283, 243)
+        Me.cmdDelDrug.Name = "cmdDelDrug"
+        Me.cmdDelDrug.Size = New System.Drawing.Size(100, 30)
+        Me.cmdDelDrug.TabIndex = 918
+        Me.cmdDelDrug.Text = "ลบ"
+        Me.cmdDelDrug.UseVisualStyleBackColor = True
+        '
+        'Button4
+        '
+        Me.Button4.Location = New System.Drawing.Point(389, 243)
+        Me.Button4.Name = "Button4"
+        Me.Button4.Size = New System.Drawing.Size(100, 30)
+        Me.Button4.TabIndex = 919
+        Me.Button4.Text = "ยกเลิก"
+        Me.Button4.UseVisualStyleBackColor = True
+        '
+        'cmdOnline
+        '
+        Me.TabPage4.Controls.Add(Me.cmdOnline)
+        Me.cmdOnline.Location = New System.Drawing.Point(600, 243)
+        Me.cmdOnline.Name = "cmdOnline"
+        Me.cmdOnline.Size = New System.Drawing.Size(237, 30)
+        Me.cmdOnline.TabIndex = 920
+        Me.cmdOnline.Text = "ดึงข้อมูลแพ้ยาจาก MyData"
+        Me.cmdOnline.UseVisualStyleBackColor = True
+        '
+        'cndCld5
+        '
+        Me.cndCld5.Location = New System.Drawing.Point(279, 113)
+        Me.cndCld5.Name = "cndCld5"
+        Me.cndCld5.Size = New System.Drawing.Size(30, 25)
+        Me.cndCld5.TabIndex = 921
+        Me.cndCld5.Text = "..."
+        Me.cndCld5.UseVisualStyleBackColor = True
+        '
+        'cmdCld6
+        '
+        Me.cmdCld6.Location = New System.Drawing.Point(279, 144)
+        Me.cmdCld6.Name = "cmdCld6"
+        Me.cmdCld6.Size = New System.Drawing.Size(30, 25)
+        Me.cmdCld6.TabIndex = 922
+        Me.cmdCld6.Text = "..."
+        Me.cmdCld6.UseVisualStyleBackColor = True
+        '
+        'cmdSearchMAIN
+        '
+        Me.cmdSearchMAIN.Location = New System.Drawing.Point(586, 176)
+        Me.cmdSearchMAIN.Name = "cmdSearchMAIN"
+        Me.cmdSearchMAIN.Size = New System.Drawing.Size(30, 25)
+        Me.cmdSearchMAIN.TabIndex = 923
+        Me.cmdSearchMAIN.Text = "..."
+        Me.cmdSearchMAIN.UseVisualStyleBackColor = True
+        '
+        'cmdSearchSUB
+        '
+        Me.cmdSearchSUB.Location = New System.Drawing.Point(586, 209)
+        Me.cmdSearchSUB.Name = "cmdSearchSUB"
+        Me.cmdSearchSUB.Size = New System.Drawing.Size(30, 25)
+        Me.cmdSearchSUB.TabIndex = 924
+        Me.cmdSearchSUB.Text = "..."
+        Me.cmdSearchSUB.UseVisualStyleBackColor = True
+        '
+        'cmdCardSave
+        '
+        Me.cmdCardSave.Location = New System.Drawing.Point(620, 100)
+        Me.cmdCardSave.Name = "cmdCardSave"
+        Me.cmdCardSave.Size = New System.Drawing.Size(150, 30)
+        Me.cmdCardSave.TabIndex = 925
+        Me.cmdCardSave.Text = "บันทึกสิทธิ"
+        Me.cmdCardSave.UseVisualStyleBackColor = True
+        '
+        'cmdRight
+        '
+        Me.cmdRight.Location = New System.Drawing.Point(620, 136)
+        Me.cmdRight.Name = "cmdRight"
+        Me.cmdRight.Size = New System.Drawing.Size(150, 30)
+        Me.cmdRight.TabIndex = 926
+        Me.cmdRight.Text = "ตรวจสอบสิทธิ"
+        Me.cmdRight.UseVisualStyleBackColor = True
+        '
+        'cmdEditAddress
+        '
+        Me.cmdEditAddress.Location = New System.Drawing.Point(30, 398)
+        Me.cmdEditAddress.Name = "cmdEditAddress"
+        Me.cmdEditAddress.Size = New System.Drawing.Size(115, 30)
+        Me.cmdEditAddress.TabIndex = 927
+        Me.cmdEditAddress.Text = "แก้ไข"
+        Me.cmdEditAddress.UseVisualStyleBackColor = True
+        '
+        'Button2
+        '
+        Me.Button2.Location = New System.Drawing.Point(380, 410)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(150, 30)
+        Me.Button2.TabIndex = 928
+        Me.Button2.Text = "ยกเลิกที่อยู่"
+        Me.Button2.UseVisualStyleBackColor = True
+        '
+        'cmdAddChild
+        '
+        Me.cmdAddChild.Location = New System.Drawing.Point(667, 27)
+        Me.cmdAddChild.Name = "cmdAddChild"
+        Me.cmdAddChild.Size = New System.Drawing.Size(80, 27)
+        Me.cmdAddChild.TabIndex = 929
+        Me.cmdAddChild.Text = "เพิ่ม"
+        Me.cmdAddChild.UseVisualStyleBackColor = True
+        '
+        'cmdDelChild
+        '
+        Me.cmdDelChild.Location = New System.Drawing.Point(753, 27)
+        Me.cmdDelChild.Name = "cmdDelChild"
+        Me.cmdDelChild.Size = New System.Drawing.Size(80, 27)
+        Me.cmdDelChild.TabIndex = 930
+        Me.cmdDelChild.Text = "ลบ"
+        Me.cmdDelChild.UseVisualStyleBackColor = True
+        '
+        'Button9
+        '
+        Me.Button9.Location = New System.Drawing.Point(740, 466)
+        Me.Button9.Name = "Button9"
+        Me.Button9.Size = New System.Drawing.Size(100, 27)
+        Me.Button9.TabIndex = 931
+        Me.Button9.Text = "ค้นหา"
+        Me.Button9.UseVisualStyleBackColor = True
+        '
+        'Timer1
+        '
+        Me.Timer1.Interval = 100
+        '
+        'OpenFileDialog1
+        '
+        Me.OpenFileDialog1.FileName = ""
+        '
+        'frmPersonAdd
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 17.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(885, 730)
+        Me.Controls.Add(Me.Label25)
+        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.Label10)
+        Me.Controls.Add(Me.txtCID)
+        Me.Controls.Add(Me.txtPID)
+        Me.Controls.Add(Me.txtHN)
+        Me.Controls.Add(Me.chkHN)
+        Me.Controls.Add(Me.chkNoCID)
+        Me.Controls.Add(Me.lblCIDError)
+        Me.Controls.Add(Me.cmdFinger)
+        Me.Controls.Add(Me.Label5)
+        Me.Controls.Add(Me.txtPrename)
+        Me.Controls.Add(Me.cboPrename)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.txtName)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.txtLName)
+        Me.Controls.Add(Me.chkAutoComplete)
+        Me.Controls.Add(Me.lblUpdate)
+        Me.Controls.Add(Me.PictureBox1)
+        Me.Controls.Add(Me.cmdPicture)
+        Me.Controls.Add(Me.cmdAddPerson2)
+        Me.Controls.Add(Me.cmdSave)
+        Me.Controls.Add(Me.cmdRefresh)
+        Me.Controls.Add(Me.cmdNHSO)
+        Me.Controls.Add(Me.TabControl1)
+        Me.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.Name = "frmPersonAdd"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "ทะเบียนบุคคล"
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.GroupDeath.ResumeLayout(False)
+        Me.GroupDeath.PerformLayout()
+        Me.TabPage7.ResumeLayout(False)
+        Me.TabPage7.PerformLayout()
+        Me.TabPage6.ResumeLayout(False)
+        Me.TabPage6.PerformLayout()
+        Me.TabPage5.ResumeLayout(False)
+        Me.TabPage5.PerformLayout()
+        Me.TabPage4.ResumeLayout(False)
+        Me.TabPage4.PerformLayout()
+        Me.TabPage3.ResumeLayout(False)
+        Me.TabPage3.PerformLayout()
+        Me.TabPage2.ResumeLayout(False)
+        Me.TabPage2.PerformLayout()
+        Me.TabPage1.ResumeLayout(False)
+        Me.TabPage1.PerformLayout()
+        Me.TabControl1.ResumeLayout(False)
+        CType(Me.PictureBox1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
 End Class

@@ -55,6 +55,8 @@ Partial Class frmProvider
         Me.cmdAddPerson2 = New System.Windows.Forms.Button()
         Me.cmdSave = New System.Windows.Forms.Button()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog()
         Me.lblPROVIDER_ID = New System.Windows.Forms.TextBox()
         Me.chkCancle = New System.Windows.Forms.CheckBox()
         Me.cmdDel = New System.Windows.Forms.Button()
@@ -83,6 +85,8 @@ Partial Class frmProvider
         Me.cmdSearch2 = New System.Windows.Forms.Button()
         Me.chkUser = New System.Windows.Forms.CheckBox()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
+        Me.Button1 = New System.Windows.Forms.Button()
+        Me.cmdFingerPrint = New System.Windows.Forms.Button()
         Me.lblHospName = New System.Windows.Forms.Label()
         Me.lblHospName2 = New System.Windows.Forms.Label()
         Me.Label13 = New System.Windows.Forms.Label()
@@ -153,6 +157,8 @@ Partial Class frmProvider
         Me.GroupBox1.Controls.Add(Me.Label33)
         Me.GroupBox1.Controls.Add(Me.chkUser)
         Me.GroupBox1.Controls.Add(Me.PictureBox1)
+        Me.GroupBox1.Controls.Add(Me.Button1)
+        Me.GroupBox1.Controls.Add(Me.cmdFingerPrint)
         Me.GroupBox1.Controls.Add(Me.lblHospName)
         Me.GroupBox1.Controls.Add(Me.lblHospName2)
         Me.GroupBox1.Location = New System.Drawing.Point(6, 6)
@@ -459,6 +465,24 @@ Partial Class frmProvider
         Me.PictureBox1.TabIndex = 37
         Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         Me.PictureBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        '
+        'Button1
+        '
+        Me.Button1.Location = New System.Drawing.Point(646, 177)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(150, 27)
+        Me.Button1.TabIndex = 38
+        Me.Button1.Text = "เลือกรูป"
+        Me.Button1.UseVisualStyleBackColor = True
+        '
+        'cmdFingerPrint
+        '
+        Me.cmdFingerPrint.Location = New System.Drawing.Point(646, 210)
+        Me.cmdFingerPrint.Name = "cmdFingerPrint"
+        Me.cmdFingerPrint.Size = New System.Drawing.Size(150, 27)
+        Me.cmdFingerPrint.TabIndex = 39
+        Me.cmdFingerPrint.Text = "ลงทะเบียนลายนิ้วมือ"
+        Me.cmdFingerPrint.UseVisualStyleBackColor = True
         '
         'lblHospName
         '

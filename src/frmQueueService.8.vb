@@ -347,8 +347,8 @@ Partial Public Class frmQueueService
         Status = reader
         ' Handlers are attached before StartCardEvents, so the first event after it starts has a
         ' handler.
-        ICardR.OnCardInserted += New GemCard.CardInsertedEventHandler(AddressOf iCard_OnCardInserted)
-        ICardR.OnCardRemoved += New GemCard.CardRemovedEventHandler(AddressOf iCard_OnCardRemoved)
+        AddHandler CType(ICardR, GemCard.CardNative).OnCardInserted, New GemCard.CardInsertedEventHandler(AddressOf iCard_OnCardInserted)
+        AddHandler CType(ICardR, GemCard.CardNative).OnCardRemoved, New GemCard.CardRemovedEventHandler(AddressOf iCard_OnCardRemoved)
         ICardR.StartCardEvents(Readers(0))
         ' Tries to read a card that is already in the reader at start-up. Failures are ignored
         ' because the slot may be empty.
@@ -383,12 +383,12 @@ Partial Public Class frmQueueService
     End Sub
 
     Private Sub iCard_OnCardRemoved()
-        Dispatcher.Invoke(New System.Action(AddressOf CardRemove))
+        Me.Invoke(New System.Action(AddressOf CardRemove))
 
     End Sub
 
     Private Sub iCard_OnCardInserted()
-        Dispatcher.Invoke(New System.Action(AddressOf CardInsert))
+        Me.Invoke(New System.Action(AddressOf CardInsert))
 
     End Sub
 

@@ -1,7 +1,7 @@
 Partial Public Class frmQueueService
     Inherits System.Windows.Forms.Form
 
-    Private Sub ad()
+    Private Sub CardInsert()
         Status = "Card inserted."
         ' Reading starts only after Status records the card insertion.
         StartReadCard()

@@ -114,6 +114,7 @@ Partial Class frmWomen
         Me.RadioButton2 = New System.Windows.Forms.RadioButton()
         Me.RadioButton1 = New System.Windows.Forms.RadioButton()
         Me.cboVillage = New System.Windows.Forms.ComboBox()
+        Me.chkVill = New System.Windows.Forms.CheckBox()
         Me.cmdProcess = New System.Windows.Forms.Button()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.Label14 = New System.Windows.Forms.Label()
@@ -151,6 +152,7 @@ Partial Class frmWomen
         'Panel4
         '
         Me.Panel4.Controls.Add(Me.cboVillage)
+        Me.Panel4.Controls.Add(Me.chkVill)
         Me.Panel4.Controls.Add(Me.Label14)
         Me.Panel4.Controls.Add(Me.cmdProcess)
         Me.Panel4.Controls.Add(Me.Panel5)
@@ -260,7 +262,7 @@ Partial Class frmWomen
         Me.Button1.Name = "Button1"
         Me.Button1.Size = New System.Drawing.Size(110, 27)
         Me.Button1.TabIndex = 9
-        Me.Button1.Text = "ส่งออก"
+        Me.Button1.Text = "ล้างข้อมูล"
         Me.Button1.UseVisualStyleBackColor = True
         '
         'Button2
@@ -269,7 +271,7 @@ Partial Class frmWomen
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(110, 27)
         Me.Button2.TabIndex = 10
-        Me.Button2.Text = "พิมพ์"
+        Me.Button2.Text = "แก้ไข"
         Me.Button2.UseVisualStyleBackColor = True
         '
         'Panel1
@@ -598,7 +600,7 @@ Partial Class frmWomen
         Me.RadioButton2.Name = "RadioButton2"
         Me.RadioButton2.Size = New System.Drawing.Size(117, 22)
         Me.RadioButton2.TabIndex = 48
-        Me.RadioButton2.Text = "เลือกหมู่บ้าน"
+        Me.RadioButton2.Text = "ตั้งแต่วันที่สำรวจ"
         Me.RadioButton2.UseVisualStyleBackColor = True
         '
         'RadioButton1
@@ -607,7 +609,7 @@ Partial Class frmWomen
         Me.RadioButton1.Name = "RadioButton1"
         Me.RadioButton1.Size = New System.Drawing.Size(103, 22)
         Me.RadioButton1.TabIndex = 49
-        Me.RadioButton1.Text = "ทุกหมู่บ้าน"
+        Me.RadioButton1.Text = "ทุกวันที่"
         Me.RadioButton1.UseVisualStyleBackColor = True
         Me.RadioButton1.Checked = True
         '
@@ -617,6 +619,15 @@ Partial Class frmWomen
         Me.cboVillage.Name = "cboVillage"
         Me.cboVillage.Size = New System.Drawing.Size(136, 25)
         Me.cboVillage.TabIndex = 50
+        '
+        'chkVill
+        '
+        Me.chkVill.Location = New System.Drawing.Point(362, 8)
+        Me.chkVill.Name = "chkVill"
+        Me.chkVill.Size = New System.Drawing.Size(120, 24)
+        Me.chkVill.TabIndex = 3
+        Me.chkVill.Text = "เลือกหมู่บ้าน"
+        Me.chkVill.UseVisualStyleBackColor = True
         '
         'cmdProcess
         '

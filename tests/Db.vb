@@ -18,6 +18,8 @@ Public Module Db
         For Each pair In {({"txtHost", "127.0.0.1"}), ({"txtPort", Port}), ({"txtUserID", "fenvatro"}), ({"txtPassword", "fenvatro"})}
             CType(f.GetType().GetProperty(pair(0), BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), TextBox).Text = pair(1)
         Next
+        ' As a user does: Test saves the connection to Config\ConfigDB.xml and enables Run.
+        f.GetType().GetMethod("cmdTest_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
         f.GetType().GetMethod("cmdRun_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
         f.Dispose()
         Installed = True
