@@ -25,6 +25,14 @@ Public Class frmLogin
             vHmain = dsH.Tables(0).Rows(0)("HMAIN").ToString
         End If
         vHname = ClsBusiness.Lc_Business.SELECT_NAME_HOSPITAL(vHcode)
+        ' The printers, preview and page sizes of the two print settings (Config\ConfigPrinter.xml, in this order).
+        Dim doc As New Xml.XmlDocument
+        doc.Load(ClsVariableShare.XmlConfigDbPathPrint)
+        Dim n As Xml.XmlNodeList = doc.SelectNodes("/Configuration/Configurations/DBMS").Item(0).ChildNodes
+        Print1 = n(0).InnerText : PrintView1 = n(1).InnerText : Width1 = n(2).InnerText : Height1 = n(3).InnerText
+        MarginTop1 = n(4).InnerText : MarginBottom1 = n(5).InnerText : MarginLeft1 = n(6).InnerText : MarginRight1 = n(7).InnerText
+        Print2 = n(8).InnerText : PrintView2 = n(9).InnerText : Width2 = n(10).InnerText : Height2 = n(11).InnerText
+        MarginTop2 = n(12).InnerText : MarginBottom2 = n(13).InnerText : MarginLeft2 = n(14).InnerText : MarginRight2 = n(15).InnerText
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub
