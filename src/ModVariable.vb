@@ -218,7 +218,8 @@ Module ModVariable
     Public pDateEnd As String = ""
     Public pDateStart As String = ""
     Public PicHome As String = ""
-    Public PicPer As String = Application.StartupPath & "\PersonPic\"
+    ' Built with the system's separator: the picture reader (GDI+) under Mono opens no "\" paths.
+    Public PicPer As String = IO.Path.Combine(Application.StartupPath, "PersonPic") & IO.Path.DirectorySeparatorChar
     Public PicProvider As String = ""
     Public piDBP As String = ""
     Public piDBP2 As String = ""
@@ -377,7 +378,7 @@ Module ModVariable
     Public vHNPID As String = ""
     Public vHomeAddress As String = ""
     Public vICD10 As String = ""
-    Public vICD10OP As String = ""
+    Public vICD10OP As String = "1" ' the reports splice it in as the SQL condition for an outpatient visit: every visit
     Public vICD10TH As String = ""
     Public vICD10TM As String = ""
     Public vICD10TMD As String = ""

@@ -9,15 +9,15 @@ Partial Public Class frmANC
         ' The pregnancy number resets to "0" rather than empty. The Select and SelectAll below let
         ' the next keystrokes replace it.
         txtGRAVIDA.Text = "0"
-        txtLMP.Text = Nothing
-        txtEDC.Text = Nothing
-        txtVDRL_RESULT.Text = Nothing
-        txtHB_RESULT.Text = Nothing
-        txtHIV_RESULT.Text = Nothing
-        txtTHALASSEMIA.Text = Nothing
-        txtDATE_HCT.Text = Nothing
+        txtLMP.Text = ""
+        txtEDC.Text = ""
+        txtVDRL_RESULT.Text = ""
+        txtHB_RESULT.Text = ""
+        txtHIV_RESULT.Text = ""
+        txtTHALASSEMIA.Text = ""
+        txtDATE_HCT.Text = ""
         txtHCT_RESULT2.Text = ""
-        txtDATE_HCT2.Text = Nothing
+        txtDATE_HCT2.Text = ""
         txtHCT_RESULT.Text = ""
 
 
@@ -247,7 +247,7 @@ Partial Public Class frmANC
                 If ds.Tables(0).Rows(0).Item("DATE_HCT2") <> "" Then
                     txtDATE_HCT2.Text = DateTime.ParseExact((CDbl(ds.Tables(0).Rows(0).Item("DATE_HCT2").ToString.Substring(0, 4)) + 543) & ds.Tables(0).Rows(0).Item("DATE_HCT2").ToString.Substring(4, 4), "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
                 Else
-                    txtDATE_HCT2.Text = Nothing
+                    txtDATE_HCT2.Text = ""
                 End If
             End If
             '--HCT_RESULT2--'
@@ -310,13 +310,13 @@ Partial Public Class frmANC
     ''' </summary>
     Private Sub ClearPrenatal()
         txtGRAVIDA.Text = ""
-        txtLMP.Text = Nothing
-        txtEDC.Text = Nothing
-        txtDATE_HCT.Text = Nothing
-        txtVDRL_RESULT.Text = Nothing
-        txtHB_RESULT.Text = Nothing
-        txtHIV_RESULT.Text = Nothing
-        txtTHALASSEMIA.Text = Nothing
+        txtLMP.Text = ""
+        txtEDC.Text = ""
+        txtDATE_HCT.Text = ""
+        txtVDRL_RESULT.Text = ""
+        txtHB_RESULT.Text = ""
+        txtHIV_RESULT.Text = ""
+        txtTHALASSEMIA.Text = ""
         txtHCT_RESULT.Text = ""
 
 

@@ -598,10 +598,10 @@ Public Class frmANCadd
             cmdAdd.Enabled = True
         End If
 
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtGA.Text = ""
-        txtANCRESULT.Text = Nothing
-        txtANCPLACE.Text = Nothing
+        txtANCRESULT.Text = ""
+        txtANCPLACE.Text = ""
         txtPROVIDER.Text = vPROVIDER_ID
 
         ShowDataANC()
@@ -667,11 +667,11 @@ Public Class frmANCadd
 
         End Try
 
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtGA.Text = ""
-        txtANCRESULT.Text = Nothing
+        txtANCRESULT.Text = ""
         txtPROVIDER.Text = vPROVIDER_ID
-        txtANCPLACE.Text = Nothing
+        txtANCPLACE.Text = ""
         lblANCPLACE.Text = ""
 
         cmdSave.Enabled = False

@@ -370,7 +370,7 @@ Partial Public Class frmANCdetail
             If e.KeyCode = Keys.Enter Then
                 If txtANCRESULT.Text <> "1" And txtANCRESULT.Text <> "2" And txtANCRESULT.Text <> "9" Then
                     MessageBox.Show("บันทึกไม่ถูกต้อง", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    txtANCRESULT.Text = Nothing
+                    txtANCRESULT.Text = ""
                     txtANCRESULT.Select()
                 Else
 
@@ -401,7 +401,7 @@ Partial Public Class frmANCdetail
             ' pulled back here.
             If txtANCRESULT.Text <> "1" And txtANCRESULT.Text <> "2" And txtANCRESULT.Text <> "9" Then
                 MessageBox.Show("บันทึกไม่ถูกต้อง", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                txtANCRESULT.Text = Nothing
+                txtANCRESULT.Text = ""
                 txtANCRESULT.Select()
             Else
                 txtANCRESULT.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))

@@ -93,9 +93,9 @@ Partial Public Class frmANCdetail
             Catch ex As Exception
 
             End Try
-            txtDATE_SERV.Text = Nothing
+            txtDATE_SERV.Text = ""
             txtGA.Text = ""
-            txtANCRESULT.Text = Nothing
+            txtANCRESULT.Text = ""
             txtPROVIDER.Text = vPROVIDER_ID
             cmdSave.Enabled = False
             cmdAdd.Enabled = True

@@ -132,7 +132,7 @@ Partial Public Class frmANCdetail
     End Sub
 
     Private Sub ClearData()
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtGA.Text = ""
         optPregtype1.Checked = True
         txtBreast.Text = Nothing
@@ -155,7 +155,7 @@ Partial Public Class frmANCdetail
         txtEdema.Text = Nothing : cboEdema.SelectedIndex = -1
 
 
-        txtANCRESULT.Text = Nothing
+        txtANCRESULT.Text = ""
         optANCRESULT1.Checked = False
         optANCRESULT2.Checked = False
         optANCRESULT9.Checked = False

@@ -87,8 +87,8 @@ Public Class frmAdjustDrugExpired
         Dim item As ListViewItem
         Dim i As Integer
         txtLOT_NO.Text = ""
-        txtDATE_EXPIRED.Text = Nothing
-        txtUNIT.Text = Nothing
+        txtDATE_EXPIRED.Text = ""
+        txtUNIT.Text = ""
         cboUNIT1.SelectedIndex = 0
         For i = 0 To ListView1.SelectedItems.Count - 1
             item = ListView1.SelectedItems(i)
@@ -188,7 +188,7 @@ Public Class frmAdjustDrugExpired
             ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("d_drug_in", "DATE_EXPIRED = '" & str_date & "',UNIT = '" & MySqlHelper.EscapeString(txtUNIT.Text) & "'", " DRUG_ID = '" & MySqlHelper.EscapeString(tmpDIDSTD) & "' AND  LOT_NO = '" & MySqlHelper.EscapeString(txtLOT_NO.Text) & "'")
             ' The lot list is reloaded so it shows the saved values.
             ShowData2()
-            txtLOT_NO.Text = "" : txtDATE_EXPIRED.Text = Nothing
+            txtLOT_NO.Text = "" : txtDATE_EXPIRED.Text = ""
             Cursor.Current = Cursors.Default
         End If
     End Sub

@@ -344,7 +344,7 @@ Partial Public Class frmANC
                 ' Callers must set tmpCID from a m_person row before each SearchData call.
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = vbNullString
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(ds.Tables(0).Rows(0).Item("PRENAME")) Then
@@ -504,7 +504,7 @@ Partial Public Class frmANC
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = vbNullString
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""

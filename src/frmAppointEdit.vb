@@ -341,7 +341,7 @@ Public Class frmAppointEdit
                 tmpCID = txtCID.Text
 
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0)("PRENAME")) Then
                 tmpData = ds.Tables(0).Rows(0)("PRENAME").ToString
@@ -441,7 +441,7 @@ Public Class frmAppointEdit
         txtHN.Text = ""
         ' Only the search and identity boxes are reset here. Sex, pictures and appointment fields
         ' are left as they were.
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -668,7 +668,7 @@ Public Class frmAppointEdit
     End Sub
 
     Private Sub ClearDataApp()
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtAPTYPE.Text = ""
         lblAPTYPE.Text = ""
         txtPDx.Text = ""

@@ -119,7 +119,7 @@ Partial Public Class frmAppointment
         ' skip rows carrying that status.
         ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_appointment", " STATUS_AF = '8', D_UPDATE = '" & vdatetime & "',USER_REC = '" & SqlText(vUSERID) & "' ", "ROWID = '" & SqlText(tmpRowID) & "' ")
 
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtAPTYPE.Text = ""
         lblAPTYPE.Text = ""
         txtPDx.Text = ""
@@ -381,7 +381,7 @@ Partial Public Class frmAppointment
 
         End Try
         ' The form is reset and reloaded even when the update threw, because the catch is empty.
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtAPTYPE.Text = ""
         lblAPTYPE.Text = ""
         txtPDx.Text = ""

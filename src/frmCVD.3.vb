@@ -37,7 +37,7 @@ Partial Public Class frmCVD
                 txtCID.Text = Decode(dscheck.Tables(0).Rows(0)("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(dscheck.Tables(0).Rows(0)("PRENAME")) Then
@@ -183,18 +183,18 @@ Partial Public Class frmCVD
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
         txtAGE.Text = ""
-        txtDM.Text = Nothing
-        txtSmoke.Text = Nothing
-        txtDM.Text = Nothing
-        txtCHOL.Text = Nothing
-        txtDATE_CHOL.Text = Nothing
-        txtBP1.Text = Nothing
-        txtBP2.Text = Nothing
+        txtDM.Text = ""
+        txtSmoke.Text = ""
+        txtDM.Text = ""
+        txtCHOL.Text = ""
+        txtDATE_CHOL.Text = ""
+        txtBP1.Text = ""
+        txtBP2.Text = ""
         txtCHOL_result.Text = ""
         txtSBP.Text = ""
         txtDBP.Text = ""

@@ -203,13 +203,13 @@ Partial Public Class frmCVD
         ' The user id and ROWID are escaped in the same way as the query that loads a record.
         ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("n_cvd", " STATUS_AF = '8', D_UPDATE = '" & D_UPDATE & "',USER_REC = '" & Replace(Replace(vUSERID, "\", "\\"), "'", "''") & "' ", "ROWID = '" & Replace(Replace(tmpROWID, "\", "\\"), "'", "''") & "'")
 
-        txtDM.Text = Nothing
-        txtSmoke.Text = Nothing
-        txtDM.Text = Nothing
-        txtCHOL.Text = Nothing
-        txtDATE_CHOL.Text = Nothing
-        txtBP1.Text = Nothing
-        txtBP2.Text = Nothing
+        txtDM.Text = ""
+        txtSmoke.Text = ""
+        txtDM.Text = ""
+        txtCHOL.Text = ""
+        txtDATE_CHOL.Text = ""
+        txtBP1.Text = ""
+        txtBP2.Text = ""
         txtCHOL_result.Text = ""
 
         txtSBP.Text = ""

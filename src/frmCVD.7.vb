@@ -144,13 +144,13 @@ Partial Public Class frmCVD
         ' showed.
         ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("n_cvd", "DM = '" & SqlText(txtDM.Text) & "',SMOKE = '" & SqlText(txtSmoke.Text) & "' ,CHOL_TEST = '" & SqlText(txtCHOL.Text) & "' ,CHOL_RESULT = '" & SqlText(txtCHOL_result.Text) & "',DATE_CHOL = '" & str_Date_CHOL & "',SBP1 = '" & SqlText(txtSBP.Text) & "',DBP1 = '" & SqlText(txtDBP.Text) & "',SBP2 = '" & SqlText(txtSBP2.Text) & "',DBP2 = '" & SqlText(txtDBP2.Text) & "',SBP = '" & SqlText(lblSBP.Text) & "',DBP = '" & SqlText(lblDBP.Text) & "',DATE_BP1 = '" & str_Date_BP1 & "',DATE_BP2 = '" & str_Date_BP2 & "',CVD = '" & SqlText(tmpCVD) & "',PROVIDER = '" & SqlText(str_Provider) & "',USER_REC = '" & SqlText(vUSERID) & "',D_UPDATE = '" & str_Date & "'", "ROWID = '" & SqlText(tmpROWID) & "'")
 
-        txtDM.Text = Nothing
-        txtSmoke.Text = Nothing
-        txtDM.Text = Nothing
-        txtCHOL.Text = Nothing
-        txtDATE_CHOL.Text = Nothing
-        txtBP1.Text = Nothing
-        txtBP2.Text = Nothing
+        txtDM.Text = ""
+        txtSmoke.Text = ""
+        txtDM.Text = ""
+        txtCHOL.Text = ""
+        txtDATE_CHOL.Text = ""
+        txtBP1.Text = ""
+        txtBP2.Text = ""
 
         txtCHOL_result.Text = ""
         txtSBP.Text = ""
@@ -248,13 +248,13 @@ Partial Public Class frmCVD
 
         ClearData()
 
-        txtDM.Text = Nothing
-        txtSmoke.Text = Nothing
-        txtDM.Text = Nothing
-        txtCHOL.Text = Nothing
-        txtDATE_CHOL.Text = Nothing
-        txtBP1.Text = Nothing
-        txtBP2.Text = Nothing
+        txtDM.Text = ""
+        txtSmoke.Text = ""
+        txtDM.Text = ""
+        txtCHOL.Text = ""
+        txtDATE_CHOL.Text = ""
+        txtBP1.Text = ""
+        txtBP2.Text = ""
 
         txtCHOL_result.Text = ""
         txtSBP.Text = ""

@@ -202,7 +202,7 @@ Partial Public Class frmChronic
                 txtCID.Text = ModEnCrypt.Decode(ds.Tables(0).Rows(0)("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0)("PRENAME")) Then
                 tmpNAME = ds.Tables(0).Rows(0)("PRENAME").ToString
@@ -393,7 +393,7 @@ Partial Public Class frmChronic
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
 
         txtLName.Text = ""
@@ -408,14 +408,14 @@ Partial Public Class frmChronic
         Label9.Text = ""
     End Sub
     Private Sub ClearDataCHRONIC()
-        txtDATE_DIAG.Text = Nothing
+        txtDATE_DIAG.Text = ""
         txtCHRONIC.Text = ""
         txtCHRONICDESC.Text = ""
         txtHOSP_DX.Text = ""
         lblHOSP_DX.Text = ""
         txtHOSP_RX.Text = ""
         lblHOSP_RX.Text = ""
-        txtDATE_DISCH.Text = Nothing
+        txtDATE_DISCH.Text = ""
         txtTYPEDISCH.Text = ""
         lblErrorCode.Text = ""
         ' SelectedIndex 0 needs at least one item in cboTYPEDISCH, or it throws.

@@ -439,7 +439,7 @@ Partial Public Class frmChronic
         If txtTYPEDISCH.Text <> "03" Then
             txtDATE_DISCH.Text = Date.ParseExact(CDbl(TDate.ToString.Substring(0, 4)) + 543 & TDate.ToString.Substring(4, 4), "yyyyMMdd", CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
         Else
-            txtDATE_DISCH.Text = Nothing
+            txtDATE_DISCH.Text = ""
         End If
     End Sub
 

@@ -378,7 +378,7 @@ Public Class frmChronicEdit
                 ' From here tmpCID holds the decoded, displayed form.
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(ds.Tables(0).Rows(0)("PRENAME")) Then
@@ -503,7 +503,7 @@ Public Class frmChronicEdit
         txtHN.Text = ""
 
 
-        txtCID.Text = Nothing
+        txtCID.Text = ""
 
         txtName.Text = ""
 
@@ -519,14 +519,14 @@ Public Class frmChronicEdit
     ''' been filled in Load.
     ''' </summary>
     Private Sub ClearDataCHRONIC()
-        txtDATE_DIAG.Text = Nothing
+        txtDATE_DIAG.Text = ""
         txtCHRONIC.Text = ""
         txtCHRONICDESC.Text = ""
         txtHOSP_DX.Text = ""
         lblHOSP_DX.Text = ""
         txtHOSP_RX.Text = ""
         lblHOSP_RX.Text = ""
-        txtDATE_DISCH.Text = Nothing
+        txtDATE_DISCH.Text = ""
         txtTYPEDISCH.Text = ""
         lblErrorCode.Text = ""
         cboTYPEDISCH.SelectedIndex = 0

@@ -317,7 +317,7 @@ Public Class frmChronicFUedit
                 txtCID.Text = ModEnCrypt.Decode(dsPerson.Tables(0).Rows(0).Item("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If IsDBNull(dsPerson.Tables(0).Rows(0).Item("PRENAME")) = False Then
                 tmpPRENAME = dsPerson.Tables(0).Rows(0).Item("PRENAME").ToString
@@ -442,7 +442,7 @@ Public Class frmChronicFUedit
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -1194,18 +1194,18 @@ Public Class frmChronicFUedit
     Private Sub ClearDataChronicFU()
         ' The measurement boxes go back to the designer defaults "0" and "0.0", and every radio
         ' button is unticked.
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtSBP.Text = "0"
         txtDBP.Text = "0"
         txtWEIGHT.Text = "0.0"
         txtHEIGHT.Text = "0"
         txtWAIST_CM.Text = "0"
-        txtFOOT.Text = Nothing
+        txtFOOT.Text = ""
         optFOOT1.Checked = False
         optFOOT2.Checked = False
         optFOOT3.Checked = False
         optFOOT9.Checked = False
-        txtRETINA.Text = Nothing
+        txtRETINA.Text = ""
         optRETINA1.Checked = False
         optRETINA2.Checked = False
         optRETINA3.Checked = False

@@ -396,14 +396,14 @@ Public Class frmChronicSearch
     ''' </summary>
     Private Sub ClearDataCHRONIC()
 
-        txtDATE_DIAG.Text = Nothing
+        txtDATE_DIAG.Text = ""
         txtCHRONIC.Text = ""
         txtCHRONICDESC.Text = ""
         txtHOSP_DX.Text = ""
         lblHOSP_DX.Text = ""
         txtHOSP_RX.Text = ""
         lblHOSP_RX.Text = ""
-        txtDATE_DISCH.Text = Nothing
+        txtDATE_DISCH.Text = ""
         txtTYPEDISCH.Text = ""
         lblErrorCode.Text = ""
         ' Throws if cboTYPEDISCH has no items (see Load).
@@ -1050,7 +1050,7 @@ Public Class frmChronicSearch
         If txtTYPEDISCH.Text <> "03" Then
             txtDATE_DISCH.Text = Date.ParseExact((CDbl(strYear.ToString.Substring(0, 4)) + 543) & strYear.ToString.Substring(4, 4), "yyyyMMdd", CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
         Else
-            txtDATE_DISCH.Text = Nothing
+            txtDATE_DISCH.Text = ""
         End If
 
     End Sub

@@ -335,7 +335,7 @@ Public Class frmComService2
                 ' From here on tmpCID holds the decoded number, not the stored form.
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(ds.Tables(0).Rows(0)("PRENAME")) Then
@@ -482,7 +482,7 @@ Public Class frmComService2
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -914,7 +914,7 @@ Public Class frmComService2
         End If
     End Sub
     Private Sub ClearDataCom()
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtCOMSERVICE.Text = ""
         lblCOMSERVICE.Text = ""
         txtPROVIDER.Text = Nothing

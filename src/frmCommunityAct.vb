@@ -773,8 +773,8 @@ Public Class frmCommunityAct
     Private Sub ClearData()
         lblVID.Text = ""
         lblVIDNAME.Text = ""
-        txtDATE_START.Text = Nothing
-        txtDATE_FINISH.Text = Nothing
+        txtDATE_START.Text = ""
+        txtDATE_FINISH.Text = ""
         txtCOMACTIVITY.Text = ""
         lblCOMACTIVITY.Text = ""
         txtPROVIDER.Text = ""

@@ -329,7 +329,7 @@ Public Class frmDeath
                 tmpCID = txtCID.Text
 
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
 
             End If
 
@@ -497,7 +497,7 @@ Public Class frmDeath
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
 

@@ -50,7 +50,7 @@ Public Class frmDeathEdit
                 txtCID.Text = (Decode(dsPerson.Tables(0).Rows(0)("CID"))).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(dsPerson.Tables(0).Rows(0)("PRENAME")) Then
                 strPrename = dsPerson.Tables(0).Rows(0)("PRENAME").ToString
@@ -162,7 +162,7 @@ Public Class frmDeathEdit
                 txtHOSPDEATH.Text = dsData.Tables(0).Rows(0)("HOSPDEATH")
                 lblHOSPDEATH.Text = ClsBusiness.Lc_Business.SELECT_NAME_HOSPITAL(txtHOSPDEATH.Text)
             Else
-                txtHOSPDEATH.Text = Nothing
+                txtHOSPDEATH.Text = ""
                 lblHOSPDEATH.Text = ""
             End If
             If Not IsDBNull(dsData.Tables(0).Rows(0)("DDEATH")) And dsData.Tables(0).Rows(0)("DDEATH") <> "" Then
@@ -171,7 +171,7 @@ Public Class frmDeathEdit
                 dateDDEATH = Date.ParseExact(daDDEATH, "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture)
                 txtDDEATH.Text = dateDDEATH.ToString("dd/MM/yyyy")
             Else
-                txtDDEATH.Text = Nothing
+                txtDDEATH.Text = ""
             End If
             If Not IsDBNull(dsData.Tables(0).Rows(0)("CDEATH_A")) Then
                 txtCDEATH_A.Text = dsData.Tables(0).Rows(0)("CDEATH_A")
@@ -206,12 +206,12 @@ Public Class frmDeathEdit
             If Not IsDBNull(dsData.Tables(0).Rows(0)("PREGDEATH")) Then
                 txtPREGDEATH.Text = dsData.Tables(0).Rows(0)("PREGDEATH")
             Else
-                txtPREGDEATH.Text = Nothing
+                txtPREGDEATH.Text = ""
             End If
             If Not IsDBNull(dsData.Tables(0).Rows(0)("PDEATH")) Then
                 txtPDEATH.Text = dsData.Tables(0).Rows(0)("PDEATH")
             Else
-                txtPDEATH.Text = Nothing
+                txtPDEATH.Text = ""
             End If
 
             'txtPROVIDER
@@ -773,7 +773,7 @@ Public Class frmDeathEdit
     End Sub
 
     Private Sub ClearData()
-        txtDDEATH.Text = Nothing
+        txtDDEATH.Text = ""
         txtCDEATH_A.Text = ""
         lblCDEATH_A.Text = ""
         txtCDEATH_B.Text = ""
@@ -795,9 +795,9 @@ Public Class frmDeathEdit
         optPREGDEATH3.Checked = False
         optPREGDEATH4.Checked = False
         optPREGDEATH9.Checked = False
-        txtPREGDEATH.Text = Nothing
+        txtPREGDEATH.Text = ""
         lblHOSPDEATH.Text = ""
-        txtPDEATH.Text = Nothing
+        txtPDEATH.Text = ""
     End Sub
     Private Sub cmdSaveDeath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveDeath.Click
         Dim ICD10_A As String

@@ -301,7 +301,7 @@ Public Class frmDentalReport
                 ' stored form.
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(dsData.Tables(0).Rows(0)("PRENAME")) Then
@@ -446,7 +446,7 @@ Public Class frmDentalReport
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""

@@ -43,7 +43,7 @@ Partial Public Class frmDisability
                 ' tmpCID now holds the decoded CID from the record rather than the typed value.
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(mData.Tables(0).Rows(0).Item("PRENAME")) Then
@@ -218,7 +218,7 @@ Partial Public Class frmDisability
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""

@@ -484,19 +484,19 @@ Partial Public Class frmDisability
 
     Private Sub ClearDataDISABILITY()
         txtDISABID.Text = ""
-        txtDISABTYPE.Text = Nothing
+        txtDISABTYPE.Text = ""
         ' Index 0 is the combo's reset position, so the combo needs at least one item before this
         ' runs.
         cboDISABTYPE.SelectedIndex = 0
-        txtDISABCAUSE.Text = Nothing
+        txtDISABCAUSE.Text = ""
         optDISABCAUSE1.Checked = False
         optDISABCAUSE2.Checked = False
         optDISABCAUSE3.Checked = False
         txtDIAGCODE.Text = ""
         txtDIAG_DESC.Text = ""
         picPdx.Visible = False
-        txtDATE_DETECT.Text = Nothing
-        txtDATE_DISAB.Text = Nothing
+        txtDATE_DETECT.Text = ""
+        txtDATE_DISAB.Text = ""
         ListView5.Visible = False
         txtCareGiver.Text = ""
         lblCareGiver.Text = ""

@@ -22,7 +22,7 @@ Partial Public Class frmDrugWithdraw
         Return value.Replace("\", "\\").Replace("'", "''")
     End Function
 
-    Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
 
         ' A withdrawer must be chosen before any branch runs.
         If txtPROVIDER.Text = "" Then
@@ -224,7 +224,7 @@ Partial Public Class frmDrugWithdraw
 
     End Sub
 
-    Private Sub cmdSerachRegNo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdSerachRegNo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSerachRegNo.Click
 
 
         txtPROVIDER.Text = ""
@@ -296,7 +296,7 @@ Partial Public Class frmDrugWithdraw
 
     End Sub
 
-    Private Sub txtDNAME_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtDNAME_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDNAME.KeyDown
         Try
             Dim dsData As DataSet
 
@@ -399,7 +399,7 @@ Partial Public Class frmDrugWithdraw
         Next J
     End Sub
 
-    Private Sub Listview8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Listview8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView8.Click
         Listview8Action()
         ListView8.Visible = False
         ShowLot_no()
@@ -409,12 +409,12 @@ Partial Public Class frmDrugWithdraw
     ''' This fills the name and id while the user arrows through the list. Only a click or Return
     ''' hides the list and loads the lots.
     ''' </summary>
-    Private Sub Listview8_ItemSelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ListViewItemSelectionChangedEventArgs)
+    Private Sub Listview8_ItemSelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ListViewItemSelectionChangedEventArgs) Handles ListView8.ItemSelectionChanged
         Listview8Action()
 
     End Sub
 
-    Private Sub Listview8_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Listview8_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView8.KeyDown
 
         Try
             If e.KeyCode = Keys.Return Then

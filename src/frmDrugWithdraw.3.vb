@@ -78,7 +78,7 @@ Partial Public Class frmDrugWithdraw : Inherits System.Windows.Forms.Form
     ''' The unit labels reuse tmpUnit and tmpUnitCode from the last ShowLot_no call, because this
     ''' handler does not reload them.
     ''' </summary>
-    Private Sub cboLot_No_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboLot_No_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboLot_No.SelectionChangeCommitted
         Dim ds As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("LOT_NO,DATE_EXPIRED,AMOUNT,AMOUNT_UNIT,WITHDRAWAL,UNIT,SUB_UNIT,UNIT_COST,UNIT_PRICE", _
                                                      "d_drug_in", " WHERE DRUG_ID = '" & EscapeSql(lblDRUG_ID.Text) & "' AND LOT_NO = '" & EscapeSql(cboLot_No.SelectedValue) & "'")
         If ds.Tables(0).Rows.Count > 0 Then
@@ -99,7 +99,7 @@ Partial Public Class frmDrugWithdraw : Inherits System.Windows.Forms.Form
         End If
     End Sub
 
-    Private Sub txtWITHDRAW_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtWITHDRAW_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtWITHDRAW.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Try
@@ -123,7 +123,7 @@ Partial Public Class frmDrugWithdraw : Inherits System.Windows.Forms.Form
         End Try
     End Sub
 
-    Private Sub txtWITHDRAW_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtWITHDRAW_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtWITHDRAW.Leave
         If txtWITHDRAW.Text <> "" Then
             Try
                 If CInt(txtWITHDRAW.Text) > CInt(lblAMOUNT.Text) Then
@@ -146,7 +146,7 @@ Partial Public Class frmDrugWithdraw : Inherits System.Windows.Forms.Form
         End If
     End Sub
 
-    Private Sub cmdAdd2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdAdd2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAdd2.Click
 
         ' Empty text passes these first two checks. The empty case is caught further down, in the
         ' save branch.

@@ -253,7 +253,7 @@ Partial Public Class frmDrugWithdraw
 
     End Sub
 
-    Private Sub ListView1_Click(sender As Object, e As EventArgs)
+    Private Sub ListView1_Click(sender As Object, e As EventArgs) Handles ListView1.Click
 
 
         ' Only the last selected item's ROWID is kept. With nothing selected, tmpROWID keeps
@@ -306,7 +306,7 @@ Partial Public Class frmDrugWithdraw
 
     End Sub
 
-    Private Sub cmdEdit_Click(sender As Object, e As EventArgs)
+    Private Sub cmdEdit_Click(sender As Object, e As EventArgs) Handles cmdEdit.Click
         ' The mask's "_" placeholders and "/" separators are stripped, so an empty result means no
         ' digits were typed.
         If txtDATE_OUT.Text.Replace("_", "").Replace("/", "") = "" Then
@@ -339,7 +339,7 @@ Partial Public Class frmDrugWithdraw
         End If
     End Sub
 
-    Private Sub cmdDel_Click(sender As Object, e As EventArgs)
+    Private Sub cmdDel_Click(sender As Object, e As EventArgs) Handles cmdDel.Click
 
         If MessageBox.Show("ยืนยันการลบข้อมูล? กด Yes หากต้องการลบ กด No หากไม่ต้องการลบ ", vProgram, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then
 
@@ -374,7 +374,7 @@ Partial Public Class frmDrugWithdraw
     End Sub
 
 
-    Private Sub cmdPrint_Click(sender As Object, e As EventArgs)
+    Private Sub cmdPrint_Click(sender As Object, e As EventArgs) Handles cmdPrint.Click
         ' dsRpt2.Tables(0) is read below, so the table DisplayData builds must be in place first.
         ShowData()
 

@@ -1,7 +1,7 @@
 Partial Public Class frmDrugWithdraw
     Inherits System.Windows.Forms.Form
 
-    Private Sub txtPROVIDER2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPROVIDER2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPROVIDER2.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Try
@@ -25,7 +25,7 @@ Partial Public Class frmDrugWithdraw
         End Try
     End Sub
 
-    Private Sub txtPROVIDER2_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtPROVIDER2_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPROVIDER2.Leave
         ' A blank field is skipped, so leaving an unused handler box empty raises no error.
         If txtPROVIDER2.Text <> "" Then
             If ModEnCrypt.CheckPROVIDER(txtPROVIDER2.Text) = True Then
@@ -38,13 +38,13 @@ Partial Public Class frmDrugWithdraw
         End If
     End Sub
 
-    Private Sub cboPROVIDER2_SelectionChangeCommitted(sender As Object, e As System.EventArgs)
+    Private Sub cboPROVIDER2_SelectionChangeCommitted(sender As Object, e As System.EventArgs) Handles cboPROVIDER2.SelectionChangeCommitted
         ' Picking from the list overwrites the typed code, so both controls agree.
         txtPROVIDER2.Text = cboPROVIDER2.SelectedValue
         txtPROVIDER3.Select()
     End Sub
 
-    Private Sub txtPROVIDER3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPROVIDER3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPROVIDER3.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Try
@@ -63,7 +63,7 @@ Partial Public Class frmDrugWithdraw
         End Try
     End Sub
 
-    Private Sub txtPROVIDER3_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtPROVIDER3_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPROVIDER3.Leave
         If txtPROVIDER3.Text <> "" Then
             If ModEnCrypt.CheckPROVIDER(txtPROVIDER3.Text) = True Then
                 cboPROVIDER3.SelectedValue = txtPROVIDER3.Text
@@ -75,12 +75,12 @@ Partial Public Class frmDrugWithdraw
         End If
     End Sub
 
-    Private Sub cboPROVIDER3_SelectionChangeCommitted(sender As Object, e As System.EventArgs)
+    Private Sub cboPROVIDER3_SelectionChangeCommitted(sender As Object, e As System.EventArgs) Handles cboPROVIDER3.SelectionChangeCommitted
         txtPROVIDER3.Text = cboPROVIDER3.SelectedValue
         txtPROVIDER4.Select()
     End Sub
 
-    Private Sub txtPROVIDER4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPROVIDER4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPROVIDER4.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Try
@@ -99,7 +99,7 @@ Partial Public Class frmDrugWithdraw
         End Try
     End Sub
 
-    Private Sub txtPROVIDER4_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtPROVIDER4_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPROVIDER4.Leave
         If txtPROVIDER4.Text <> "" Then
             If ModEnCrypt.CheckPROVIDER(txtPROVIDER4.Text) = True Then
                 cboPROVIDER4.SelectedValue = txtPROVIDER4.Text

@@ -29,7 +29,7 @@ Partial Public Class frmDrugWithdraw
 
     Dim tmpRegis_no As String
 
-    Private Sub frmDrugWithdraw_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmDrugWithdraw_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
             Case Keys.Escape
                 ' Escape closes the item lookup list only while it is showing.
@@ -39,7 +39,7 @@ Partial Public Class frmDrugWithdraw
         End Select
     End Sub
 
-    Private Sub frmDrugWithdraw_Load(sender As Object, e As System.EventArgs)
+    Private Sub frmDrugWithdraw_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
         GroupBox2.Enabled = False
         ListView8.Visible = False
@@ -177,7 +177,7 @@ Partial Public Class frmDrugWithdraw
         End If
 
     End Sub
-    Private Sub txtRegNo_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtRegNo_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtRegNo.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 txtDATE_OUT.Select()
@@ -186,7 +186,7 @@ Partial Public Class frmDrugWithdraw
 
         End Try
     End Sub
-    Private Sub txtDATE_OUT_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtDATE_OUT_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtDATE_OUT.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 ' Removing the mask literals and prompt characters makes an untouched mask count
@@ -224,7 +224,7 @@ Partial Public Class frmDrugWithdraw
     ''' Runs the same date checks as Enter so that leaving by Tab or mouse is validated too. It
     ''' clears the field without taking focus back.
     ''' </summary>
-    Private Sub txtDATE_OUT_Leave(sender As Object, e As System.EventArgs)
+    Private Sub txtDATE_OUT_Leave(sender As Object, e As System.EventArgs) Handles txtDATE_OUT.Leave
         If txtDATE_OUT.Text.Replace("/", "").Replace("_", "") <> "" Then
             If CheckDate(txtDATE_OUT.Text) = False Then
                 MessageBox.Show("บันทึกวันที่ไม่ถูกต้อง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -244,10 +244,10 @@ Partial Public Class frmDrugWithdraw
             txtDATE_OUT.BackColor = Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer))
         End If
     End Sub
-    Private Sub cmdDATE_OUT_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdDATE_OUT_Click(sender As System.Object, e As System.EventArgs) Handles cmdDATE_OUT.Click
         DateTimePicker3.Visible = True
     End Sub
-    Private Sub DateTimePicker3_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub DateTimePicker3_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles DateTimePicker3.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 txtDATE_OUT.Text = DateTimePicker3.Value.ToString("dd/MM/yyyy")
@@ -256,15 +256,15 @@ Partial Public Class frmDrugWithdraw
 
         End Try
     End Sub
-    Private Sub DateTimePicker3_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub DateTimePicker3_LostFocus(sender As Object, e As System.EventArgs) Handles DateTimePicker3.LostFocus
         ' Losing focus always copies the picker's date over whatever was typed in the date box.
         txtDATE_OUT.Text = DateTimePicker3.Value.ToString("dd/MM/yyyy")
         txtTYPE_OUT.Select()
     End Sub
-    Private Sub DateTimePicker3_ValueChanged(sender As Object, e As System.EventArgs)
+    Private Sub DateTimePicker3_ValueChanged(sender As Object, e As System.EventArgs) Handles DateTimePicker3.ValueChanged
         txtDATE_OUT.Text = DateTimePicker3.Value.ToString("dd/MM/yyyy")
     End Sub
-    Private Sub txtTYPE_OUT_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtTYPE_OUT_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtTYPE_OUT.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 If txtTYPE_OUT.Text = "1" Or txtTYPE_OUT.Text = "2" Or txtTYPE_OUT.Text = "3" Then
@@ -281,7 +281,7 @@ Partial Public Class frmDrugWithdraw
 
         End Try
     End Sub
-    Private Sub txtTYPE_OUT_Leave(sender As Object, e As System.EventArgs)
+    Private Sub txtTYPE_OUT_Leave(sender As Object, e As System.EventArgs) Handles txtTYPE_OUT.Leave
         If txtTYPE_OUT.Text.Replace("_", "") <> "" Then
             If txtTYPE_OUT.Text = "1" Or txtTYPE_OUT.Text = "2" Or txtTYPE_OUT.Text = "3" Or txtTYPE_OUT.Text = "4" Then
                 cboTYPE_OUT.SelectedIndex = CInt(txtTYPE_OUT.Text) - 1
@@ -290,12 +290,12 @@ Partial Public Class frmDrugWithdraw
             End If
         End If
     End Sub
-    Private Sub cboTYPE_OUT_SelectionChangeCommitted(sender As Object, e As System.EventArgs)
+    Private Sub cboTYPE_OUT_SelectionChangeCommitted(sender As Object, e As System.EventArgs) Handles cboTYPE_OUT.SelectionChangeCommitted
         ' Converts the zero-based index back to the one-based code shown in the mask.
         txtTYPE_OUT.Text = cboTYPE_OUT.SelectedIndex + 1
         txtPROVIDER.Select()
     End Sub
-    Private Sub txtPROVIDER_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPROVIDER_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtPROVIDER.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Try
@@ -316,7 +316,7 @@ Partial Public Class frmDrugWithdraw
 
         End Try
     End Sub
-    Private Sub txtPROVIDER_Leave(sender As Object, e As System.EventArgs)
+    Private Sub txtPROVIDER_Leave(sender As Object, e As System.EventArgs) Handles txtPROVIDER.Leave
         If txtPROVIDER.Text <> "" Then
             If CheckPROVIDER(txtPROVIDER.Text) = True Then
                 cboPROVIDER.SelectedValue = txtPROVIDER.Text
@@ -328,13 +328,13 @@ Partial Public Class frmDrugWithdraw
         Else
         End If
     End Sub
-    Private Sub cboPROVIDER_SelectionChangeCommitted(sender As Object, e As System.EventArgs)
+    Private Sub cboPROVIDER_SelectionChangeCommitted(sender As Object, e As System.EventArgs) Handles cboPROVIDER.SelectionChangeCommitted
         ' SelectedValue is the PROVIDER column, so the box receives the code and not the display
         ' name.
         txtPROVIDER.Text = cboPROVIDER.SelectedValue
         txtREMARK.Select()
     End Sub
-    Private Sub txtREMARK_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtREMARK_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtREMARK.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 cmdAdd.Focus()

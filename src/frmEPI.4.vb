@@ -265,7 +265,7 @@ Partial Public Class frmEPI
         cmdAdd.Enabled = True
         ClearDataVacine()
         ShowData()
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
 
     End Sub
 
@@ -412,7 +412,7 @@ Partial Public Class frmEPI
 
     Private Sub ClearDataVacine()
 
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         lblVACCINEPLACE.Text = ""
         txtVACCINEPLACE.Text = ""
         txtVACCINETYPE.Text = ""

@@ -24,7 +24,7 @@ Partial Public Class frmEPI
     Private Sub cmdDataError_Click(sender As System.Object, e As System.EventArgs) Handles cmdDataError.Click
         ckFile = "EPI"
         ClearDataVacine()
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
 
         Dim frmE As New frmErrorList
         frmE.ShowDialog()

@@ -56,7 +56,7 @@ Partial Public Class frmEPI
                     txtCID.Text = ModEnCrypt.Decode(objDS.Tables(0).Rows(0)("CID")).ToString
                     tmpCID = txtCID.Text
                 Else
-                    txtCID.Text = Nothing
+                    txtCID.Text = ""
                 End If
 
                 If IsDBNull(.Item("PRENAME")) = False Then
@@ -201,7 +201,7 @@ Partial Public Class frmEPI
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""

@@ -81,10 +81,10 @@ Partial Public Class frmExport43
                     Dim tmpEntry As String = filename
                     ' The zip is created in the folder being listed, so it must be skipped to
                     ' avoid adding itself.
-                    If filename <> TextBox1.Text & "\" & tmpFolder1 & "\" & tmpFileName & ".zip" Then
+                    If IO.Path.GetFileName(filename) <> tmpFileName & ".zip" Then
                         Dim entryName As String = ICSharpCode.SharpZipLib.Zip.ZipEntry.CleanName(filename)
                         ' Entry names are relative to the export folder, giving a flat archive.
-                        Dim newEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(filename.Replace(TextBox1.Text & "\" & tmpFolder1 & "\", ""))
+                        Dim newEntry As New ICSharpCode.SharpZipLib.Zip.ZipEntry(IO.Path.GetFileName(filename))
                         newEntry.DateTime = fi.LastWriteTime
                         newEntry.Size = fi.Length
                         zs.PutNextEntry(newEntry)
@@ -168,7 +168,7 @@ Partial Public Class frmExport43
 
         Dim apps As New Process()
         apps.StartInfo.FileName = "explorer.exe"
-        apps.StartInfo.Arguments = TextBox1.Text & "\" & tmpFolder1 & "\"
+        apps.StartInfo.Arguments = """" & TextBox1.Text & "\" & tmpFolder1 & """"
         apps.Start()
         ' The form stays blocked until the started explorer process exits.
         apps.WaitForExit()

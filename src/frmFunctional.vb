@@ -305,7 +305,7 @@ Public Class frmFunctional
                 txtCID.Text = Decode(ds.Tables(0).Rows(0)("CID")).ToString()
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0)("PRENAME")) Then
                 tmpPRNAME = ds.Tables(0).Rows(0)("PRENAME").ToString()
@@ -428,7 +428,7 @@ Public Class frmFunctional
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -1021,7 +1021,7 @@ Public Class frmFunctional
 
         txtFUNCTION_TEST.Text = ""
         txtFUNCTION_SUB.Text = ""
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtTESTRESULT.Text = ""
         txtDEPENDENT.Text = ""
         optDEPENDENT1.Checked = False
@@ -1146,7 +1146,7 @@ Public Class frmFunctional
 
         ckFile = "FUNCTIONAL"
         Call ClearFunctional()
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         Dim frm As New frmErrorList
         frm.ShowDialog()
 

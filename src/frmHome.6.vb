@@ -11,15 +11,15 @@ Partial Public Class frmHome
     Private Sub ClearData()
 
         lblHID.Text = ""
-        txtHOUSE_ID.Text = Nothing
+        txtHOUSE_ID.Text = ""
         lblHEADID.Text = ""
-        txtLOCATYPE.Text = Nothing
+        txtLOCATYPE.Text = ""
         optLOCALTYPE1.Checked = False
         optLOCALTYPE2.Checked = False
         txtHOUSE.Text = ""
         txtROOMNO.Text = ""
         txtCONDO.Text = ""
-        txtHOUSETYPE.Text = Nothing
+        txtHOUSETYPE.Text = ""
         ' Needs cboHOUSETYPE to hold at least one item, otherwise setting index 0 throws.
         cboHOUSETYPE.SelectedIndex = 0
         ' When the village field holds "00", the soi, road and village-name fields keep their
@@ -33,9 +33,9 @@ Partial Public Class frmHome
         txtTELEPHONE.Text = Nothing
         txtLATITUDE.Text = Nothing
         txtLONGITUDE.Text = Nothing
-        txtNFAMILY.Text = Nothing
+        txtNFAMILY.Text = ""
         lblVHVID.Text = ""
-        txtOUTDATE.Text = Nothing
+        txtOUTDATE.Text = ""
         'Sanitation
         hSanitation = False
         hTOILET = ""
@@ -146,7 +146,7 @@ Partial Public Class frmHome
             If Not IsDBNull(dt.Tables(0).Rows(0).Item("HOUSE_ID")) Then
                 txtHOUSE_ID.Text = dt.Tables(0).Rows(0).Item("HOUSE_ID").ToString
             Else
-                txtHOUSE_ID.Text = Nothing
+                txtHOUSE_ID.Text = ""
             End If
             If Not IsDBNull(dt.Tables(0).Rows(0).Item("HEADID")) Then
                 hHEADID = dt.Tables(0).Rows(0).Item("HEADID").ToString
@@ -162,7 +162,7 @@ Partial Public Class frmHome
                     optLOCALTYPE2.Checked = True
                 End If
             Else
-                txtLOCATYPE.Text = Nothing
+                txtLOCATYPE.Text = ""
                 optLOCALTYPE1.Checked = False
                 optLOCALTYPE2.Checked = False
             End If
@@ -187,7 +187,7 @@ Partial Public Class frmHome
                 txtHOUSETYPE.Text = dt.Tables(0).Rows(0).Item("HOUSETYPE").ToString
                 cboHOUSETYPE.SelectedValue = txtHOUSETYPE.Text
             Else
-                txtHOUSETYPE.Text = Nothing
+                txtHOUSETYPE.Text = ""
             End If
             ' Runs the Leave handler directly so that its logic also applies to the value just
             ' loaded, not only after user input.
@@ -219,28 +219,28 @@ Partial Public Class frmHome
                 Dim v As Integer = CInt(txtVILLAGE.Text)
                 hVILLAGE = v.ToString("#0")
             Else
-                txtVILLAGE.Text = Nothing
+                txtVILLAGE.Text = ""
             End If
             If Not IsDBNull(dt.Tables(0).Rows(0).Item("TAMBON")) Then
                 txtTAMBON.Text = dt.Tables(0).Rows(0).Item("TAMBON").ToString
                 cboTAMBON.SelectedValue = dt.Tables(0).Rows(0).Item("TAMBON").ToString
                 hTAMBON = txtTAMBON.Text
             Else
-                txtTAMBON.Text = Nothing
+                txtTAMBON.Text = ""
             End If
             If Not IsDBNull(dt.Tables(0).Rows(0).Item("AMPUR")) Then
                 txtAMPUR.Text = dt.Tables(0).Rows(0).Item("AMPUR").ToString
                 cboAMPHUR.SelectedValue = dt.Tables(0).Rows(0).Item("AMPUR").ToString
                 hAMPUR = txtAMPUR.Text
             Else
-                txtAMPUR.Text = Nothing
+                txtAMPUR.Text = ""
             End If
             If Not IsDBNull(dt.Tables(0).Rows(0).Item("CHANGWAT")) Then
                 txtCHANGWAT.Text = dt.Tables(0).Rows(0).Item("CHANGWAT").ToString
                 cboCHANGWAT.SelectedValue = dt.Tables(0).Rows(0).Item("CHANGWAT").ToString
                 hCHANGWAT = txtCHANGWAT.Text
             Else
-                txtCHANGWAT.Text = Nothing
+                txtCHANGWAT.Text = ""
             End If
 
             ' The title is built from module-level values that are assigned only when their
@@ -268,7 +268,7 @@ Partial Public Class frmHome
             If Not IsDBNull(dt.Tables(0).Rows(0).Item("NFAMILY")) Then
                 txtNFAMILY.Text = dt.Tables(0).Rows(0).Item("NFAMILY").ToString
             Else
-                txtNFAMILY.Text = Nothing
+                txtNFAMILY.Text = ""
             End If
             If Not IsDBNull(dt.Tables(0).Rows(0).Item("VHVID")) Then
                 hVHVID = dt.Tables(0).Rows(0).Item("VHVID").ToString
@@ -356,7 +356,7 @@ Partial Public Class frmHome
                     txtOUTDATE.Text = DateTime.ParseExact((CDbl(dt.Tables(0).Rows(0).Item("OUTDATE").ToString.Substring(0, 4))) + 543 & dt.Tables(0).Rows(0).Item("OUTDATE").ToString.Substring(4, 4), "yyyyMMdd", CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
                 End If
             Else
-                txtOUTDATE.Text = Nothing
+                txtOUTDATE.Text = ""
             End If
 
             Dim HOUSEId As String = ""

@@ -409,6 +409,7 @@ Partial Class frmHome
         Me.txtOUTDATE.Size = New System.Drawing.Size(102, 25)
         Me.txtOUTDATE.TabIndex = 21
         Me.txtOUTDATE.Mask = "00/00/0000"
+        Me.txtOUTDATE.TextMaskFormat = System.Windows.Forms.MaskFormat.IncludePromptAndLiterals
         Me.txtOUTDATE.ValidatingType = GetType(Date)
         '
         'DateTimePicker2
@@ -652,6 +653,7 @@ Partial Class frmHome
         Me.txtDATE_SERV.Size = New System.Drawing.Size(102, 25)
         Me.txtDATE_SERV.TabIndex = 43
         Me.txtDATE_SERV.Mask = "00/00/0000"
+        Me.txtDATE_SERV.TextMaskFormat = System.Windows.Forms.MaskFormat.IncludePromptAndLiterals
         Me.txtDATE_SERV.ValidatingType = GetType(Date)
         '
         'cmdDATE_SERV
@@ -1021,6 +1023,7 @@ Partial Class frmHome
         '
         'cboHTYPE
         '
+        Me.cboHTYPE.Items.AddRange(New Object() {"", "1 = วัด", "2 =โรงเรียน", "3 = อบต./องค์กรท้องถิ่น", "4 = รพ.สต./รพ.", "5 = สถานที่ราชการอื่นๆ"})
         Me.cboHTYPE.Location = New System.Drawing.Point(104, 37)
         Me.cboHTYPE.Name = "cboHTYPE"
         Me.cboHTYPE.Size = New System.Drawing.Size(136, 25)

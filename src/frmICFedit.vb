@@ -364,7 +364,7 @@ Public Class frmICFedit
                 txtCID.Text = ModEnCrypt.Decode(xds.Tables(0).Rows(0).Item("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(xds.Tables(0).Rows(0).Item("PRENAME")) Then
                 xPRENAME = xds.Tables(0).Rows(0).Item("PRENAME").ToString
@@ -520,7 +520,7 @@ Public Class frmICFedit
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -790,7 +790,7 @@ Public Class frmICFedit
     ''' </summary>
     Private Sub ClearICF()
         txtDISABID.Text = ""
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtICF.Text = ""
         lblICF.Text = ""
         lblQUALIFIER.Text = ""
@@ -1187,7 +1187,7 @@ Public Class frmICFedit
         ckFile = "ICF"
 
         ClearICF()
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
 
         Dim xFrm As New frmErrorList
         xFrm.ShowDialog()

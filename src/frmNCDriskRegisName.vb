@@ -293,7 +293,7 @@ Public Class frmNCDriskRegisName
     End Sub
 
     Private Sub cmdClear_Click(sender As Object, e As EventArgs) Handles cmdClear.Click
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtPID.Text = ""
         txtNAME.Text = ""
 

@@ -276,7 +276,7 @@ Public Class frmNcdRiskRegisterData
                 ' value.
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(ds.Tables(0).Rows(0).Item("PRENAME")) Then
@@ -442,7 +442,7 @@ Public Class frmNcdRiskRegisterData
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -453,7 +453,7 @@ Public Class frmNcdRiskRegisterData
         cmdAdd.Enabled = False
         cmdRegis.Enabled = False
 
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtWEIGHT.Text = "0.0"
         txtHEIGHT.Text = "0"
         txtBMI.Text = "0"

@@ -301,7 +301,7 @@ Public Class frmNcdScreenPP
                 txtCID.Text = Decode(ds.Tables(0).Rows(0)("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0)("PRENAME")) Then
                 age = ds.Tables(0).Rows(0)("PRENAME").ToString
@@ -453,7 +453,7 @@ Public Class frmNcdScreenPP
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""

@@ -28,7 +28,7 @@ Partial Public Class frmNcdscreenRiskReister
                 txtCID.Text = Decode(dsPerson.Tables(0).Rows(0)("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(dsPerson.Tables(0).Rows(0)("PRENAME")) Then
                 vpName = dsPerson.Tables(0).Rows(0)("PRENAME").ToString  'คำนำหน้าชื่อ

@@ -178,7 +178,7 @@ Partial Public Class frmNewborn
                 txtCID.Text = Decode(ds_m_person.Tables(0).Rows(0)("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(ds_m_person.Tables(0).Rows(0)("PRENAME")) Then
                 txtPrename.Text = ds_m_person.Tables(0).Rows(0)("PRENAME").ToString
@@ -254,7 +254,7 @@ Partial Public Class frmNewborn
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""

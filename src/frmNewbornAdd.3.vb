@@ -227,7 +227,7 @@ Partial Public Class frmNewbornAdd
                 ' From here on, tmpCID holds the decoded number shown in txtCID.
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(Rs.Tables(0).Rows(0)("PRENAME")) Then
                 tmpPrename = Rs.Tables(0).Rows(0)("PRENAME").ToString
@@ -389,7 +389,7 @@ Partial Public Class frmNewbornAdd
 
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -472,10 +472,10 @@ Partial Public Class frmNewbornAdd
 
             txtGRAVIDA.Text = "0"
             txtGA.Text = "0"
-            txtBTIME.Text = Nothing
+            txtBTIME.Text = ""
             txtBWEIGHT.Text = ""
-            txtBHOSP.Text = Nothing
-            txtBPLACE.Text = Nothing
+            txtBHOSP.Text = ""
+            txtBPLACE.Text = ""
             lblBHOSP.Text = ""
             txtBTYPE.Text = ""
             txtBDOCTOR.Text = ""

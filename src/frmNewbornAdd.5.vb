@@ -282,7 +282,7 @@ Partial Public Class frmNewbornAdd
         ' Underscores are the mask prompt characters. Removing them means an unfilled mask is
         ' saved as an empty string rather than as placeholders.
         Dim BIRTHNO As String = Trim(txtBIRTHNO.Text.Replace("_", ""))
-        Dim ASPHYXIA As String = Trim(txtGA.Text.Replace("_", ""))
+        Dim ASPHYXIA As String = Trim(txtASPHYXIA.Text.Replace("_", ""))
         Dim VITK As String = Trim(txtVITK.Text.Replace("_", ""))
         Dim TSH As String = Trim(txtTSH.Text.Replace("_", ""))
         Dim BWEIGHT As String = Trim(txtBWEIGHT.Text.Replace("_", ""))

@@ -170,20 +170,20 @@ Partial Public Class frmNutrition
     ''' provider is reset to the logged-in default vPROVIDER_ID.
     ''' </summary>
     Private Sub ClearDataNutri()
-        txtDATE_SERV.Text = vbNullString
-        txtCHILDDEVELOP.Text = vbNullString
+        txtDATE_SERV.Text = ""
+        txtCHILDDEVELOP.Text = ""
         optCHILDDEVELOP1.Checked = False
         optCHILDDEVELOP2.Checked = False
         optCHILDDEVELOP3.Checked = False
-        txtFOOD.Text = vbNullString
+        txtFOOD.Text = ""
         optFOOD1.Checked = False
         optFOOD2.Checked = False
         optFOOD3.Checked = False
         optFOOD4.Checked = False
-        txtBOTTLE.Text = vbNullString
+        txtBOTTLE.Text = ""
         optBOTTLE1.Checked = False
         optBOTTLE2.Checked = False
-        txtPPPLACE.Text = vbNullString
+        txtPPPLACE.Text = ""
         lblPPPLACE.Text = ""
         txtPROVIDER.Text = vPROVIDER_ID
         cboPROVIDER.SelectedValue = vPROVIDER_ID

@@ -38,13 +38,13 @@ Partial Public Class frmPerson
                 ' tmpCID keeps the loaded CID. It is set only when the CID column is not null.
                 tmpCID = Decode(Rs.Tables(0).Rows(0).Item("CID")).ToString
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(Rs.Tables(0).Rows(0).Item("PRENAME")) Then
                 txtPrename.Text = Rs.Tables(0).Rows(0).Item("PRENAME").ToString
             Else
-                txtPrename.Text = Nothing
+                txtPrename.Text = ""
             End If
 
             If Not IsDBNull(Rs.Tables(0).Rows(0).Item("NAME")) Then
@@ -74,53 +74,53 @@ Partial Public Class frmPerson
                     ' dd/MM/2533.
                     txtBirth.Text = Date.ParseExact((CDbl((Rs.Tables(0).Rows(0).Item("BIRTH").ToString.Substring(0, 4))) + 543) & Rs.Tables(0).Rows(0).Item("BIRTH").ToString.Substring(4, 4), "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
                 Else
-                    txtBirth.Text = Nothing
+                    txtBirth.Text = ""
                 End If
             Else
-                txtBirth.Text = Nothing
+                txtBirth.Text = ""
             End If
 
             If Not IsDBNull(Rs.Tables(0).Rows(0).Item("MSTATUS")) Then
                 txtMSTATUS.Text = Rs.Tables(0).Rows(0).Item("MSTATUS").ToString
             Else
-                txtMSTATUS.Text = Nothing
+                txtMSTATUS.Text = ""
             End If
 
             If Not IsDBNull(Rs.Tables(0).Rows(0).Item("OCCUPATION_NEW")) Then
                 txtOCCUPATION_NEW.Text = Rs.Tables(0).Rows(0).Item("OCCUPATION_NEW").ToString
             Else
-                txtOCCUPATION_NEW.Text = Nothing
+                txtOCCUPATION_NEW.Text = ""
             End If
 
             If Not IsDBNull(Rs.Tables(0).Rows(0).Item("RACE")) Then
                 txtRACE.Text = Rs.Tables(0).Rows(0).Item("RACE").ToString
             Else
-                txtRACE.Text = Nothing
+                txtRACE.Text = ""
             End If
 
             If Not IsDBNull(Rs.Tables(0).Rows(0).Item("NATION")) Then
                 txtNATION.Text = Rs.Tables(0).Rows(0).Item("NATION").ToString
             Else
-                txtNATION.Text = Nothing
+                txtNATION.Text = ""
             End If
 
 
             If Not IsDBNull(Rs.Tables(0).Rows(0).Item("RELIGION")) Then
                 txtRELIGION.Text = Rs.Tables(0).Rows(0).Item("RELIGION").ToString
             Else
-                txtRELIGION.Text = Nothing
+                txtRELIGION.Text = ""
             End If
 
             If Not IsDBNull(Rs.Tables(0).Rows(0).Item("EDUCATION")) Then
                 txtEDUCATION.Text = Rs.Tables(0).Rows(0).Item("EDUCATION").ToString
             Else
-                txtEDUCATION.Text = Nothing
+                txtEDUCATION.Text = ""
             End If
 
             If Not IsDBNull(Rs.Tables(0).Rows(0).Item("TYPEAREA")) Then
                 txtTYPEAREA.Text = Rs.Tables(0).Rows(0).Item("TYPEAREA").ToString
             Else
-                txtTYPEAREA.Text = Nothing
+                txtTYPEAREA.Text = ""
             End If
 
             If Not IsDBNull(Rs.Tables(0).Rows(0).Item("CODE_ID")) Then

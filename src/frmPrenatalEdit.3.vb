@@ -36,7 +36,7 @@ Partial Public Class frmPrenatalEdit
                 ' against.
                 tmpCID = Me.txtCID.Text
             Else
-                Me.txtCID.Text = Nothing
+                Me.txtCID.Text = ""
             End If
             If Not IsDBNull(dsp.Tables(0).Rows(0)("PRENAME")) Then
                 Pnname = dsp.Tables(0).Rows(0)("PRENAME").ToString
@@ -161,7 +161,7 @@ Partial Public Class frmPrenatalEdit
     Private Sub ClearData()
         Me.txtPID.Text = ""
         Me.txtHN.Text = ""
-        Me.txtCID.Text = Nothing
+        Me.txtCID.Text = ""
         Me.txtName.Text = ""
         Me.txtLName.Text = ""
         Me.txtBIRTH.Text = ""

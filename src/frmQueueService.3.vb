@@ -53,7 +53,7 @@ Partial Public Class frmQueueService
             If Not IsDBNull(rsPerson.Tables(0).Rows(0).Item("CID")) Then
                 txtCID.Text = Decode(CStr(rsPerson.Tables(0).Rows(0).Item("CID"))).ToString
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(rsPerson.Tables(0).Rows(0).Item("PRENAME")) Then

@@ -307,7 +307,7 @@ Public Class frmRehab
                 ' stored column before calling SearchData again.
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If IsDBNull(ds.Tables(0).Rows(0)("PRENAME")) = False Then
                 tmpPreName = ds.Tables(0).Rows(0)("PRENAME").ToString
@@ -442,7 +442,7 @@ Public Class frmRehab
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -659,15 +659,15 @@ Public Class frmRehab
     ''' are re-enabled, since ListView1_Click may have locked them.
     ''' </summary>
     Private Sub ClearDataREHAB()
-        txtDATE_SERV.Text = Nothing
-        txtREHABCODE.Text = Nothing
+        txtDATE_SERV.Text = ""
+        txtREHABCODE.Text = ""
         lblREHABCODE.Text = ""
-        txtREHABCODE.Text = Nothing
+        txtREHABCODE.Text = ""
         lblREHABCODE.Text = ""
         txtat_DEVICE.Text = ""
         lblat_DEVICE.Text = Nothing
         lblREHABPLACE.Text = ""
-        txtREHABPLACE.Text = Nothing
+        txtREHABPLACE.Text = ""
         lblErrorCode.Text = ""
         Me.cboPROVIDER.SelectedValue = vPROVIDER_ID
         Me.txtPROVIDER.Text = vPROVIDER_ID

@@ -344,7 +344,7 @@ Public Class frmRptFlu
     ' A.PID gives one row per person, so someone with several doses in the range appears once, and
     ' the query does not fix which dose's date is shown. C.HOUSE+0 sorts house numbers
     ' numerically, so "9" comes before "10".
-    ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,HN,CID,PRENAME,NAME,LNAME,BIRTH,IFNULL(DATE_SERV,'') AS DATE_SERV,VACCINETYPE,C.HOUSE,C.VILLAGE", _
+    ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,HN,B.CID,PRENAME,NAME,LNAME,BIRTH,IFNULL(DATE_SERV,'') AS DATE_SERV,VACCINETYPE,C.HOUSE,C.VILLAGE", _
                                               "m_epi A JOIN m_person B ON(A.PID = B.PID) " & _
                        "LEFT JOIN m_home C ON(B.HID = C.HID) " & _
                        "LEFT JOIN m_chronic D ON(A.PID = D.PID) " & _

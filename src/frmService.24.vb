@@ -347,7 +347,7 @@ Partial Public Class frmService
                     Else
                         ' Any other outcome clears the cause and hides the referral controls, so
                         ' no refer-out data stays behind.
-                        txtCAUSEOUT.Text = Nothing
+                        txtCAUSEOUT.Text = ""
                         PanelReferOut.Visible = False
                         cmdSave.Focus()
                         Me.cmdThaiRefer.Visible = False
@@ -383,7 +383,7 @@ Partial Public Class frmService
                     Exit Sub
                 End If
             Else
-                txtCAUSEOUT.Text = Nothing
+                txtCAUSEOUT.Text = ""
                 PanelReferOut.Visible = False
                 Me.cmdThaiRefer.Visible = False
                 Exit Sub
@@ -410,7 +410,7 @@ Partial Public Class frmService
                 Exit Sub
             End If
         Else
-            txtCAUSEOUT.Text = Nothing
+            txtCAUSEOUT.Text = ""
             PanelReferOut.Visible = False
             Me.cmdThaiRefer.Visible = False
             cmdSave.Focus()

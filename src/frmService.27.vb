@@ -50,12 +50,12 @@ Partial Public Class frmService
 
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
         txtAGE.Text = ""
-        txtTIME_SERV.Text = Nothing
+        txtTIME_SERV.Text = ""
         txtSex.Text = ""
         tmpSex = ""
         hHID = ""

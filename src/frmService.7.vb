@@ -104,7 +104,7 @@ Partial Public Class frmService
             If Not IsDBNull(ds.Tables(0).Rows(0)("CID")) Then
                 txtCID.Text = Decode(ds.Tables(0).Rows(0)("CID")).ToString
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0)("PRENAME")) Then
                 _Title = ds.Tables(0).Rows(0)("PRENAME").ToString
@@ -432,9 +432,9 @@ Partial Public Class frmService
         lblSumPriceAll.Text = "0.00"
         lblSumPayAll.Text = "0.00"
         txtACTUALPAY.Text = "0.00"
-        txtTYPEOUT.Text = Nothing
+        txtTYPEOUT.Text = ""
         PanelReferOut.Visible = False
-        txtREFEROUTHOSP.Text = Nothing
+        txtREFEROUTHOSP.Text = ""
         ListView2.Items.Clear()
         ListView3.Items.Clear()
         ListView4.Items.Clear()

@@ -277,12 +277,12 @@ Partial Public Class frmServiceDoctor
         Label99.Text = ""
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
         txtAGE.Text = ""
-        txtTIME_SERV.Text = Nothing
+        txtTIME_SERV.Text = ""
         tmpSex = ""
         hHID = ""
         lblDrugAllergy.Visible = False

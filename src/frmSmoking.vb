@@ -283,7 +283,7 @@ Public Class frmSmoking
                 txtCID.Text = ModEnCrypt.Decode(CStr(InputFile.Tables(0).Rows(0).Item("CID"))).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(InputFile.Tables(0).Rows(0).Item("PRENAME")) Then
@@ -454,7 +454,7 @@ Public Class frmSmoking
         txtPID.Text = ""
 
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""

@@ -1,7 +1,8 @@
 ' Stand-in for the chart control (System.Windows.Forms.DataVisualization.Charting), which Mono ships mostly unimplemented.
 ' It keeps the chart areas, legends, titles, series and their points that the forms set up and fill, and paints a plain
-' picture of them: the titles, each series' points as bars (lines for line, spline, area and point series) with their
-' labels, and a row of legend entries. Style settings (skins, gradients, dash styles) are kept but not drawn.
+' picture of them: the titles, each series' points as bars (pies too; lines for line, spline, area and point series)
+' with their labels, and a row of legend entries. A text X value becomes the point's label and the points stand in
+' order, as in the real control. Style settings (skins, gradients, dash styles, grids) are kept but not drawn.
 Imports System.Collections.ObjectModel
 Imports System.Linq
 Imports System.ComponentModel
