@@ -438,7 +438,7 @@ Public Class ClsBusiness
     End Function
 
     Public Shared Function SELECT_NAME_REHAB(ByVal code As String) As String
-        Return FirstValue("SELECT REHABCODE_DESC FROM l_rehabcode WHERE REHABCODE_CODE = @p0", code)
+        Return FirstValue("SELECT REHABCODE_DESC_T FROM l_rehabcode WHERE REHABCODE_CODE = @p0", code)
     End Function
 
     Public Shared Function SELECT_NAME_at_DEVICE(ByVal code As String) As String
@@ -500,9 +500,9 @@ Public Class ClsBusiness
 
 #Region "Diagnoses and procedures"
 
-    ''' <summary>The ICD-10 name, in Thai when the second argument is "1" (or True), else in English.</summary>
+    ''' <summary>The ICD-10 name, in Thai when the second argument is "1" (or True), else in English; "xxx" for a code not in the list.</summary>
     Public Shared Function SELECT_NAME_ICD10(ByVal code As String, ByVal thai As String) As String
-        Return FirstValue("SELECT IF(@p1 IN ('1','True'),DESC_THAI,DESC_ENG) FROM l_icd10 WHERE CODE = @p0", code, thai)
+        Return FirstValue("SELECT IFNULL((SELECT IF(@p1 IN ('1','True'),DESC_THAI,DESC_ENG) FROM l_icd10 WHERE CODE = @p0 LIMIT 1),'xxx')", code, thai)
     End Function
 
     Public Shared Function SELECT_NAME_ICD10_DETAIL(ByVal code As String, ByVal thai As String) As String
@@ -711,7 +711,7 @@ Public Class ClsBusiness
     Public Shared Function SELECT_OP_VISIT_MONTH_UR(ByVal opCondition As String, ByVal where As String) As DataSet
         Dim op As String = If(Trim(opCondition) = "", "1", opCondition)
         Return Fill(ClsDataAccess.Conn(), "SELECT A.HOSPCODE,SUBSTR(A.DATE_SERV,1,4) AS GYEAR,SUBSTR(A.DATE_SERV,5,2) AS MYEAR,SUBSTR(A.DATE_SERV,1,6) AS MONTH_SERV,MAX(SUBSTR(A.DATE_SERV,1,8)) AS max_date," & _
-                    "SUM(B.TYPEAREA IN ('1','3')) AS visit_in,SUM(B.TYPEAREA IN ('1','3') AND (" & op & ")) AS op_visit_in," & _
+                    "SUM(IFNULL(B.TYPEAREA,'') IN ('1','3')) AS visit_in,SUM(IFNULL(B.TYPEAREA,'') IN ('1','3') AND (" & op & ")) AS op_visit_in," & _
                     "SUM(IFNULL(B.TYPEAREA,'') NOT IN ('1','3')) AS visit_out,SUM(IFNULL(B.TYPEAREA,'') NOT IN ('1','3') AND (" & op & ")) AS op_visit_out " & _
                     "FROM m_service A LEFT JOIN m_person B ON(A.HOSPCODE = B.HOSPCODE AND A.PID = B.PID) WHERE A.STATUS_AF <> '8' " & where & _
                     " GROUP BY A.HOSPCODE,SUBSTR(A.DATE_SERV,1,6) ORDER BY SUBSTR(A.DATE_SERV,1,6)")

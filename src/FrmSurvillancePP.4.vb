@@ -217,7 +217,7 @@ Partial Public Class frmSurvillancePP
         If chkDateToday.Checked = True Then
             txtILLDATE.Text = Date.ParseExact(CDbl(sDATE_SERV.Substring(0, 4)) + 543 & sDATE_SERV.Substring(4, 4), "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
         Else
-            txtILLDATE.Text = Nothing
+            txtILLDATE.Text = ""
         End If
 
         Call CheckData()
@@ -244,7 +244,7 @@ Partial Public Class frmSurvillancePP
                     ' text box back to two digits.
                     hVILLAGE = CInt(txtVILLAGE.Text).ToString("#0")
                 Else
-                    txtVILLAGE.Text = Nothing
+                    txtVILLAGE.Text = ""
                 End If
 
 
@@ -253,7 +253,7 @@ Partial Public Class frmSurvillancePP
                     hTAMBON = txtTAMBON.Text
                     cboTAMBON.SelectedValue = txtTAMBON.Text
                 Else
-                    txtTAMBON.Text = Nothing
+                    txtTAMBON.Text = ""
                 End If
 
                 If Not IsDBNull(dsHOME.Tables(0).Rows(0)("AMPUR")) Then
@@ -261,7 +261,7 @@ Partial Public Class frmSurvillancePP
                     hAMPUR = txtAMPUR.Text
                     cboAMPHUR.SelectedValue = txtAMPUR.Text
                 Else
-                    txtAMPUR.Text = Nothing
+                    txtAMPUR.Text = ""
                 End If
 
                 If Not IsDBNull(dsHOME.Tables(0).Rows(0)("CHANGWAT")) Then
@@ -269,19 +269,19 @@ Partial Public Class frmSurvillancePP
                     hCHANGWAT = txtCHANGWAT.Text
                     cboCHANGWAT.SelectedValue = txtCHANGWAT.Text
                 Else
-                    txtCHANGWAT.Text = Nothing
+                    txtCHANGWAT.Text = ""
                 End If
 
                 If Not IsDBNull(dsHOME.Tables(0).Rows(0)("LATITUDE")) Then
                     txtLATITUDE.Text = dsHOME.Tables(0).Rows(0)("LATITUDE").ToString
                 Else
-                    txtLATITUDE.Text = Nothing
+                    txtLATITUDE.Text = ""
                 End If
 
                 If Not IsDBNull(dsHOME.Tables(0).Rows(0)("LONGITUDE")) Then
                     txtLONGITUDE.Text = dsHOME.Tables(0).Rows(0)("LONGITUDE").ToString
                 Else
-                    txtLONGITUDE.Text = Nothing
+                    txtLONGITUDE.Text = ""
                 End If
 
             End If
@@ -291,10 +291,10 @@ Partial Public Class frmSurvillancePP
         Else
             ' Unchecking clears the address fields but leaves latitude and longitude as they were.
             txtHOUSE.Text = ""
-            txtVILLAGE.Text = Nothing
-            txtTAMBON.Text = Nothing
-            txtAMPUR.Text = Nothing
-            txtCHANGWAT.Text = Nothing
+            txtVILLAGE.Text = ""
+            txtTAMBON.Text = ""
+            txtAMPUR.Text = ""
+            txtCHANGWAT.Text = ""
             txtHOUSE.Select()
         End If
 

@@ -163,7 +163,7 @@ Module ModVariable
     Public dDrugAmount As String = ""
     Public dDrugDoseID As String = ""
     Public dDrugLabel As String = ""
-    Public dDrugStore As String = ""
+    Public dDrugStore As String = "1" ' no screen sets it; the drug lists and visit saves use the unit's own stock (d_drug_amount)
     Public dDrugWithdraw As String = ""
     Public dD_ID As String = ""
     Public dD_ID2 As String = ""
@@ -331,7 +331,6 @@ Module ModVariable
     Public sSex As String = ""
     Public starCID As String = ""
     Public starPID As String = ""
-    Public strForTest As String = ""
     Public SurveilDx As String = ""
     Public SurveilDxDesc As String = ""
     Public SurveilSyndrome As String = ""
@@ -377,8 +376,8 @@ Module ModVariable
     Public vGFR As String = ""
     Public vHNPID As String = ""
     Public vHomeAddress As String = ""
-    Public vICD10 As String = ""
-    Public vICD10OP As String = "1" ' the reports splice it in as the SQL condition for an outpatient visit: every visit
+    Public vICD10 As String = "1" ' no screen sets the coding lists; the diagnosis checks need one on: the WHO list
+    Public vICD10OP As String = ClsICD.strOP_1 & ClsICD.strOP_2 & ClsICD.strOP_3 & ClsICD.strOP_4 & ClsICD.strOP_5 & ClsICD.strOP_End ' the reports splice it in as the SQL condition for an outpatient (treatment) visit
     Public vICD10TH As String = ""
     Public vICD10TM As String = ""
     Public vICD10TMD As String = ""
@@ -386,7 +385,7 @@ Module ModVariable
     Public vICD9TH As String = ""
     Public vImage As String = ""
     Public vImport43 As String = ""
-    Public vINTIME As String = ""
+    Public vINTIME As String = "083000" ' no screen sets the office hours (HHmmss); visits outside them count as out of hours
     Public vJHCIS As String = ""
     Public vLabelNation As String = ""
     Public vLatitude As String = ""
@@ -395,7 +394,7 @@ Module ModVariable
     Public vMCH As String = ""
     Public vName As String = ""
     Public vNation As String = ""
-    Public vOUTTIME As String = ""
+    Public vOUTTIME As String = "163000"
     Public vPrename As String = ""
     Public vPrenatalForm As String = ""
     Public vPrenatalGravida As String = ""

@@ -245,7 +245,7 @@ Partial Public Class frmANCdetail
                 ' empty box, is rejected, cleared and given focus again so it can be retyped.
                 If txtBreast.Text <> "1" And txtBreast.Text <> "2" And txtBreast.Text <> "9" Then
                     MessageBox.Show("บันทึกไม่ถูกต้อง", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    txtBreast.Text = Nothing
+                    txtBreast.Text = ""
                     txtBreast.Select()
                 Else
                     ' The radio button is set only after the code is validated, so an invalid

@@ -12,7 +12,7 @@ Partial Public Class frmANCdetail
             ' pulled back.
             If txtBreast.Text <> "1" And txtBreast.Text <> "2" And txtBreast.Text <> "9" Then
                 MessageBox.Show("บันทึกไม่ถูกต้อง", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                txtBreast.Text = Nothing
+                txtBreast.Text = ""
                 Exit Sub
             Else
                 Select Case txtBreast.Text
@@ -37,7 +37,7 @@ Partial Public Class frmANCdetail
                 ' focus is put back.
                 If txtNipple.Text <> "1" And txtNipple.Text <> "2" And txtNipple.Text <> "9" Then
                     MessageBox.Show("บันทึกไม่ถูกต้อง", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    txtNipple.Text = Nothing
+                    txtNipple.Text = ""
                     txtNipple.Select()
                 Else
                     Select Case txtNipple.Text
@@ -251,7 +251,7 @@ Partial Public Class frmANCdetail
                 ' Only 0 and 1 are accepted. An empty box on Enter is rejected too, and cleared.
                 If txtFHS1.Text <> "0" And txtFHS1.Text <> "1" Then
                     MessageBox.Show("บันทึกไม่ถูกต้อง", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    txtFHS1.Text = Nothing
+                    txtFHS1.Text = ""
                     txtFHS1.Select()
                 Else
                     Select Case txtFHS1.Text
@@ -335,7 +335,7 @@ Partial Public Class frmANCdetail
             If e.KeyCode = Keys.Enter Then
                 If CInt(txtEdema.Text) < 0 And CInt(txtFHS2.Text) > 4 Then
                     MessageBox.Show("บันทึกไม่ถูกต้อง", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    txtEdema.Text = Nothing
+                    txtEdema.Text = ""
                     txtEdema.Select()
                 Else
                     ' The code is the index into cboEdema. A value outside the list throws before

@@ -135,11 +135,11 @@ Partial Public Class frmANCdetail
         txtDATE_SERV.Text = ""
         txtGA.Text = ""
         optPregtype1.Checked = True
-        txtBreast.Text = Nothing
+        txtBreast.Text = ""
         optBreast1.Checked = False
         optBreast2.Checked = False
         optBreast9.Checked = False
-        txtNipple.Text = Nothing
+        txtNipple.Text = ""
         optNipple1.Checked = False
         optNipple2.Checked = False
         optNipple9.Checked = False
@@ -147,7 +147,7 @@ Partial Public Class frmANCdetail
 
         txtPosition.Text = Nothing : cboPosition.SelectedIndex = -1
         txtPresent.Text = Nothing : cboPresent.SelectedIndex = -1
-        txtFHS1.Text = Nothing
+        txtFHS1.Text = ""
         optFHS0.Checked = False
         optFHS1.Checked = False
         txtFHS2.Text = "0"

@@ -243,7 +243,7 @@ Public Class frmAccidentReport
                 txtCID.Text = ModEnCrypt.Decode(CStr(ds.Tables(0).Rows(0).Item("CID"))).ToString()
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0).Item("PRENAME")) Then
                 pNAME = ds.Tables(0).Rows(0).Item("PRENAME").ToString
@@ -369,7 +369,7 @@ Public Class frmAccidentReport
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""

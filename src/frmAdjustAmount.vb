@@ -118,8 +118,8 @@ Public Class frmAdjustAmount
         txtLOT_NO.Text = ""
         txtAMOUNT.Text = ""
         txtAMOUNT_UNIT.Text = ""
-        txtUNIT.Text = Nothing
-        txtUNIT_PACK.Text = Nothing
+        txtUNIT.Text = ""
+        txtUNIT_PACK.Text = ""
         Label5.Text = ""
         Label6.Text = ""
         tmpNoUpdate = False

@@ -100,7 +100,7 @@ Public Class frmAdjustCost
     End Sub
     Private Sub ListView1Action()
         txtLOT_NO.Text = ""
-        txtDATE_EXPIRED.Text = Nothing
+        txtDATE_EXPIRED.Text = ""
         txtUNIT_COST.Text = Nothing
         txtUNIT_PRICE.Text = Nothing
         ' If several rows are selected, the last one wins.
@@ -195,14 +195,15 @@ Public Class frmAdjustCost
                     ' Substring(4, 4).
                     txtDATE_EXPIRED.Text = (Date.ParseExact((CDbl(.SubItems(11).Text.ToString.Substring(0, 4)) + 543) & .SubItems(11).Text.ToString.Substring(4, 4), "yyyyMMdd", CultureInfo.CurrentCulture)).ToString("dd/MM/yyyy")
                 Else
-                    txtDATE_EXPIRED.Text = Nothing
+                    txtDATE_EXPIRED.Text = ""
                 End If
                 txtUNIT_COST.Text = .SubItems(9).Text
                 txtUNIT_PRICE.Text = .SubItems(10).Text
 
-                ' TextBox1 is hidden and carries column 5 of the selected lot. cmdSave multiplies
-                ' it by the new unit cost to get d_drug_withdraw.COST.
-                TextBox1.Text = .SubItems(5).Text
+                ' TextBox1 is hidden and carries the units per pack (column 6) of the selected lot.
+                ' cmdSave multiplies it by the new unit cost to get d_drug_withdraw.COST, as for
+                ' d_drug_in.COST.
+                TextBox1.Text = .SubItems(6).Text
             End With
         Next
         cmdSave.Enabled = True

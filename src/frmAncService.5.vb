@@ -83,9 +83,9 @@ Partial Public Class frmAncService
         Catch ex As Exception
 
         End Try
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtGA.Text = ""
-        txtANCRESULT.Text = Nothing
+        txtANCRESULT.Text = ""
         txtPROVIDER.Text = vPROVIDER_ID
         cmdSave.Enabled = False
         cmdAdd.Enabled = True
@@ -118,11 +118,11 @@ Partial Public Class frmAncService
         cmdSave.Enabled = False
         cmdDel.Enabled = False
         If sSEQ = "" Then cmdAdd.Enabled = False Else cmdAdd.Enabled = True
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
 
         txtGA.Text = ""
 
-        txtANCRESULT.Text = Nothing
+        txtANCRESULT.Text = ""
         txtPROVIDER.Text = vPROVIDER_ID
         ShowDataANC()
 

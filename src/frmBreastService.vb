@@ -242,7 +242,7 @@ Public Class frmBreastService
         End If
     End Sub
     Private Sub ClearData2()
-        txtRESULT.Text = Nothing
+        txtRESULT.Text = ""
         optResult1.Checked = False
         optResult2.Checked = False
     End Sub

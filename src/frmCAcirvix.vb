@@ -284,7 +284,7 @@ Public Class frmCAcirvix
                 ' number shown in txtCID.
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(dsPerson.Tables(0).Rows(0)("PRENAME")) Then
@@ -425,7 +425,7 @@ Public Class frmCAcirvix
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -433,10 +433,10 @@ Public Class frmCAcirvix
         txtSex.Text = ""
     End Sub
     Private Sub ClearData2()
-        txtRESULT.Text = Nothing
+        txtRESULT.Text = ""
         optResult1.Checked = False
         optResult2.Checked = False
-        txtVACCINEPLACE.Text = Nothing
+        txtVACCINEPLACE.Text = ""
         lblVACCINEPLACE.Text = ""
     End Sub
     Private Sub ShowData()

@@ -458,10 +458,10 @@ Public Class frmCaCervixEdit
 
     Private Sub ClearData2()
 
-        txtRESULT.Text = Nothing
+        txtRESULT.Text = ""
         optResult1.Checked = False
         optResult2.Checked = False
-        txtVACCINEPLACE.Text = Nothing
+        txtVACCINEPLACE.Text = ""
         lblVACCINEPLACE.Text = ""
 
     End Sub

@@ -336,7 +336,7 @@ Public Class frmCard
                 tmpCID = txtCID.Text
                 cmdRight.Enabled = True
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
                 cmdRight.Enabled = False
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0).Item("PRENAME")) Then
@@ -468,7 +468,7 @@ Public Class frmCard
 
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -496,7 +496,7 @@ Public Class frmCard
             If Not IsDBNull(ds.Tables(0).Rows(0).Item("INSTYPE_NEW")) Then
                 txtINSTYPE_NEW.Text = ds.Tables(0).Rows(0).Item("INSTYPE_NEW")
             Else
-                txtINSTYPE_NEW.Text = Nothing
+                txtINSTYPE_NEW.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0).Item("INSID")) Then
                 txtINSID.Text = ds.Tables(0).Rows(0).Item("INSID")
@@ -511,10 +511,10 @@ Public Class frmCard
                     Dim STARTDATE As DateTime = DateTime.ParseExact(CDbl(ds.Tables(0).Rows(0).Item("STARTDATE").ToString.Substring(0, 4)) + 543 & ds.Tables(0).Rows(0).Item("STARTDATE").ToString.Substring(4, 4), "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture)
                     txtSTARTDATE.Text = STARTDATE.ToString("dd/MM/yyyy")
                 Else
-                    txtSTARTDATE.Text = Nothing
+                    txtSTARTDATE.Text = ""
                 End If
             Else
-                txtSTARTDATE.Text = Nothing
+                txtSTARTDATE.Text = ""
             End If
 
             If Not IsDBNull(ds.Tables(0).Rows(0).Item("EXPIREDATE")) Then
@@ -522,20 +522,20 @@ Public Class frmCard
                     Dim EXPIREDATE As DateTime = DateTime.ParseExact(CDbl(ds.Tables(0).Rows(0).Item("EXPIREDATE").ToString.Substring(0, 4)) + 543 & ds.Tables(0).Rows(0).Item("EXPIREDATE").ToString.Substring(4, 4), "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture)
                     txtEXPIREDATE.Text = EXPIREDATE.ToString("dd/MM/yyyy")
                 Else
-                    txtEXPIREDATE.Text = Nothing
+                    txtEXPIREDATE.Text = ""
                 End If
             Else
-                txtEXPIREDATE.Text = Nothing
+                txtEXPIREDATE.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0).Item("MAIN")) Then
                 txtMAIN.Text = ds.Tables(0).Rows(0).Item("MAIN")
             Else
-                txtMAIN.Text = Nothing
+                txtMAIN.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0).Item("SUB")) Then
                 txtSUB.Text = ds.Tables(0).Rows(0).Item("SUB")
             Else
-                txtSUB.Text = Nothing
+                txtSUB.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0).Item("CODE_ID")) Then
                 ' CODE_ID holds comma-separated error codes, and their descriptions become the
@@ -838,12 +838,12 @@ Public Class frmCard
     ''' </summary>
     Private Sub ClearCard()
         txtINSTYPE_OLD.Text = Nothing
-        txtINSTYPE_NEW.Text = Nothing
+        txtINSTYPE_NEW.Text = ""
         txtINSID.Text = Nothing
-        txtSTARTDATE.Text = Nothing
-        txtEXPIREDATE.Text = Nothing
-        txtMAIN.Text = Nothing
-        txtSUB.Text = Nothing
+        txtSTARTDATE.Text = ""
+        txtEXPIREDATE.Text = ""
+        txtMAIN.Text = ""
+        txtSUB.Text = ""
         cboINSTYPE_NEW.SelectedIndex = 0
         cboINSTYPE_OLD.SelectedIndex = 0
         lblMAIN.Text = ""

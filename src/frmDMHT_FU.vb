@@ -461,7 +461,7 @@ Public Class frmDMHT_FU
                 txtCID.Text = Decode(ds.Tables(0).Rows(0)("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0)("PRENAME")) Then
                 prename = ds.Tables(0).Rows(0)("PRENAME").ToString
@@ -571,7 +571,7 @@ Public Class frmDMHT_FU
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""

@@ -285,7 +285,7 @@ Public Class frmDepressEdit
                 ' above.
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(sData.Tables(0).Rows(0).Item("PRENAME")) Then
                 ' BIRTHDAY here holds the title looked up from PRENAME, which is prefixed to the
@@ -419,7 +419,7 @@ Public Class frmDepressEdit
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""

@@ -37,7 +37,7 @@ Partial Public Class frmDrugAllergy
                 Me.txtCID.Text = Decode(ds.Tables(0).Rows(0).Item("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                Me.txtCID.Text = Nothing
+                Me.txtCID.Text = ""
             End If
 
             If IsDBNull(ds.Tables(0).Rows(0).Item("PRENAME")) = False Then
@@ -124,7 +124,7 @@ Partial Public Class frmDrugAllergy
     Private Sub ClearData()
         Me.txtPID.Text = ""
         Me.txtHN.Text = ""
-        Me.txtCID.Text = Nothing
+        Me.txtCID.Text = ""
         Me.txtName.Text = ""
         Me.txtLName.Text = ""
         Me.txtBIRTH.Text = ""

@@ -229,17 +229,17 @@ Partial Class frmDrugAllergy
     ''' Every combo is reset to index 0, so each one must have at least one item.
     ''' </summary>
     Private Sub ClearDataDrug()
-        txtDATERECORD.Text = Nothing
-        txtDRUGALLERGY.Text = Nothing
+        txtDATERECORD.Text = ""
+        txtDRUGALLERGY.Text = ""
         txtDNAME.Text = ""
-        txtTYPEDX.Text = Nothing
+        txtTYPEDX.Text = ""
         cboTYPEDX.SelectedIndex = 0
-        txtALEVEL.Text = Nothing
+        txtALEVEL.Text = ""
         cboALEVEL.SelectedIndex = 0
-        txtSYMPTOM.Text = Nothing
-        txtINFORMANT.Text = Nothing
+        txtSYMPTOM.Text = ""
+        txtINFORMANT.Text = ""
         cboINFORMANT.SelectedIndex = 0
-        txtINFORMHOSP.Text = Nothing
+        txtINFORMHOSP.Text = ""
         lblINFORMHOSP.Text = ""
         tmpROWID = ""
         cboSYMPTOM.SelectedIndex = 0
@@ -340,15 +340,15 @@ Partial Class frmDrugAllergy
                     ' parsing, and the first 8 characters must be digits.
                     txtDATERECORD.Text = DateTime.ParseExact((CDbl(ds1.Tables(0).Rows(0).Item("DATERECORD").ToString.Substring(0, 4)) + 543) & ds1.Tables(0).Rows(0).Item("DATERECORD").ToString.Substring(4, 4), "yyyyMMdd", CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
                 Else
-                    txtDATERECORD.Text = Nothing
+                    txtDATERECORD.Text = ""
                 End If
             Else
-                txtDATERECORD.Text = Nothing
+                txtDATERECORD.Text = ""
             End If
             If IsDBNull(ds1.Tables(0).Rows(0).Item("DRUGALLERGY")) = False Then
                 txtDRUGALLERGY.Text = ds1.Tables(0).Rows(0).Item("DRUGALLERGY").ToString
             Else
-                txtDRUGALLERGY.Text = Nothing
+                txtDRUGALLERGY.Text = ""
             End If
             If IsDBNull(ds1.Tables(0).Rows(0).Item("DNAME")) = False Then
                 txtDNAME.Text = ds1.Tables(0).Rows(0).Item("DNAME").ToString
@@ -358,27 +358,27 @@ Partial Class frmDrugAllergy
             If IsDBNull(ds1.Tables(0).Rows(0).Item("TYPEDX")) = False Then
                 txtTYPEDX.Text = ds1.Tables(0).Rows(0).Item("TYPEDX").ToString
             Else
-                txtTYPEDX.Text = Nothing
+                txtTYPEDX.Text = ""
             End If
             If IsDBNull(ds1.Tables(0).Rows(0).Item("ALEVEL")) = False Then
                 txtALEVEL.Text = ds1.Tables(0).Rows(0).Item("ALEVEL").ToString
             Else
-                txtALEVEL.Text = Nothing
+                txtALEVEL.Text = ""
             End If
             If IsDBNull(ds1.Tables(0).Rows(0).Item("SYMPTOM")) = False Then
                 txtSYMPTOM.Text = ds1.Tables(0).Rows(0).Item("SYMPTOM").ToString
             Else
-                txtSYMPTOM.Text = Nothing
+                txtSYMPTOM.Text = ""
             End If
             If IsDBNull(ds1.Tables(0).Rows(0).Item("INFORMANT")) = False Then
                 txtINFORMANT.Text = ds1.Tables(0).Rows(0).Item("INFORMANT").ToString
             Else
-                txtINFORMANT.Text = Nothing
+                txtINFORMANT.Text = ""
             End If
             If IsDBNull(ds1.Tables(0).Rows(0).Item("INFORMHOSP")) = False Then
                 txtINFORMHOSP.Text = ds1.Tables(0).Rows(0).Item("INFORMHOSP").ToString
             Else
-                txtINFORMHOSP.Text = Nothing
+                txtINFORMHOSP.Text = ""
             End If
             If IsDBNull(ds1.Tables(0).Rows(0).Item("CODE_ID")) = False Then
                 ' The row's error codes are shown only when CODE_ID is not null.

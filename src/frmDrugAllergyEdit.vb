@@ -645,18 +645,18 @@ Public Class frmDrugAllergyEdit
     ''' txtPROVIDER is not cleared here, so the provider carries over to the next entry.
     ''' </summary>
     Private Sub ClearDataDrug()
-        txtDATERECORD.Text = Nothing
-        txtDRUGALLERGY.Text = Nothing
+        txtDATERECORD.Text = ""
+        txtDRUGALLERGY.Text = ""
         txtDNAME.Text = ""
-        txtTYPEDX.Text = Nothing
+        txtTYPEDX.Text = ""
         cboTYPEDX.SelectedIndex = 0
-        txtALEVEL.Text = Nothing
+        txtALEVEL.Text = ""
         cboALEVEL.SelectedIndex = 0
-        txtSYMPTOM.Text = Nothing
-        txtINFORMANT.Text = Nothing
+        txtSYMPTOM.Text = ""
+        txtINFORMANT.Text = ""
         ' Index 0 of the informant combo is the blank item.
         cboINFORMANT.SelectedIndex = 0
-        txtINFORMHOSP.Text = Nothing
+        txtINFORMHOSP.Text = ""
         lblINFORMHOSP.Text = ""
         tmpROWID = ""
         cboSYMPTOM.SelectedIndex = 0
@@ -760,17 +760,17 @@ Public Class frmDrugAllergyEdit
                     ' This is the inverse of SaveData: stored 20240315 is shown as 15/03/2567.
                     txtDATERECORD.Text = DateTime.ParseExact(CDbl(ds1.Tables(0).Rows(0).Item("DATERECORD").ToString.Substring(0, 4)) + 543 & ds1.Tables(0).Rows(0).Item("DATERECORD").ToString.Substring(4, 4), "yyyyMMdd", Globalization.CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
                 Else
-                    txtDATERECORD.Text = Nothing
+                    txtDATERECORD.Text = ""
                 End If
             Else
-                txtDATERECORD.Text = Nothing
+                txtDATERECORD.Text = ""
             End If
         End If
 
         If IsDBNull(ds1.Tables(0).Rows(0).Item("DRUGALLERGY")) = False Then
             txtDRUGALLERGY.Text = ds1.Tables(0).Rows(0).Item("DRUGALLERGY").ToString()
         Else
-            txtDRUGALLERGY.Text = Nothing
+            txtDRUGALLERGY.Text = ""
         End If
 
         If IsDBNull(ds1.Tables(0).Rows(0).Item("DNAME")) = False Then
@@ -782,28 +782,28 @@ Public Class frmDrugAllergyEdit
         If IsDBNull(ds1.Tables(0).Rows(0).Item("TYPEDX")) = False Then
             txtTYPEDX.Text = ds1.Tables(0).Rows(0).Item("TYPEDX").ToString()
         Else
-            txtTYPEDX.Text = Nothing
+            txtTYPEDX.Text = ""
         End If
 
         If IsDBNull(ds1.Tables(0).Rows(0).Item("ALEVEL")) = False Then
             txtALEVEL.Text = ds1.Tables(0).Rows(0).Item("ALEVEL").ToString()
         Else
-            txtALEVEL.Text = Nothing
+            txtALEVEL.Text = ""
         End If
         If IsDBNull(ds1.Tables(0).Rows(0).Item("SYMPTOM")) = False Then
             txtSYMPTOM.Text = ds1.Tables(0).Rows(0).Item("SYMPTOM").ToString()
         Else
-            txtSYMPTOM.Text = Nothing
+            txtSYMPTOM.Text = ""
         End If
         If IsDBNull(ds1.Tables(0).Rows(0).Item("INFORMANT")) = False Then
             txtINFORMANT.Text = ds1.Tables(0).Rows(0).Item("INFORMANT").ToString()
         Else
-            txtINFORMANT.Text = Nothing
+            txtINFORMANT.Text = ""
         End If
         If IsDBNull(ds1.Tables(0).Rows(0).Item("INFORMHOSP")) = False Then
             txtINFORMHOSP.Text = ds1.Tables(0).Rows(0).Item("INFORMHOSP").ToString()
         Else
-            txtINFORMHOSP.Text = Nothing
+            txtINFORMHOSP.Text = ""
         End If
         If IsDBNull(ds1.Tables(0).Rows(0).Item("PROVIDER")) = False Then
             txtPROVIDER.Text = ds1.Tables(0).Rows(0).Item("PROVIDER").ToString()

@@ -621,7 +621,7 @@ Public Class frmDrugConfig2
         txtBARCODE.Text = ""
         txtAMOUNT_DEFAULT.Text = "1"
         txtUNIT_PACKING.Text = ""
-        txtUNIT.Text = Nothing
+        txtUNIT.Text = ""
         txtDNAME.Select()
         txtIndication.Text = ""
         txtWarning.Text = ""

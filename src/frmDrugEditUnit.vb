@@ -213,7 +213,7 @@ Public Class frmDrugEditUnit
         ' The lots are reloaded so the grid shows the unit just saved.
         Call ShowData2()
         txtLOT_NO.Text = ""
-        txtUNIT.Text = Nothing
+        txtUNIT.Text = ""
         Cursor.Current = Cursors.Default
     End Sub
 

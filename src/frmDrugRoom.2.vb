@@ -92,7 +92,7 @@ Partial Public Class frmDrugRoom
             If Not IsDBNull(ds.Tables(0).Rows(0).Item("CID")) Then
                 txtCID.Text = ModEnCrypt.Decode(ds.Tables(0).Rows(0).Item("CID")).ToString
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0).Item("PRENAME")) Then
                 tmpPrename = ds.Tables(0).Rows(0).Item("PRENAME").ToString

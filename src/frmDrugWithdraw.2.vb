@@ -72,7 +72,7 @@ Partial Public Class frmDrugWithdraw
 
                 lblRegNO.Text = tmpRegis_no
                 txtRegNo.Text = tmpRegis_no
-                txtTYPE_OUT.Text = Nothing
+                txtTYPE_OUT.Text = ""
                 txtPROVIDER.Text = Nothing
                 txtREMARK.Text = Nothing
                 ListView1.Items.Clear()

@@ -10,8 +10,8 @@ Partial Public Class frmDrugWithdraw
     ''' tmpROWID is set by ListView1_Click and used by cmdDel_Click for the item to delete.
     ''' </summary>
     Dim tmpROWID As String
-    Dim dsRpt2 As DataSet
-    Dim CurrentReportDataSource As Object
+    Dim dsRpt2 As New DataSet
+    Dim CurrentReportDataSource As Object = New ReportDataSource
 
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
 

@@ -120,7 +120,7 @@ Public Class frmEPIedit
                 txtCID.Text = Decode(CStr(ds.Tables(0).Rows(0)("CID"))).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             'Patient name
             If Not IsDBNull(ds.Tables(0).Rows(0)("PRENAME")) Then
@@ -203,7 +203,7 @@ Public Class frmEPIedit
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -626,7 +626,7 @@ Public Class frmEPIedit
             ShowData()       'Refresh ListView
             ' Clears the date as well, so the next entry does not silently reuse the edited row's
             ' date.
-            txtDATE_SERV.Text = Nothing
+            txtDATE_SERV.Text = ""
         End If
     End Sub
     Private Sub cmdAdd_Click(sender As Object, e As EventArgs) Handles cmdAdd.Click

@@ -35,7 +35,7 @@ Partial Public Class frmExport43
         ListView2Action()
         Dim IEProcess As New Process
         IEProcess.StartInfo.FileName = "explorer.exe"
-        IEProcess.StartInfo.Arguments = tmpPath & "" & "\"
+        IEProcess.StartInfo.Arguments = """" & tmpPath & """"
         IEProcess.Start()
         ' This blocks the form until the explorer process exits.
         IEProcess.WaitForExit()

@@ -250,7 +250,7 @@ Public Class frmExportToMyPCUpro
         Xdoc.Save(ClsVariableShare.XmlConfigImport)
         Dim oProcess As New Process
         oProcess.StartInfo.FileName = "explorer.exe"
-        oProcess.StartInfo.Arguments = TextBox1.Text & "\" & tmpFolder1 & "\"
+        oProcess.StartInfo.Arguments = """" & TextBox1.Text & "\" & tmpFolder1 & """"
         oProcess.Start()
         ' The handler blocks until the started explorer process exits, and only then resets the
         ' cursor.
@@ -403,7 +403,7 @@ Public Class frmExportToMyPCUpro
         ListView2Action()
         Dim oProcess As New Process
         oProcess.StartInfo.FileName = "explorer.exe"
-        oProcess.StartInfo.Arguments = tmpPath & "\"
+        oProcess.StartInfo.Arguments = """" & tmpPath & """"
         oProcess.Start()
         oProcess.WaitForExit()
         oProcess.Close()

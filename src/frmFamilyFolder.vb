@@ -332,7 +332,7 @@ Public Class frmFamilyFolder
                 txtCID.Text = Decode(ds.Tables(0).Rows(0)("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             'ชื่อ-สกุล
@@ -557,7 +557,7 @@ Public Class frmFamilyFolder
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""

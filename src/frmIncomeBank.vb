@@ -547,7 +547,7 @@ Public Class frmIncomeBank
         cmdDel2.Enabled = False
         txtPaper.Text = ""
         txtAmount.Text = "0.00"
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         cmdSave.Enabled = False
         cmdDel.Enabled = False
         Call ShowData()
@@ -636,7 +636,7 @@ Public Class frmIncomeBank
         txtPaper.Text = ""
         txtRemark.Text = ""
         txtAmount.Text = "0.00"
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         cmdSave.Enabled = False
         cmdDel.Enabled = False
         Call ShowData()
@@ -680,7 +680,7 @@ Public Class frmIncomeBank
 
         txtPaper.Text = ""
         txtAmount.Text = "0.00"
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         cmdSave.Enabled = False
         cmdDel.Enabled = False
         Call ShowData()

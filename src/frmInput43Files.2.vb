@@ -126,7 +126,9 @@ Partial Public Class frmInput43Files
         Cursor.Current = Cursors.WaitCursor
         Try
             ' The archive is unpacked into Import\<zip name>; fileListUC and chkFileList are the
-            ' parallel lists of upper-case file names and paths that ImportText2 reads.
+            ' parallel lists of upper-case file names and paths that ImportText2 reads. The name
+            ' comes from the box, which the user may also type into.
+            tmpFilename = System.IO.Path.GetFileName(txtFilename.Text)
             tmpSubDir = System.IO.Path.Combine(System.IO.Path.Combine(Application.StartupPath, "Import"), System.IO.Path.GetFileNameWithoutExtension(tmpFilename))
             If System.IO.Directory.Exists(tmpSubDir) Then System.IO.Directory.Delete(tmpSubDir, True)
             ClsUnzip.unzip.ExtractArchive(txtFilename.Text, tmpSubDir)

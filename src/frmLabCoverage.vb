@@ -62,7 +62,7 @@ Public Class frmLabCoverage
             ' search field chosen by vPSEARCH ("1" PID, "2" HN, "3" CID, "4" name).
             ClearData()
 
-            txtDATE_SERV.Text = Nothing
+            txtDATE_SERV.Text = ""
             txtVACCINEPLACE.Text = ""
             lblVACCINEPLACE.Text = ""
             txtLABCODE.Text = ""
@@ -366,7 +366,7 @@ Public Class frmLabCoverage
 
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(ds.Tables(0).Rows(0)("PRENAME")) Then
@@ -502,7 +502,7 @@ Public Class frmLabCoverage
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -983,7 +983,7 @@ Public Class frmLabCoverage
         Dim D_UPDATE As String
         If tmpLABPLACE = "" Then
             MessageBox.Show("ไม่สามารถยกเลิกได้เนื่องจากให้บริการเอง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            txtDATE_SERV.Text = Nothing
+            txtDATE_SERV.Text = ""
             txtVACCINEPLACE.Text = ""
             lblVACCINEPLACE.Text = ""
             txtLABCODE.Text = ""
@@ -1062,7 +1062,7 @@ Public Class frmLabCoverage
             ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_lab", " LAB_CODE = '" & SqlText(txtLABCODE.Text) & "',LABRESULT = '" & SqlText(sLABRESULT) & "',D_UPDATE = '" & DateConvert & "', STATUS_AF = '2' ", "ROWID = '" & SqlText(tmpROWID) & "'")
         End If
 
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtVACCINEPLACE.Text = ""
         lblVACCINEPLACE.Text = ""
         txtLABCODE.Text = ""
@@ -1216,7 +1216,7 @@ Public Class frmLabCoverage
                     ' "20240115" appears as 15/01/2567.
                     txtDATE_SERV.Text = DateTime.ParseExact((ds.Tables(0).Rows(0)("DATE_SERV").Substring(0, 4) + 543) & ds.Tables(0).Rows(0)("DATE_SERV").Substring(4, 4), "yyyyMMdd", CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
                 Else
-                    txtDATE_SERV.Text = Nothing
+                    txtDATE_SERV.Text = ""
                 End If
 
 
@@ -1303,7 +1303,7 @@ Public Class frmLabCoverage
         Dim D_UPDATE As String
         If tmpLABPLACE = "" Then
             MessageBox.Show("ไม่สามารถยกเลิกได้เนื่องจากให้บริการเอง!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            txtDATE_SERV.Text = Nothing
+            txtDATE_SERV.Text = ""
             txtVACCINEPLACE.Text = ""
             lblVACCINEPLACE.Text = ""
             txtLABCODE.Text = ""
@@ -1330,7 +1330,7 @@ Public Class frmLabCoverage
             ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_lab", " STATUS_AF = '8', D_UPDATE = '" & DateConvert & "',USER_REC = '" & vUSERID & "' ", "ROWID = '" & SqlText(tmpROWID) & "'")
             ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_labfu", " STATUS_AF = '8', D_UPDATE = '" & DateConvert & "',USER_REC = '" & vUSERID & "' ", " LABTEST = '" & SqlText(txtLABCODE.Text) & "' AND PID = '" & SqlText(txtPID.Text) & "' AND DATE_SERV = '" & D_UPDATE & "'")
 
-            txtDATE_SERV.Text = Nothing
+            txtDATE_SERV.Text = ""
             txtVACCINEPLACE.Text = ""
             lblVACCINEPLACE.Text = ""
             txtLABCODE.Text = ""

@@ -249,7 +249,7 @@ Public Class frmLabFuEdit
                 txtCID.Text = ModEnCrypt.Decode(ds.Tables(0).Rows(0).Item("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not (IsDBNull(ds.Tables(0).Rows(0).Item("PRENAME"))) Then
@@ -373,7 +373,7 @@ Public Class frmLabFuEdit
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -567,7 +567,7 @@ Public Class frmLabFuEdit
                 If ds.Tables(0).Rows(0).Item("DATE_SERV") <> "" Then
                     txtDATE_SERV.Text = DateTime.ParseExact(ds.Tables(0).Rows(0).Item("DATE_SERV").Substring(0, 4) + 543 & ds.Tables(0).Rows(0).Item("DATE_SERV").Substring(4, 4), "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
                 Else
-                    txtDATE_SERV.Text = Nothing
+                    txtDATE_SERV.Text = ""
                 End If
 
 
@@ -796,7 +796,7 @@ Public Class frmLabFuEdit
         Call Showdata()
     End Sub
     Private Sub ClearDataLabFu()
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtLABCODE.Text = ""
         txtLAB.Text = ""
         lblLabPrice.Text = ""

@@ -459,11 +459,11 @@ Public Class frmMedicalEquip2
         txtBARCODE.Text = ""
         txtAMOUNT_DEFAULT.Text = "1"
         txtUNIT_PACKING.Text = ""
-        txtUNIT.Text = Nothing
+        txtUNIT.Text = ""
         txtDNAME.Select()
         txtAMOUNT_WARNING.Text = "0"
         txtWARNING_ALL.Text = "0"
-        txtCHARGEITEM.Text = Nothing
+        txtCHARGEITEM.Text = ""
         ChkClaim.Checked = True
     End Sub
     Private Sub cboSUBITEm_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSUBITEM.SelectionChangeCommitted

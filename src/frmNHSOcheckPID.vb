@@ -166,12 +166,12 @@ Public Class frmNHSOcheckPID
             If tmpStartDate <> "" Then
                 txtSTARTDATE.Text = DateTime.ParseExact(tmpStartDate.ToString.Substring(0, 4) & tmpStartDate.ToString.Substring(4, 4), "yyyyMMdd", CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
             Else
-                txtSTARTDATE.Text = Nothing
+                txtSTARTDATE.Text = ""
             End If
             If tmpExpDate <> "" And tmpExpDate <> "NoExp" And tmpExpDate <> "Noexp" And tmpExpDate <> "NoEx" Then
                 txtEXPIREDATE.Text = DateTime.ParseExact(tmpExpDate.ToString.Substring(0, 4) & tmpExpDate.ToString.Substring(4, 4), "yyyyMMdd", CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
             Else
-                txtEXPIREDATE.Text = Nothing
+                txtEXPIREDATE.Text = ""
             End If
             If tmpstatus <> "" Then
                 Label3.Text = Lc_Business.SELECT_NHSO_STATUS(tmpstatus)

@@ -391,7 +391,7 @@ Public Class frmNewborncarePP
                 txtCID.Text = ModEnCrypt.Decode(DSx.Tables(0).Rows(0).Item("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(DSx.Tables(0).Rows(0).Item("PRENAME")) Then
@@ -533,7 +533,7 @@ Public Class frmNewborncarePP
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -543,18 +543,18 @@ Public Class frmNewborncarePP
     Private Sub ClearDataPostnatal()
 
         lblBDATE.Text = ""
-        txtDATE_SERV.Text = Nothing
-        txtPPRESULT.Text = Nothing
+        txtDATE_SERV.Text = ""
+        txtPPRESULT.Text = ""
         optPPRESULT1.Checked = False
         optPPRESULT2.Checked = False
         optPPRESULT9.Checked = False
-        txtFOOD.Text = Nothing
+        txtFOOD.Text = ""
         optFOOD1.Checked = False
         optFOOD2.Checked = False
         optFOOD3.Checked = False
         optFOOD4.Checked = False
 
-        txtPPPLACE.Text = Nothing
+        txtPPPLACE.Text = ""
         lblPPPLACE.Text = ""
         txtPROVIDER.Text = vPROVIDER_ID
         cboPROVIDER.SelectedValue = vPROVIDER_ID

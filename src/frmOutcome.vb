@@ -675,7 +675,7 @@ Public Class frmOutcome
         cmdDel.Enabled = False
 
         RadioButton1.Checked = True
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtPaper.Text = tmpPaper
         txtAmount.Text = "0.00"
         cboItem.Enabled = False

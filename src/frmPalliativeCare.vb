@@ -334,7 +334,7 @@ Public Class frmPalliativeCare
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -376,7 +376,7 @@ Public Class frmPalliativeCare
                 txtCID.Text = ModEnCrypt.Decode(ds_SEARCH.Tables(0).Rows(0).Item("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
 
@@ -824,10 +824,10 @@ Public Class frmPalliativeCare
         End If
         ' Changing an earlier criterion clears every later one and locks F3 to F5, so the later
         ' values must be chosen again before a score appears.
-        txtF2.Text = Nothing
-        txtF3.Text = Nothing
-        txtF4.Text = Nothing
-        txtF5.Text = Nothing
+        txtF2.Text = ""
+        txtF3.Text = ""
+        txtF4.Text = ""
+        txtF5.Text = ""
 
         txtF3.Enabled = False
         txtF4.Enabled = False
@@ -854,9 +854,9 @@ Public Class frmPalliativeCare
         End If
         lblScore.Text = ""
         lblScoreName.Text = ""
-        txtF3.Text = Nothing
-        txtF4.Text = Nothing
-        txtF5.Text = Nothing
+        txtF3.Text = ""
+        txtF4.Text = ""
+        txtF5.Text = ""
 
         txtF4.Enabled = False
         txtF5.Enabled = False
@@ -881,8 +881,8 @@ Public Class frmPalliativeCare
         End If
         lblScore.Text = ""
         lblScoreName.Text = ""
-        txtF4.Text = Nothing
-        txtF5.Text = Nothing
+        txtF4.Text = ""
+        txtF5.Text = ""
         txtF5.Enabled = False
         cboF5.Enabled = False
     End Sub
@@ -906,7 +906,7 @@ Public Class frmPalliativeCare
         End If
         lblScore.Text = ""
         lblScoreName.Text = ""
-        txtF5.Text = Nothing
+        txtF5.Text = ""
     End Sub
     Private Sub cboF5_SelectionChangeCommitted(sender As Object, e As System.EventArgs) Handles cboF5.SelectionChangeCommitted
         ' SelectedValue is the SCORE column because cboF5 binds ValueMember to SCORE.
@@ -925,12 +925,12 @@ Public Class frmPalliativeCare
         ' "4".
         If CInt(lblScore.Text) = 10 Then
             txtF5.Text = "4"
-        ElseIf CInt(lblScore.Text) > 10 Then
-            txtF5.Text = "3"
-        ElseIf CInt(lblScore.Text) > 40 Then
-            txtF5.Text = "2"
         ElseIf CInt(lblScore.Text) > 60 Then
             txtF5.Text = "1"
+        ElseIf CInt(lblScore.Text) > 40 Then
+            txtF5.Text = "2"
+        ElseIf CInt(lblScore.Text) > 10 Then
+            txtF5.Text = "3"
         End If
     End Sub
     Private Sub cmdDetail_Click(sender As System.Object, e As System.EventArgs) Handles cmdDetail.Click
@@ -1093,12 +1093,12 @@ Public Class frmPalliativeCare
         End If
     End Sub
     Private Sub ClearDataDISABILITY()
-        txtDATE_SERV.Text = Nothing
-        txtF1.Text = Nothing
-        txtF2.Text = Nothing
-        txtF3.Text = Nothing
-        txtF4.Text = Nothing
-        txtF5.Text = Nothing
+        txtDATE_SERV.Text = ""
+        txtF1.Text = ""
+        txtF2.Text = ""
+        txtF3.Text = ""
+        txtF4.Text = ""
+        txtF5.Text = ""
 
 
         txtF2.Enabled = False

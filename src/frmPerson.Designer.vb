@@ -418,6 +418,7 @@ Partial Class frmPerson
         Me.txtBirth.Size = New System.Drawing.Size(102, 25)
         Me.txtBirth.TabIndex = 28
         Me.txtBirth.Mask = "00/00/0000"
+        Me.txtBirth.TextMaskFormat = System.Windows.Forms.MaskFormat.IncludePromptAndLiterals
         Me.txtBirth.ValidatingType = GetType(Date)
         '
         'txtSex

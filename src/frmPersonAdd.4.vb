@@ -1413,7 +1413,7 @@ Partial Public Class frmPersonAdd
     End Sub
 
     Private Sub ClearDataDeath()
-        txtDDEATH.Text = Nothing
+        txtDDEATH.Text = ""
         txtCDEATH_A.Text = ""
         lblCDEATH_A.Text = ""
         txtCDEATH_B.Text = ""
@@ -1435,9 +1435,9 @@ Partial Public Class frmPersonAdd
         optPREGDEATH3.Checked = False
         optPREGDEATH4.Checked = False
         optPREGDEATH9.Checked = False
-        txtPREGDEATH.Text = Nothing
+        txtPREGDEATH.Text = ""
         lblHOSPDEATH.Text = ""
-        txtPDEATH.Text = Nothing
+        txtPDEATH.Text = ""
     End Sub
 
     Private Sub cmdSaveDeath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSaveDeath.Click
@@ -2087,18 +2087,18 @@ Partial Public Class frmPersonAdd
     ''' txtProvider2 is not cleared here, so the provider carries over to the next entry.
     ''' </summary>
     Private Sub ClearDataDrug()
-        txtDATERECORD.Text = Nothing
-        txtDRUGALLERGY.Text = Nothing
+        txtDATERECORD.Text = ""
+        txtDRUGALLERGY.Text = ""
         txtDNAME.Text = ""
-        txtTYPEDX.Text = Nothing
+        txtTYPEDX.Text = ""
         cboTYPEDX.SelectedIndex = 0
-        txtALEVEL.Text = Nothing
+        txtALEVEL.Text = ""
         cboALEVEL.SelectedIndex = 0
-        txtSYMPTOM.Text = Nothing
-        txtINFORMANT.Text = Nothing
+        txtSYMPTOM.Text = ""
+        txtINFORMANT.Text = ""
         ' Index 0 of the informant combo is the blank item.
         cboINFORMANT.SelectedIndex = 0
-        txtINFORMHOSP.Text = Nothing
+        txtINFORMHOSP.Text = ""
         lblINFORMHOSP.Text = ""
         tmpROWID = ""
         cboSYMPTOM.SelectedIndex = 0
@@ -2199,17 +2199,17 @@ Partial Public Class frmPersonAdd
                     ' This is the inverse of SaveData: stored 20240315 is shown as 15/03/2567.
                     txtDATERECORD.Text = DateTime.ParseExact(CDbl(ds1.Tables(0).Rows(0).Item("DATERECORD").ToString.Substring(0, 4)) + 543 & ds1.Tables(0).Rows(0).Item("DATERECORD").ToString.Substring(4, 4), "yyyyMMdd", Globalization.CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
                 Else
-                    txtDATERECORD.Text = Nothing
+                    txtDATERECORD.Text = ""
                 End If
             Else
-                txtDATERECORD.Text = Nothing
+                txtDATERECORD.Text = ""
             End If
         End If
 
         If IsDBNull(ds1.Tables(0).Rows(0).Item("DRUGALLERGY")) = False Then
             txtDRUGALLERGY.Text = ds1.Tables(0).Rows(0).Item("DRUGALLERGY").ToString()
         Else
-            txtDRUGALLERGY.Text = Nothing
+            txtDRUGALLERGY.Text = ""
         End If
 
         If IsDBNull(ds1.Tables(0).Rows(0).Item("DNAME")) = False Then
@@ -2221,28 +2221,28 @@ Partial Public Class frmPersonAdd
         If IsDBNull(ds1.Tables(0).Rows(0).Item("TYPEDX")) = False Then
             txtTYPEDX.Text = ds1.Tables(0).Rows(0).Item("TYPEDX").ToString()
         Else
-            txtTYPEDX.Text = Nothing
+            txtTYPEDX.Text = ""
         End If
 
         If IsDBNull(ds1.Tables(0).Rows(0).Item("ALEVEL")) = False Then
             txtALEVEL.Text = ds1.Tables(0).Rows(0).Item("ALEVEL").ToString()
         Else
-            txtALEVEL.Text = Nothing
+            txtALEVEL.Text = ""
         End If
         If IsDBNull(ds1.Tables(0).Rows(0).Item("SYMPTOM")) = False Then
             txtSYMPTOM.Text = ds1.Tables(0).Rows(0).Item("SYMPTOM").ToString()
         Else
-            txtSYMPTOM.Text = Nothing
+            txtSYMPTOM.Text = ""
         End If
         If IsDBNull(ds1.Tables(0).Rows(0).Item("INFORMANT")) = False Then
             txtINFORMANT.Text = ds1.Tables(0).Rows(0).Item("INFORMANT").ToString()
         Else
-            txtINFORMANT.Text = Nothing
+            txtINFORMANT.Text = ""
         End If
         If IsDBNull(ds1.Tables(0).Rows(0).Item("INFORMHOSP")) = False Then
             txtINFORMHOSP.Text = ds1.Tables(0).Rows(0).Item("INFORMHOSP").ToString()
         Else
-            txtINFORMHOSP.Text = Nothing
+            txtINFORMHOSP.Text = ""
         End If
         If IsDBNull(ds1.Tables(0).Rows(0).Item("PROVIDER")) = False Then
             txtProvider2.Text = ds1.Tables(0).Rows(0).Item("PROVIDER").ToString()
@@ -2481,12 +2481,12 @@ Partial Public Class frmPersonAdd
     ''' </summary>
     Private Sub ClearCard()
         txtINSTYPE_OLD.Text = Nothing
-        txtINSTYPE_NEW.Text = Nothing
+        txtINSTYPE_NEW.Text = ""
         txtINSID.Text = Nothing
-        txtSTARTDATE.Text = Nothing
-        txtEXPIREDATE.Text = Nothing
-        txtMAIN.Text = Nothing
-        txtSUB.Text = Nothing
+        txtSTARTDATE.Text = ""
+        txtEXPIREDATE.Text = ""
+        txtMAIN.Text = ""
+        txtSUB.Text = ""
         cboINSTYPE_NEW.SelectedIndex = 0
         cboINSTYPE_OLD.SelectedIndex = 0
         lblMAIN.Text = ""
@@ -2847,7 +2847,7 @@ Partial Public Class frmPersonAdd
                 txtCID.Text = Decode(rw("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             txtPrename.Text = rw("PRENAME").ToString
             txtName.Text = Decode(rw("NAME"))

@@ -30,7 +30,7 @@ Public Class frmPersonGIS
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -234,7 +234,7 @@ Public Class frmPersonGIS
                 txtCID.Text = ModEnCrypt.Decode(dsTmp.Tables(0).Rows(0)("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(dsTmp.Tables(0).Rows(0)("PRENAME")) Then

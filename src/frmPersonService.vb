@@ -204,7 +204,7 @@ Public Class frmPersonService
                 txtCID.Text = ModEnCrypt.Decode(dss.Tables(0).Rows(0).Item("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(dss.Tables(0).Rows(0).Item("PRENAME")) Then
@@ -316,7 +316,7 @@ Public Class frmPersonService
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""

@@ -284,7 +284,7 @@ Public Class frmPostNatal
 
         ' This blocks a second visit for the same pregnancy on the same service date. It has to
         ' run before the insert.
-        ds = ClsBusiness.Lc_Business.SELECT_TABLE("ROWID ", "m_postnatal", " WHERE PID = '" & SqlText(pPID) & "' AND GRAVIDA = '" & SqlText(tmpGRAVIDA) & "' AND PPCARE = '" & SqlText(sDATE_SERV) & "'")
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("ROWID ", "m_postnatal", " WHERE PID = '" & SqlText(pPID) & "' AND GRAVIDA = '" & SqlText(tmpGRAVIDA) & "' AND PPCARE = '" & DialogDate(sDATE_SERV) & "'")
         If ds.Tables(0).Rows.Count > 0 Then
             MessageBox.Show("ไม่สามารถบันทึกได้เนื่องจากมีการบันทึกแล้ว!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub

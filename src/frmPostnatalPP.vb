@@ -313,7 +313,7 @@ Public Class frmPostnatalPP
                 txtCID.Text = ModEnCrypt.Decode(ds.Tables(0).Rows(0)("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0)("PRENAME")) Then
                 tmp = ds.Tables(0).Rows(0)("PRENAME").ToString
@@ -436,7 +436,7 @@ Public Class frmPostnatalPP
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
 
@@ -529,12 +529,12 @@ Public Class frmPostnatalPP
 
     End Sub
     Private Sub ClearDataPostnatal()
-        txtDATE_SERV.Text = Nothing
-        txtPPRESULT.Text = Nothing
+        txtDATE_SERV.Text = ""
+        txtPPRESULT.Text = ""
         optPPRESULT1.Checked = False
         optPPRESULT2.Checked = False
         optPPRESULT9.Checked = False
-        txtPPPLACE.Text = Nothing
+        txtPPPLACE.Text = ""
         lblPPPLACE.Text = ""
 
         txtPROVIDER.Text = vPROVIDER_ID

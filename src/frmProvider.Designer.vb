@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmProvider
     Inherits System.Windows.Forms.Form
 
@@ -326,6 +327,7 @@ Partial Class frmProvider
         '
         'cboSEX
         '
+        Me.cboSEX.Items.AddRange(New Object() {"1 : ชาย", "2 : หญิง"})
         Me.cboSEX.Location = New System.Drawing.Point(408, 115)
         Me.cboSEX.Name = "cboSEX"
         Me.cboSEX.Size = New System.Drawing.Size(312, 25)
@@ -338,6 +340,7 @@ Partial Class frmProvider
         Me.txtBirth.Size = New System.Drawing.Size(102, 25)
         Me.txtBirth.TabIndex = 22
         Me.txtBirth.Mask = "00/00/0000"
+        Me.txtBirth.TextMaskFormat = System.Windows.Forms.MaskFormat.IncludePromptAndLiterals
         Me.txtBirth.ValidatingType = GetType(Date)
         '
         'cldBirth
@@ -371,6 +374,7 @@ Partial Class frmProvider
         Me.txtStartDate.Size = New System.Drawing.Size(102, 25)
         Me.txtStartDate.TabIndex = 26
         Me.txtStartDate.Mask = "00/00/0000"
+        Me.txtStartDate.TextMaskFormat = System.Windows.Forms.MaskFormat.IncludePromptAndLiterals
         Me.txtStartDate.ValidatingType = GetType(Date)
         '
         'cldStartDate
@@ -397,6 +401,7 @@ Partial Class frmProvider
         Me.txtOutDate.Size = New System.Drawing.Size(102, 25)
         Me.txtOutDate.TabIndex = 29
         Me.txtOutDate.Mask = "00/00/0000"
+        Me.txtOutDate.TextMaskFormat = System.Windows.Forms.MaskFormat.IncludePromptAndLiterals
         Me.txtOutDate.ValidatingType = GetType(Date)
         '
         'cldOutDate

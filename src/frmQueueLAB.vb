@@ -397,7 +397,7 @@ Public Class frmQueueLAB
                 If ds.Tables(0).Rows(0)("DATE_SERV") <> "" Then
                     txtDATE_SERV.Text = Date.ParseExact(ds.Tables(0).Rows(0)("DATE_SERV").Substring(0, 4) + 543 & ds.Tables(0).Rows(0)("DATE_SERV").Substring(4, 4), "yyyyMMdd", System.Globalization.CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
                 Else
-                    txtDATE_SERV.Text = Nothing
+                    txtDATE_SERV.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0)("LAB_CODE")) Then
                     txtLABCODE.Text = ds.Tables(0).Rows(0)("LAB_CODE")

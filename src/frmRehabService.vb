@@ -325,10 +325,10 @@ Public Class frmRehabService
     ''' The provider is not cleared, so the next entry reuses it.
     ''' </summary>
     Private Sub ClearDataREHAB()
-        txtREHABCODE.Text = Nothing
+        txtREHABCODE.Text = ""
         lblREHABCODE.Text = ""
 
-        txtREHABCODE.Text = Nothing
+        txtREHABCODE.Text = ""
         lblREHABCODE.Text = ""
         txtat_DEVICE.Text = ""
         lblat_DEVICE.Text = Nothing

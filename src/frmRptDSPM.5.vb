@@ -3,8 +3,8 @@ Imports Microsoft.Reporting.WinForms
 Partial Public Class frmRptDSPM
     Inherits System.Windows.Forms.Form
 
-    Dim dsRpt As DataSet
-    Dim dsRpt2 As DataSet
+    Dim dsRpt As New DataSet
+    Dim dsRpt2 As New DataSet
     Dim CurrentReportDataSource As Object
 
     ''' <summary>

@@ -103,6 +103,7 @@ Partial Class frmRptDSPM
         '
         Me.cboShow1.Location = New System.Drawing.Point(104, 272)
         Me.cboShow1.Name = "cboShow1"
+        Me.cboShow1.Items.AddRange(New Object() {"ทั้งหมด", "9 เดือน", "18 เดือน", "30 เดือน", "42 เดือน", "60 เดือน"})
         Me.cboShow1.Size = New System.Drawing.Size(136, 25)
         Me.cboShow1.TabIndex = 8
         '
@@ -110,6 +111,7 @@ Partial Class frmRptDSPM
         '
         Me.cboShow2.Location = New System.Drawing.Point(344, 272)
         Me.cboShow2.Name = "cboShow2"
+        Me.cboShow2.Items.AddRange(New Object() {"ทั้งหมด"})
         Me.cboShow2.Size = New System.Drawing.Size(136, 25)
         Me.cboShow2.TabIndex = 9
         '
@@ -117,6 +119,7 @@ Partial Class frmRptDSPM
         '
         Me.cboShow3.Location = New System.Drawing.Point(584, 272)
         Me.cboShow3.Name = "cboShow3"
+        Me.cboShow3.Items.AddRange(New Object() {"ทั้งหมด", "ได้รับการคัดกรอง", "ยังไม่ได้รับการคัดกรอง"})
         Me.cboShow3.Size = New System.Drawing.Size(136, 25)
         Me.cboShow3.TabIndex = 10
         '

@@ -242,7 +242,7 @@ Public Class frmRptHomeVisit
         End If
         ' Rows are sorted by visit date and then by name, and the report numbering follows this
         ' order.
-        result1 = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,A.ROWID,HN,CID,PRENAME,NAME,LNAME,BIRTH,COMSERVICE,COMSERVICE_DESC,A.DATE_SERV,D.HOUSE,D.VILLAGE,D.TAMBON,D.CHANGWAT,D.AMPUR", _
+        result1 = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,A.ROWID,HN,C.CID,PRENAME,NAME,LNAME,BIRTH,COMSERVICE,COMSERVICE_DESC,A.DATE_SERV,D.HOUSE,D.VILLAGE,D.TAMBON,D.CHANGWAT,D.AMPUR", _
                                   "m_community_service A JOIN l_comservice B ON(A.COMSERVICE = B.COMSERVICE_CODE) JOIN m_person C ON(A.PID = C.PID) JOIN m_home D ON(C.HID = D.HID) ", " WHERE (A.STATUS_AF = '1') AND (A.DATE_SERV >= " & (DateTimePicker1.Value.ToString("yyyyMMdd")).Substring(0, 4) - 543 & (DateTimePicker1.Value.ToString("yyyyMMdd")).Substring(4, 4) & " AND A.DATE_SERV <= " & (DateTimePicker2.Value.ToString("yyyyMMdd")).Substring(0, 4) - 543 & (DateTimePicker2.Value.ToString("yyyyMMdd")).Substring(4, 4) & " )" & cVillage & cComServ & " ORDER BY DATE_SERV,NAME,LNAME ")
 
         If result1.Tables(0).Rows.Count > 0 Then

@@ -5,12 +5,12 @@ Partial Public Class frmRptNLEVEL
     Inherits System.Windows.Forms.Form
 
     Dim ds As DataSet
-    Dim dsRpt2 As DataSet
+    Dim dsRpt2 As New DataSet
 
     ''' <summary>
     ''' Fills the village list, a totals row and the chart from ds.Tables(0), and builds one
     ''' FIELD1..FIELD15 row per village for the printed report. The parameter ds hides the form
-    ''' field of the same name. dsRpt2 must already exist, because this method only clears and
+    ''' field of the same name. dsRpt2 is made with the form; this method only clears and
     ''' refills its tables.
     ''' </summary>
     Private Sub DisplayData(ByVal ds As DataSet)

@@ -2,7 +2,7 @@ Imports Microsoft.Reporting.WinForms
 Partial Public Class frmRptNLEVEL
     Inherits System.Windows.Forms.Form
 
-    Dim dsRpt As DataSet
+    Dim dsRpt As New DataSet
     ''' <summary>
     ''' Shared by all three print handlers. Each click resets Name and value before adding it.
     ''' </summary>

@@ -177,12 +177,12 @@ Public Class frmRptOP_DMHT
             ' sums must keep those four alias names. CYEAR+0 sorts the text year as a number,
             ' newest first, so "0000" rows from failed year conversions come last.
             ds = ClsBusiness.Lc_Business.SELECT_TABLE("CYEAR AS YEAR, SUM(OP_PERSON_VISIT) AS VISIT," _
-                    & "SUM(OP_VISIT) AS PERSON_VISIT, SUM(DMHT_P_VISIT) AS OP_VISIT,SUM(DMHT_P_VISIT) AS OP_PERSON_VISIT ", _
+                    & "SUM(OP_VISIT) AS PERSON_VISIT, SUM(DMHT_P_VISIT) AS OP_VISIT,SUM(DMHT_C_VISIT) AS OP_PERSON_VISIT ", _
                                                       "r_op_visit_day", _
                                                       "  GROUP BY CYEAR ORDER BY CYEAR+0 DESC")
         Else
             ds = ClsBusiness.Lc_Business.SELECT_TABLE("GYEAR AS YEAR, SUM(OP_PERSON_VISIT) AS VISIT," _
-                     & "SUM(OP_VISIT) AS PERSON_VISIT, SUM(DMHT_P_VISIT) AS OP_VISIT,SUM(DMHT_P_VISIT) AS OP_PERSON_VISIT ", _
+                     & "SUM(OP_VISIT) AS PERSON_VISIT, SUM(DMHT_P_VISIT) AS OP_VISIT,SUM(DMHT_C_VISIT) AS OP_PERSON_VISIT ", _
                                                        "r_op_visit_day", _
                                                        "  GROUP BY GYEAR ORDER BY GYEAR+0 DESC")
         End If
@@ -379,12 +379,12 @@ Public Class frmRptOP_DMHT
                 ' 202312 and then 202401 to 202409. The aliases are the same ones that
                 ' DisplayData2 reads.
                 ds = ClsBusiness.Lc_Business.SELECT_TABLE("MONTH_SERV, SUM(OP_PERSON_VISIT) AS VISIT," _
-                                                           & "SUM(OP_VISIT) AS PERSON_VISIT, SUM(DMHT_P_VISIT) AS OP_VISIT,SUM(DMHT_P_VISIT) AS OP_PERSON_VISIT ", _
+                                                           & "SUM(OP_VISIT) AS PERSON_VISIT, SUM(DMHT_P_VISIT) AS OP_VISIT,SUM(DMHT_C_VISIT) AS OP_PERSON_VISIT ", _
                                                           "r_op_visit_day", _
                                                           "WHERE CYEAR = '" & tmpYear & "' GROUP BY MONTH_SERV ORDER BY MONTH_SERV+0")
             Else
                 ds = ClsBusiness.Lc_Business.SELECT_TABLE("MONTH_SERV, SUM(OP_PERSON_VISIT) AS VISIT," _
-                                                          & "SUM(OP_VISIT) AS PERSON_VISIT, SUM(DMHT_P_VISIT) AS OP_VISIT,SUM(DMHT_P_VISIT) AS OP_PERSON_VISIT ", _
+                                                          & "SUM(OP_VISIT) AS PERSON_VISIT, SUM(DMHT_P_VISIT) AS OP_VISIT,SUM(DMHT_C_VISIT) AS OP_PERSON_VISIT ", _
                                                           "r_op_visit_day", _
                                                           "WHERE GYEAR = '" & tmpYear & "' GROUP BY MONTH_SERV ORDER BY MONTH_SERV+0")
             End If

@@ -435,7 +435,7 @@ Public Class frmSchool
                 ClsBusinessEntity.Lc_BusinessEntity.Insertm_table("n_house_type (HID,HTYPE)", "'" & SqlText(hHID) & "','2'")
             End If
 
-            txtSCHOOLTYPE.Text = Nothing
+            txtSCHOOLTYPE.Text = ""
             TextBox1.Text = ""
             txtScoolName.Text = ""
             ShowData()
@@ -544,7 +544,7 @@ Public Class frmSchool
         ClsBusinessEntity.Lc_BusinessEntity.Delete_table("n_school", " WHERE HID = '" & SqlText(tmpHID) & "' AND SCHOOL_TYPE = '" & SqlText(txtSCHOOLTYPE.Text) & "'")
         cmdDel.Enabled = False
         cmdCardSave.Enabled = False
-        txtSCHOOLTYPE.Text = Nothing
+        txtSCHOOLTYPE.Text = ""
         TextBox1.Text = ""
         txtScoolName.Text = ""
         ListView3.Items.Clear()
@@ -599,7 +599,7 @@ Public Class frmSchool
             End If
         Next intI
 
-        txtSCHOOLTYPE.Text = Nothing
+        txtSCHOOLTYPE.Text = ""
         TextBox1.Text = ""
         txtScoolName.Text = ""
         cmdDel.Enabled = False

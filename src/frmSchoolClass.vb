@@ -329,7 +329,7 @@ Public Class frmSchoolClass
                 ' From here on tmpCID holds the decoded number, not the stored form.
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not IsDBNull(ds.Tables(0).Rows(0)("PRENAME")) Then
@@ -475,7 +475,7 @@ Public Class frmSchoolClass
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""

@@ -8,7 +8,7 @@ Partial Public Class frmSchoolNutrition
     ''' Holds the single report table built by DisplayData; it is emptied while the rows are read
     ''' and refilled only after the loop finishes.
     ''' </summary>
-    Dim dsRpt2 As DataSet
+    Dim dsRpt2 As New DataSet
 
     ''' <summary>
     ''' Fills ListView1 with one row per source row plus a total row, rebuilds the chart and stages

@@ -5,11 +5,11 @@ Imports Microsoft.Reporting.WinForms
 Partial Public Class frmSchoolNutrition
     Inherits System.Windows.Forms.Form
 
-    Dim dsRpt As DataSet
+    Dim dsRpt As New DataSet
 
     ''' <summary>
     ''' Fills ListView2 with one line per row of ds.Tables(0) and builds the matching report table
-    ''' into dsRpt. dsRpt must already exist before this is called.
+    ''' into dsRpt, which is made with the form.
     ''' </summary>
     Private Sub DisplayData2(ByVal ds As DataSet)
         Dim str() As String = Nothing

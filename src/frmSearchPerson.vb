@@ -319,7 +319,7 @@ Public Class frmSearchPerson
 
     Private Sub cmdClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClear.Click
         ' Setting Nothing empties the mask. The chosen mode, filter and result list are kept.
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtPID.Text = ""
         txtNAME.Text = ""
         txtLNAME.Text = ""

@@ -324,7 +324,7 @@ Public Class frmSelfBreastCA
                     tmpCID = txtCID.Text
 
                 Else
-                    txtCID.Text = Nothing
+                    txtCID.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0).Item("PRENAME")) Then
                     fullname = ds.Tables(0).Rows(0).Item("PRENAME").ToString
@@ -473,7 +473,7 @@ Public Class frmSelfBreastCA
 
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
 
@@ -483,7 +483,7 @@ Public Class frmSelfBreastCA
 
     End Sub
     Private Sub ClearData2()
-        txtRESULT.Text = Nothing
+        txtRESULT.Text = ""
         optResult1.Checked = False
         optResult2.Checked = False
 

@@ -985,7 +985,7 @@ Public Class frmSendDataToChi
         Dim p As New Process
         With p
             .StartInfo.FileName = "explorer.exe"
-            .StartInfo.Arguments = tmpPath + "\"
+            .StartInfo.Arguments = """" + tmpPath + """"
             .Start()
             ' Blocks the form until the started process exits.
             .WaitForExit()

@@ -161,7 +161,7 @@ Public Class frmSendMyPCUOnline
                         End If
                         Timer1.Enabled = True
                     Else
-                        AutoTime.Text = Nothing
+                        AutoTime.Text = ""
                         GroupBox1.Enabled = False
                     End If
                 Else
@@ -231,7 +231,7 @@ Public Class frmSendMyPCUOnline
                         End If
                         Timer1.Enabled = True
                     Else
-                        AutoTime.Text = Nothing
+                        AutoTime.Text = ""
                         GroupBox1.Enabled = False
                     End If
                     SendData()

@@ -36,7 +36,7 @@ Partial Public Class frmServiceDoctor
                 ' PRENAME are used as stored.
                 txtCID.Text = Decode(dtPerson.Tables(0).Rows(0).Item("CID")).ToString
             Else
-                txtCID.Text = vbNullString
+                txtCID.Text = ""
             End If
             'ชื่อ-สกุล
             'คำนำหน้า,ชื่อ,นามสกุล
@@ -315,9 +315,9 @@ Partial Public Class frmServiceDoctor
         lblSumPriceAll.Text = "0.00" 'รวมค่าใช้จ่ายทั้งหมด
         lblSumPayAll.Text = "0.00" 'รับชำระเงิน รวม
         txtACTUALPAY.Text = "0.00" 'รับชำระเงิน ผู้ป่วย
-        txtTYPEOUT.Text = vbNullString
+        txtTYPEOUT.Text = ""
         PanelReferOut.Visible = False
-        txtREFEROUTHOSP.Text = vbNullString
+        txtREFEROUTHOSP.Text = ""
 
         '***************Clear Items**************************
         ListView2.Items.Clear()

@@ -274,7 +274,7 @@ Partial Public Class frmServiceDoctor2
             If IsDBNull(dt.Tables(0).Rows(0)("CID")) = False Then
                 txtCID.Text = Decode(dt.Tables(0).Rows(0)("CID")).ToString()
             Else
-                txtCID.Text = vbNullString
+                txtCID.Text = ""
             End If
             '---------------------------CID---------------------------------
             '----------------------------ชื่อ----------------------------------

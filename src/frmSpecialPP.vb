@@ -174,7 +174,7 @@ Public Class frmSpecialPP
                 txtCID.Text = Decode(dsx.Tables(0).Rows(0).Item("CID")).ToString
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             'ชื่อ-นามสกุล
             If IsDBNull(dsx.Tables(0).Rows(0).Item("PRENAME")) = False Then
@@ -292,7 +292,7 @@ Public Class frmSpecialPP
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -909,13 +909,13 @@ Public Class frmSpecialPP
         Call Showdata()
     End Sub
     Private Sub ClearDataPP()
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtCOMSERVICE.Text = ""
-        txtPPPLACE.Text = Nothing
+        txtPPPLACE.Text = ""
         optPPPLACE1.Checked = False
         optPPPLACE2.Checked = False
         lblCOMSERVICE.Text = ""
-        txtVACCINEPLACE.Text = Nothing
+        txtVACCINEPLACE.Text = ""
         lblVACCINEPLACE.Text = ""
 
         txtPROVIDER.Text = vPROVIDER_ID

@@ -354,7 +354,7 @@ Partial Public Class frmSurveilance
             ' empties the date.
             txtILLDATE.Text = sDATE_SERV
         Else
-            txtILLDATE.Text = Nothing
+            txtILLDATE.Text = ""
         End If
         CheckData()
 
@@ -370,10 +370,10 @@ Partial Public Class frmSurveilance
         chkAddeess1.Checked = False
         chkAddeess2.Checked = False
         txtHOUSE.Text = ""
-        txtVILLAGE.Text = Nothing
-        txtTAMBON.Text = Nothing
-        txtAMPUR.Text = Nothing
-        txtCHANGWAT.Text = Nothing
+        txtVILLAGE.Text = ""
+        txtTAMBON.Text = ""
+        txtAMPUR.Text = ""
+        txtCHANGWAT.Text = ""
         txtHOUSE.Select()
         If chkHome.Checked = True Then
             ds = Lc_Business.SELECT_TABLE("HOUSE,VILLAGE,TAMBON,AMPUR,CHANGWAT,LATITUDE,LONGITUDE", "m_home", " WHERE HID = '" & EscapeSql(ModVariable.hHID) & "'")
@@ -391,7 +391,7 @@ Partial Public Class frmSurveilance
                     ModVariable.hVILLAGE = CInt(txtVILLAGE.Text).ToString("#0")
 
                 Else
-                    txtVILLAGE.Text = Nothing
+                    txtVILLAGE.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0)("TAMBON")) Then
                     txtTAMBON.Text = ds.Tables(0).Rows(0)("TAMBON").ToString
@@ -400,21 +400,21 @@ Partial Public Class frmSurveilance
                     ' The lists are bound further down, and the value is set again after binding.
                     cboTAMBON.SelectedValue = txtTAMBON.Text
                 Else
-                    txtTAMBON.Text = Nothing
+                    txtTAMBON.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0)("AMPUR")) Then
                     txtAMPUR.Text = ds.Tables(0).Rows(0)("AMPUR").ToString
                     ModVariable.hAMPUR = txtAMPUR.Text
                     cboAMPHUR.SelectedValue = txtAMPUR.Text
                 Else
-                    txtAMPUR.Text = Nothing
+                    txtAMPUR.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0)("CHANGWAT")) Then
                     txtCHANGWAT.Text = ds.Tables(0).Rows(0)("CHANGWAT").ToString
                     ModVariable.hCHANGWAT = txtCHANGWAT.Text
                     cboCHANGWAT.SelectedValue = txtCHANGWAT.Text
                 Else
-                    txtCHANGWAT.Text = Nothing
+                    txtCHANGWAT.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0)("LATITUDE")) Then
                     txtLATITUDE.Text = ds.Tables(0).Rows(0)("LATITUDE").ToString
@@ -474,10 +474,10 @@ Partial Public Class frmSurveilance
             txtPTSTATUS.Select()
         Else
             txtHOUSE.Text = ""
-            txtVILLAGE.Text = Nothing
-            txtTAMBON.Text = Nothing
-            txtAMPUR.Text = Nothing
-            txtCHANGWAT.Text = Nothing
+            txtVILLAGE.Text = ""
+            txtTAMBON.Text = ""
+            txtAMPUR.Text = ""
+            txtCHANGWAT.Text = ""
             txtHOUSE.Select()
         End If
         CheckData()

@@ -234,10 +234,10 @@ Partial Public Class frmSurveilance
         chkHome.Checked = False
         chkAddeess2.Checked = False
         txtHOUSE.Text = ""
-        txtVILLAGE.Text = Nothing
-        txtTAMBON.Text = Nothing
-        txtAMPUR.Text = Nothing
-        txtCHANGWAT.Text = Nothing
+        txtVILLAGE.Text = ""
+        txtTAMBON.Text = ""
+        txtAMPUR.Text = ""
+        txtCHANGWAT.Text = ""
         txtHOUSE.Select()
         If chkAddeess1.Checked = True Then
             Dim ds As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("HOUSENO,VILLAGE,TAMBON,AMPUR,CHANGWAT", "m_address", " WHERE PID = '" & pPID & "' AND  ADDRESSTYPE = '2' ")
@@ -253,28 +253,28 @@ Partial Public Class frmSurveilance
                     Dim pVill As Integer = CInt(txtVILLAGE.Text)
                     hVILLAGE = pVill.ToString("#0")
                 Else
-                    txtVILLAGE.Text = Nothing
+                    txtVILLAGE.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0).Item("TAMBON")) Then
                     txtTAMBON.Text = ds.Tables(0).Rows(0).Item("TAMBON").ToString
                     hTAMBON = txtTAMBON.Text
                     cboTAMBON.SelectedValue = txtTAMBON.Text
                 Else
-                    txtTAMBON.Text = Nothing
+                    txtTAMBON.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0).Item("AMPUR")) Then
                     txtAMPUR.Text = ds.Tables(0).Rows(0).Item("AMPUR").ToString
                     hAMPUR = txtAMPUR.Text
                     cboAMPHUR.SelectedValue = txtAMPUR.Text
                 Else
-                    txtAMPUR.Text = Nothing
+                    txtAMPUR.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0).Item("CHANGWAT")) Then
                     txtCHANGWAT.Text = ds.Tables(0).Rows(0).Item("CHANGWAT").ToString
                     hCHANGWAT = txtCHANGWAT.Text
                     cboCHANGWAT.SelectedValue = txtCHANGWAT.Text
                 Else
-                    txtCHANGWAT.Text = Nothing
+                    txtCHANGWAT.Text = ""
                 End If
             End If
 
@@ -337,10 +337,10 @@ Partial Public Class frmSurveilance
         Else
 
             txtHOUSE.Text = ""
-            txtVILLAGE.Text = Nothing
-            txtTAMBON.Text = Nothing
-            txtAMPUR.Text = Nothing
-            txtCHANGWAT.Text = Nothing
+            txtVILLAGE.Text = ""
+            txtTAMBON.Text = ""
+            txtAMPUR.Text = ""
+            txtCHANGWAT.Text = ""
             txtLATITUDE.Text = Nothing
             txtLONGITUDE.Text = Nothing
             txtHOUSE.Select()

@@ -57,10 +57,10 @@ Partial Public Class frmSurveilance
         ' The fields are emptied before the lookup. A patient with no matching address row then
         ' ends up with blank fields, not the values left from the previous patient.
         txtHOUSE.Text = ""
-        txtVILLAGE.Text = Nothing
-        txtTAMBON.Text = Nothing
-        txtAMPUR.Text = Nothing
-        txtCHANGWAT.Text = Nothing
+        txtVILLAGE.Text = ""
+        txtTAMBON.Text = ""
+        txtAMPUR.Text = ""
+        txtCHANGWAT.Text = ""
 
         txtHOUSE.Select()
         With Me
@@ -82,7 +82,7 @@ Partial Public Class frmSurveilance
                         Dim nVILLAGE As Integer = txtVILLAGE.Text
                         hVILLAGE = nVILLAGE.ToString("#0")
                     Else
-                        txtVILLAGE.Text = Nothing
+                        txtVILLAGE.Text = ""
                     End If
 
                     If Not IsDBNull(objstr.Tables(0).Rows(0).Item("TAMBON")) Then
@@ -90,7 +90,7 @@ Partial Public Class frmSurveilance
                         hTAMBON = txtTAMBON.Text
                         cboTAMBON.SelectedValue = txtTAMBON.Text
                     Else
-                        txtTAMBON.Text = Nothing
+                        txtTAMBON.Text = ""
                     End If
 
                     If Not IsDBNull(objstr.Tables(0).Rows(0).Item("AMPUR")) Then
@@ -100,7 +100,7 @@ Partial Public Class frmSurveilance
 
 
                     Else
-                        txtAMPUR.Text = Nothing
+                        txtAMPUR.Text = ""
                     End If
 
                     If Not IsDBNull(objstr.Tables(0).Rows(0).Item("CHANGWAT")) Then
@@ -109,7 +109,7 @@ Partial Public Class frmSurveilance
                         cboCHANGWAT.SelectedValue = txtCHANGWAT.Text
 
                     Else
-                        txtCHANGWAT.Text = Nothing
+                        txtCHANGWAT.Text = ""
                     End If
 
                 End If
@@ -164,10 +164,10 @@ Partial Public Class frmSurveilance
 
                 ' Unticking also clears latitude and longitude, which ticking never fills.
                 txtHOUSE.Text = ""
-                txtVILLAGE.Text = Nothing
-                txtTAMBON.Text = Nothing
-                txtAMPUR.Text = Nothing
-                txtCHANGWAT.Text = Nothing
+                txtVILLAGE.Text = ""
+                txtTAMBON.Text = ""
+                txtAMPUR.Text = ""
+                txtCHANGWAT.Text = ""
                 txtLATITUDE.Text = Nothing
                 txtLONGITUDE.Text = Nothing
                 txtHOUSE.Select()

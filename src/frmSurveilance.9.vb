@@ -9,7 +9,7 @@ Partial Public Class frmSurveilance
 
         If dsN.Tables(0).Rows.Count > 0 Then 'ไม่ใช่คนไทย
             chkNationResult = False
-            Me.txtRace1.Text = Nothing
+            Me.txtRace1.Text = ""
         Else                                 'เป็นคนไทย
             chkNationResult = True
             Me.txtRace1.Text = "1"

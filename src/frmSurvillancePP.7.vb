@@ -26,10 +26,10 @@ Partial Public Class frmSurvillancePP
         ' Fields are cleared first, so a missing row or a null column leaves them blank rather
         ' than holding the previous address.
         txtHOUSE.Text = ""
-        txtVILLAGE.Text = Nothing
-        txtTAMBON.Text = Nothing
-        txtAMPUR.Text = Nothing
-        txtCHANGWAT.Text = Nothing
+        txtVILLAGE.Text = ""
+        txtTAMBON.Text = ""
+        txtAMPUR.Text = ""
+        txtCHANGWAT.Text = ""
         txtHOUSE.Select()
 
         If chkAddeess1.Checked = True Then
@@ -56,28 +56,28 @@ Partial Public Class frmSurvillancePP
                     VILLAGE = txtVILLAGE.Text
                     hVILLAGE = VILLAGE.ToString("#0")
                 Else
-                    txtVILLAGE.Text = Nothing
+                    txtVILLAGE.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0)("TAMBON")) Then
                     txtTAMBON.Text = ds.Tables(0).Rows(0)("TAMBON").ToString
                     hTAMBON = txtTAMBON.Text
                     cboTAMBON.SelectedValue = txtTAMBON.Text
                 Else
-                    txtTAMBON.Text = Nothing
+                    txtTAMBON.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0)("AMPUR")) Then
                     txtAMPUR.Text = ds.Tables(0).Rows(0)("AMPUR").ToString
                     hAMPUR = txtAMPUR.Text
                     cboAMPHUR.SelectedValue = txtAMPUR.Text
                 Else
-                    txtAMPUR.Text = Nothing
+                    txtAMPUR.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0)("CHANGWAT")) Then
                     txtCHANGWAT.Text = ds.Tables(0).Rows(0)("CHANGWAT").ToString
                     hCHANGWAT = txtCHANGWAT.Text
                     cboCHANGWAT.SelectedValue = txtCHANGWAT.Text
                 Else
-                    txtCHANGWAT.Text = Nothing
+                    txtCHANGWAT.Text = ""
                 End If
             End If
 
@@ -139,12 +139,12 @@ Partial Public Class frmSurvillancePP
             ' Unchecking also clears the coordinates, which the initial clearing above leaves
             ' untouched.
             txtHOUSE.Text = ""
-            txtVILLAGE.Text = Nothing
-            txtTAMBON.Text = Nothing
-            txtAMPUR.Text = Nothing
-            txtCHANGWAT.Text = Nothing
-            txtLATITUDE.Text = Nothing
-            txtLONGITUDE.Text = Nothing
+            txtVILLAGE.Text = ""
+            txtTAMBON.Text = ""
+            txtAMPUR.Text = ""
+            txtCHANGWAT.Text = ""
+            txtLATITUDE.Text = ""
+            txtLONGITUDE.Text = ""
             txtHOUSE.Select()
         End If
 
@@ -161,10 +161,10 @@ Partial Public Class frmSurvillancePP
         chkAddeess1.Checked = False
 
         txtHOUSE.Text = ""
-        txtVILLAGE.Text = Nothing
-        txtTAMBON.Text = Nothing
-        txtAMPUR.Text = Nothing
-        txtCHANGWAT.Text = Nothing
+        txtVILLAGE.Text = ""
+        txtTAMBON.Text = ""
+        txtAMPUR.Text = ""
+        txtCHANGWAT.Text = ""
         txtHOUSE.Select()
 
         If chkAddeess2.Checked = True Then
@@ -189,28 +189,28 @@ Partial Public Class frmSurvillancePP
                     VILLAGE = txtVILLAGE.Text
                     hVILLAGE = VILLAGE.ToString("#0")
                 Else
-                    txtVILLAGE.Text = Nothing
+                    txtVILLAGE.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0)("TAMBON")) Then
                     txtTAMBON.Text = ds.Tables(0).Rows(0)("TAMBON").ToString
                     hTAMBON = txtTAMBON.Text
                     cboTAMBON.SelectedValue = txtTAMBON.Text
                 Else
-                    txtTAMBON.Text = Nothing
+                    txtTAMBON.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0)("AMPUR")) Then
                     txtAMPUR.Text = ds.Tables(0).Rows(0)("AMPUR").ToString
                     hAMPUR = txtAMPUR.Text
                     cboAMPHUR.SelectedValue = txtAMPUR.Text
                 Else
-                    txtAMPUR.Text = Nothing
+                    txtAMPUR.Text = ""
                 End If
                 If Not IsDBNull(ds.Tables(0).Rows(0)("CHANGWAT")) Then
                     txtCHANGWAT.Text = ds.Tables(0).Rows(0)("CHANGWAT").ToString
                     hCHANGWAT = txtCHANGWAT.Text
                     cboCHANGWAT.SelectedValue = txtCHANGWAT.Text
                 Else
-                    txtCHANGWAT.Text = Nothing
+                    txtCHANGWAT.Text = ""
                 End If
             End If
 
@@ -261,12 +261,12 @@ Partial Public Class frmSurvillancePP
             txtPTSTATUS.Select()
         Else
             txtHOUSE.Text = ""
-            txtVILLAGE.Text = Nothing
-            txtTAMBON.Text = Nothing
-            txtAMPUR.Text = Nothing
-            txtCHANGWAT.Text = Nothing
-            txtLATITUDE.Text = Nothing
-            txtLONGITUDE.Text = Nothing
+            txtVILLAGE.Text = ""
+            txtTAMBON.Text = ""
+            txtAMPUR.Text = ""
+            txtCHANGWAT.Text = ""
+            txtLATITUDE.Text = ""
+            txtLONGITUDE.Text = ""
             txtHOUSE.Select()
         End If
 

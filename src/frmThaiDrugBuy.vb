@@ -303,7 +303,7 @@ Public Class frmThaiDrugBuy
             tmpAdd = False
         End If
         ' Clearing runs after both paths, and then the list is reloaded from the database.
-        txtDATE_SERV.Text = Nothing
+        txtDATE_SERV.Text = ""
         txtDrugName.Text = ""
         optUsed1.Checked = True
         NumericUpDown1.Value = 1
@@ -370,7 +370,7 @@ Public Class frmThaiDrugBuy
         If MessageBox.Show("ยืนยันการลบข้อมูลนี้?", vProgram, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
 
             Call ClsBusinessEntity7.Lc_BusinessEntity7.Delete_table("star_drug_thai", " WHERE ROWID = '" & SqlText(tmpROWID) & "'")
-            txtDATE_SERV.Text = Nothing
+            txtDATE_SERV.Text = ""
             txtDrugName.Text = ""
             optUsed1.Checked = True
             NumericUpDown1.Value = 1

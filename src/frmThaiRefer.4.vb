@@ -123,7 +123,7 @@ Partial Public Class frmThaiRefer
             Me.Label23.Visible = False
             Me.DateTimePicker1.Visible = False
             Me.load_time.Visible = False
-            Me.load_time.Text = Nothing
+            Me.load_time.Text = ""
         End If
     End Sub
 

@@ -65,7 +65,7 @@ Public Class frmTransPID
             If IsDBNull(dsPID.Tables(0).Rows(0)("CID")) = False Then
                 txtCID.Text = ModEnCrypt.Decode(dsPID.Tables(0).Rows(0)("CID")).ToString
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
             If IsDBNull(dsPID.Tables(0).Rows(0)("PRENAME")) = False Then 'หาคำนำหน้าชื่อ
                 Thead = dsPID.Tables(0).Rows(0)("PRENAME").ToString
@@ -173,7 +173,7 @@ Public Class frmTransPID
             If IsDBNull(dsPID.Tables(0).Rows(0)("CID")) = False Then
                 txtCID2.Text = ModEnCrypt.Decode(dsPID.Tables(0).Rows(0)("CID")).ToString
             Else
-                txtCID2.Text = Nothing
+                txtCID2.Text = ""
             End If
             If IsDBNull(dsPID.Tables(0).Rows(0)("PRENAME")) = False Then 'หาคำนำหน้าชื่อ
                 Thead = dsPID.Tables(0).Rows(0)("PRENAME").ToString

@@ -79,7 +79,7 @@ Public Class frmVA_VOLA
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = Nothing
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
         txtBIRTH.Text = ""
@@ -89,15 +89,15 @@ Public Class frmVA_VOLA
     End Sub
 
     Private Sub ClearData2()
-        txtScreen_Status.Text = Nothing
+        txtScreen_Status.Text = ""
         optStatus1.Checked = False
         optStatus0.Checked = False
 
-        txtScreen_Right.Text = Nothing
+        txtScreen_Right.Text = ""
         optRight1.Checked = False
         optRight0.Checked = False
 
-        txtScreen_Left.Text = Nothing
+        txtScreen_Left.Text = ""
         optLeft1.Checked = False
         optLeft0.Checked = False
 
@@ -330,7 +330,7 @@ Public Class frmVA_VOLA
                 ' From here on tmpCID holds the decoded number, not the stored form matched above.
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = Nothing
+                txtCID.Text = ""
             End If
 
             If Not (IsDBNull(ds.Tables(0).Rows(0)("PRENAME"))) Then

@@ -464,7 +464,6 @@ Partial Class frmWomen
         Me.txtSTILLBIRTH.Name = "txtSTILLBIRTH"
         Me.txtSTILLBIRTH.Size = New System.Drawing.Size(136, 25)
         Me.txtSTILLBIRTH.TabIndex = 32
-        Me.txtSTILLBIRTH.Mask = "00/00/0000"
         Me.txtSTILLBIRTH.ValidatingType = GetType(Date)
         '
         'txtABORTION

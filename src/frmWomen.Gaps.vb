@@ -45,9 +45,7 @@ Partial Public Class frmWomen
             sql = sql & " AND CONCAT(C.TAMBON,C.VILLAGE) = @p1"
         End If
         Dim dt As DataTable = DialogQuery(sql & " ORDER BY C.VILLAGE,C.HOUSE+0,A.NAME", vDate, vVillage)
-        Dim ds As New DataSet
-        ds.Tables.Add(dt)
-        DisplayData(ds)
+        DisplayData(dt.DataSet)
         Label17.Text = "จำนวน " & dt.Rows.Count.ToString("#,##0") & " รายการ"
         Cursor.Current = Cursors.Default
     End Sub

@@ -129,4 +129,218 @@ Public Class RegistryJobsTests
         Assert.Empty(Faults)
         frm.Close()
     End Sub
+    Private Shared Sub Press(ByVal frm As Form, ByVal box As String, ByVal key As Keys)
+        frm.GetType().GetMethod(box & "_KeyDown", Flags).Invoke(frm, {Ctl(Of Control)(frm, box), New KeyEventArgs(key)})
+    End Sub
+
+    Private Shared Sub Person(ByVal pid As String, ByVal cid As String)
+        Db.Run("DELETE FROM m_person WHERE PID = @p0 OR CID = @p1", pid, ModEnCrypt.Encode(cid))
+        Db.Run("INSERT INTO m_person (HOSPCODE,PID,HID,CID,PRENAME,NAME,LNAME,SEX,BIRTH,TYPEAREA,NATION,DISCHARGE,STATUS_AF,D_UPDATE) VALUES (@p0,@p1,'',@p2,'003',@p3,@p4,'1','19800115','1','099','9','1','20240101000000')",
+               vHcode, pid, ModEnCrypt.Encode(cid), ModEnCrypt.Encode("สมปอง"), ModEnCrypt.Encode("มารับบริการ"))
+    End Sub
+
+    Private Shared Sub ServiceLookups()
+        Db.Run("DELETE FROM l_clinic_hosp WHERE CLINIC_CODE = '00199'")
+        Db.Run("INSERT INTO l_clinic_hosp (CLINIC_CODE,CLINIC_DESC,STATUS) VALUES ('00199','ตรวจโรคทั่วไป','1')")
+        Db.Run("DELETE FROM m_provider WHERE PROVIDER = '99901'")
+        Db.Run("INSERT INTO m_provider (HOSPCODE,PROVIDER,REGISTERNO,PRENAME,NAME,LNAME,PROVIDERTYPE,STATUS,STATUS_AF) VALUES (@p0,'99901','ว.99999','001','หมอใจดี','ทดลอง','01','1','1')", vHcode)
+        Db.Run("DELETE FROM l_icd10 WHERE CODE = 'J00'")
+        Db.Run("INSERT INTO l_icd10 (CODE,DESC_ENG,DESC_THAI,VALID,SEX,AGEMIN,AGEMAX,STATUS,WHO,10TM) VALUES ('J00','Acute nasopharyngitis','ไข้หวัด','T','','','','1','Y','Y')")
+        Db.Run("DELETE FROM l_drugprice WHERE DIDSTD = 'T990001'")
+        Db.Run("INSERT INTO l_drugprice (DIDSTD,DNAME,CHARGEITEM,AMOUNT_DEFAULT,UNIT,STATUS) VALUES ('T990001','ยาทดลองเม็ด','03','10','01','1')")
+        Db.Run("DELETE FROM d_drug_amount WHERE DRUG_ID = 'T990001'")
+        Db.Run("INSERT INTO d_drug_amount (DRUG_ID,AMOUNT,DRUG_PRICE,DRUG_COST,UNIT) VALUES ('T990001','100','2','1','01')")
+    End Sub
+
+    ''' <summary>
+    ''' frmService: the patient typed by PID, a new visit (cmdService) with clinic, principal
+    ''' diagnosis and a drug picked in frmDrugSelect; cmdSave stores the visit, its diagnosis and
+    ''' the drug line under one SEQ.
+    ''' </summary>
+    <Fact>
+    Public Sub ServiceRecordsAVisitWithDiagnosisAndDrug()
+        Person("990201", "1100000099044")
+        ServiceLookups()
+        Db.Run("DELETE FROM m_service WHERE PID = '990201'")
+        Dim frm As Form = Open("frmService")
+        Idle()
+        Assert.Empty(Faults)
+        Ctl(Of TextBox)(frm, "txtPID").Text = "990201"
+        Press(frm, "txtPID", Keys.Enter)
+        Dim pi As Form = Nothing
+        WhenOpen("frmPI",
+                 Sub(dlg)
+                     pi = dlg
+                     Ctl(Of TextBox)(dlg, "txtCHIEFCOMP").Text = "ไอ มีน้ำมูก 2 วัน"
+                     Ctl(Of Button)(dlg, "cmdSave").PerformClick()
+                 End Sub)
+        Ctl(Of Button)(frm, "cmdService").PerformClick()
+        pi.Dispose()
+        Assert.Equal("ไอ มีน้ำมูก 2 วัน", Ctl(Of TextBox)(frm, "txtCHIEFCOMP").Text)
+        Ctl(Of MaskedTextBox)(frm, "txtCLINIC").Text = "00199"
+        Ctl(Of MaskedTextBox)(frm, "txtTYPEIN").Text = "1"
+        Ctl(Of TextBox)(frm, "txtPROVIDER").Text = "99901"
+        Ctl(Of TextBox)(frm, "txtPDx").Text = "J00"
+
+        Dim pick As Form = Nothing
+        WhenOpen("frmDrugSelect",
+                 Sub(dlg)
+                     pick = dlg
+                     Dim lv As ListView = Ctl(Of ListView)(dlg, "ListView1")
+                     lv.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(5).Text = "T990001").Selected = True
+                     dlg.GetType().GetMethod("ListView1_DoubleClick", Flags).Invoke(dlg, {lv, EventArgs.Empty})
+                 End Sub)
+        ' The drug store is in use (l_confighcode.DRUG_STORE '1', set on frnDrugConfig).
+        dDrugStore = "1"
+        Dim tabs As TabControl = Ctl(Of TabControl)(frm, "TabControl1")
+        tabs.SelectedTab = Ctl(Of TabPage)(frm, "TabPage3")
+        Ctl(Of Button)(frm, "cmdDrugSearch").PerformClick()
+        pick.Dispose()
+        Assert.Equal("ยาทดลองเม็ด", Ctl(Of TextBox)(frm, "txtDNAME").Text)
+        Ctl(Of TextBox)(frm, "txtPayAmount").Text = "5"
+        Ctl(Of Button)(frm, "cmdDrugAdd").PerformClick()
+        Assert.Equal(1, Ctl(Of ListView)(frm, "ListView4").Items.Count)
+
+        ' The expiry frmSetup's update pass gives the program (not set on a start without it).
+        vProgramExp = "20501231"
+        Dialogs.Answering("OK")
+        tabs.SelectedTab = Ctl(Of TabPage)(frm, "TabPage7")
+        Ctl(Of Button)(frm, "cmdSave").PerformClick()
+        Idle(300)
+
+        Dim seq As String = Db.Scalar("SELECT SEQ FROM m_service WHERE PID = '990201' AND STATUS_AF <> '8'")
+        Assert.True(seq <> "", String.Join(" | ", Dialogs.Shown))
+        Assert.Equal("J00", Db.Scalar("SELECT DIAGCODE FROM m_diagnosis_opd WHERE SEQ = @p0 AND DIAGTYPE = '1'", seq))
+        Assert.Equal("5", Db.Scalar("SELECT AMOUNT FROM m_drug_opd WHERE SEQ = @p0 AND DIDSTD = 'T990001'", seq))
+        Assert.Empty(Faults)
+        frm.Close()
+    End Sub
+    ''' <summary>
+    ''' frmQueueService: the patient found by PID is put in today's queue (cmdAdd): a
+    ''' m_service_queue row with the next queue number, waiting (STATUS '0').
+    ''' </summary>
+    <Fact>
+    Public Sub QueueTakesThePatientWithTheNextNumber()
+        Person("990301", "1100000099055")
+        ServiceLookups()
+        Db.Run("DELETE FROM m_service_queue WHERE PID = '990301'")
+        Dim frm As Form = Open("frmQueueService")
+        Idle()
+        Dim today As String = Db.Scalar("SELECT DATE_FORMAT(NOW(),'%Y%m%d')")
+        Dim nextQ As String = Db.Scalar("SELECT IFNULL(MAX(QNO+0),0)+1 FROM m_service_queue WHERE DATE_SERV = @p0", today)
+        Ctl(Of TextBox)(frm, "txtPID").Text = "990301"
+        Press(frm, "txtPID", Keys.Enter)
+        Ctl(Of TextBox)(frm, "txtCHIEFCOMP").Text = "ปวดศีรษะ"
+        Ctl(Of MaskedTextBox)(frm, "txtCLINIC").Text = "00199"
+        Ctl(Of TextBox)(frm, "txtPROVIDER").Text = "99901"
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(frm, "cmdAdd").PerformClick()
+        Idle(300)
+
+        Assert.Equal(nextQ & "|" & today & "|0|ปวดศีรษะ", Db.Scalar("SELECT CONCAT_WS('|',QNO,DATE_SERV,STATUS,CHIEFCOMP) FROM m_service_queue WHERE PID = '990301'"))
+        Assert.Empty(Faults)
+        frm.Close()
+    End Sub
+    ''' <summary>A date as the screens show it: dd/MM/yyyy with the Buddhist year.</summary>
+    Private Shared Function Thai(ByVal d As Date) As String
+        Return d.ToString("dd/MM/", Globalization.CultureInfo.InvariantCulture) & (d.Year + 543).ToString()
+    End Function
+
+    ''' <summary>
+    ''' frmAppointment as the visit screen opens it (cmdAppoint hands over PID, clinic, visit date
+    ''' and provider): cmdAddData books the appointment in m_appointment with the date stored in
+    ''' the Christian year; the same type on the same day is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub AppointmentIsBookedOnceForTheVisit()
+        Person("990401", "1100000099066")
+        ServiceLookups()
+        Db.Run("DELETE FROM m_appointment WHERE PID = '990401'")
+        Dim apDate As Date = Date.Today.AddDays(14)
+        pPID = "990401" : sCLINIC = "00199" : sDATE_SERV = Thai(Date.Today) : sPROVIDER = "99901" : sSEQ = "25690000000777"
+        Dim frm As New frmAppointment
+        frm.Show()
+        Application.DoEvents()
+        Ctl(Of MaskedTextBox)(frm, "txtDATE_SERV").Text = Thai(apDate)
+        Ctl(Of TextBox)(frm, "txtAPTYPE").Text = "001"
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(frm, "cmdAddData").PerformClick()
+        Assert.Equal(apDate.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & "|" & Date.Today.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & "|00199|99901|25690000000777",
+                     Db.Scalar("SELECT CONCAT_WS('|',APDATE,DATE_SERV,CLINIC,PROVIDER,SEQ) FROM m_appointment WHERE PID = '990401' AND APTYPE = '001'"))
+        Assert.Equal(1, Ctl(Of ListView)(frm, "ListView1").Items.Count)
+
+        Ctl(Of MaskedTextBox)(frm, "txtDATE_SERV").Text = Thai(apDate)
+        Ctl(Of TextBox)(frm, "txtAPTYPE").Text = "001"
+        Ctl(Of Button)(frm, "cmdAddData").PerformClick()
+        Assert.Contains("ไม่สามารถบันทึกได้เนื่องจากมีการบันทึกไปแล้ว!!!", Dialogs.Shown)
+        Assert.Equal("1", Db.Scalar("SELECT COUNT(*) FROM m_appointment WHERE PID = '990401'"))
+        Assert.Empty(Faults)
+        frm.Close()
+        pPID = ""
+    End Sub
+    ''' <summary>
+    ''' frmProvider: a new provider (cmdAddPerson2, then cmdSave) is stored in m_provider under the
+    ''' next five-digit provider number and shows in the list.
+    ''' </summary>
+    <Fact>
+    Public Sub ProviderIsAddedUnderTheNextNumber()
+        Db.Run("DELETE FROM m_provider WHERE CID = '1100000099077'")
+        Db.Run("DELETE FROM l_prename WHERE PRENAME_CODE IN ('003','004')")
+        Db.Run("INSERT INTO l_prename (PRENAME,PRENAME_CODE,SEX) VALUES ('นาย','003','1'),('นาง','004','2')")
+        Dim nextId As String = CInt(Db.Scalar("SELECT IFNULL(MAX(PROVIDER+0),0)+1 FROM m_provider")).ToString("00000")
+        Dim frm As Form = Open("frmProvider")
+        Idle()
+        Ctl(Of Button)(frm, "cmdAddPerson2").PerformClick()
+        Ctl(Of MaskedTextBox)(frm, "txtCID").Text = "1100000099077"
+        Ctl(Of MaskedTextBox)(frm, "txtPrename").Text = "004"
+        Ctl(Of TextBox)(frm, "txtName").Text = "พยาบาล"
+        Ctl(Of TextBox)(frm, "txtLName").Text = "ทดลองงาน"
+        Ctl(Of MaskedTextBox)(frm, "txtSex").Text = "2"
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(frm, "cmdSave").PerformClick()
+        Idle(300)
+        Assert.Equal(nextId & "|พยาบาล|1", Db.Scalar("SELECT CONCAT_WS('|',PROVIDER,NAME,STATUS) FROM m_provider WHERE CID = '1100000099077'"))
+        Assert.Contains(Ctl(Of ListView)(frm, "ListView1").Items.Cast(Of ListViewItem)(), Function(i) i.SubItems(1).Text = nextId)
+        Assert.Empty(Faults)
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' frmProvider: a provider without a sign-in (USER_STATUS empty, as the 43-file import brings
+    ''' them) chosen from the list offers chkUser; it opens frmUser, which adds the sign-in to
+    ''' l_user for that provider and links the two both ways.
+    ''' </summary>
+    <Fact>
+    Public Sub ProviderGetsASignIn()
+        Db.Run("DELETE FROM m_provider WHERE PROVIDER = '99988'")
+        Db.Run("DELETE FROM l_user WHERE USER_ID = 'nurse88'")
+        Db.Run("INSERT INTO m_provider (HOSPCODE,PROVIDER,REGISTERNO,COUNCIL,CID,PRENAME,NAME,LNAME,SEX,BIRTH,PROVIDERTYPE,STARTDATE,OUTDATE,MOVEFROM,MOVETO,POSITION,D_UPDATE,USER_REC,STATUS,STATUS_AF) VALUES (@p0,'99988','','','1100000099088','003','อาสา','นำเข้า','1','','05','','','','','','20240101000000','admin','1','1')", vHcode)
+        Dim frm As Form = Open("frmProvider")
+        Idle()
+        Dim lv As ListView = Ctl(Of ListView)(frm, "ListView1")
+        lv.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(1).Text = "99988").Selected = True
+        Idle(300)
+        Dim chk As CheckBox = Ctl(Of CheckBox)(frm, "chkUser")
+        Assert.True(chk.Visible)
+
+        Dim dlg As Form = Nothing
+        WhenOpen("frmUser",
+                 Sub(f)
+                     dlg = f
+                     Ctl(Of TextBox)(f, "txtUserID").Text = "nurse88"
+                     Ctl(Of TextBox)(f, "txtPassword").Text = "pw88"
+                     Ctl(Of TextBox)(f, "txtPassword2").Text = "pw88"
+                     Ctl(Of Button)(f, "cmdSave").PerformClick()
+                 End Sub)
+        Dim signedIn As String = vPROVIDER_ID
+        chk.Checked = True
+        frm.GetType().GetMethod("chkUser_Click", Flags).Invoke(frm, {chk, EventArgs.Empty})
+        vPROVIDER_ID = signedIn
+        dlg.Dispose()
+
+        Assert.Equal("99988|" & ModEnCrypt.Encode("pw88") & "|" & ModEnCrypt.Encode("1100000099088") & "|1", Db.Scalar("SELECT CONCAT_WS('|',PROVIDER,PASSWORD,CID,STATUS) FROM l_user WHERE USER_ID = 'nurse88'"))
+        Assert.Equal("nurse88", Db.Scalar("SELECT USER_STATUS FROM m_provider WHERE PROVIDER = '99988'"))
+        Assert.Empty(Faults)
+        frm.Close()
+    End Sub
 End Class
