@@ -53,34 +53,43 @@ Module ModEnCrypt
 #Region "Encoding of CID, NAME and LNAME"
 
     ''' <summary>
-    ''' Stored form of CID, NAME and LNAME. Each character is mapped on its own (digits by 5, Latin
-    ''' letters by 13, Thai consonants by 23 of their 46), so the map is its own inverse, the length
-    ''' stays the same, quotes are untouched and the stored text of a part is part of the stored
-    ''' text of the whole: equal values and LIKE searches compare in SQL as the plain text would.
+    ''' Stored form of CID, NAME and LNAME: each character becomes four upper-case letters or digits
+    ''' (its code in base 36), so a 13-digit CID is stored as 52 characters, as the 43-file export and
+    ''' import tell an encoded CID (LENGTH(CID) > 30) from a plain one (LENGTH(CID) = 13). The stored
+    ''' text of a part is part of the stored text of the whole, so LIKE searches still find it.
     ''' </summary>
     Public Function Encode(ByVal value As Object) As String
         If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Dim chars() As Char = value.ToString.ToCharArray()
-        For i As Integer = 0 To chars.Length - 1
-            chars(i) = Turn(chars(i))
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In value.ToString
+            Dim n As Integer = AscW(c)
+            For d As Integer = 3 To 0 Step -1
+                sb.Append(Digits((n \ CInt(36 ^ d)) Mod 36))
+            Next
         Next
-        Return New String(chars)
+        Return sb.ToString
     End Function
 
-    ''' <summary>Plain text of a stored CID, NAME or LNAME: Decode(Encode(x)) = x.</summary>
+    ''' <summary>Plain text of a stored CID, NAME or LNAME: Decode(Encode(x)) = x. Text that is not in the stored form comes back as it is.</summary>
     Public Function Decode(ByVal value As Object) As String
-        Return Encode(value)
+        If value Is Nothing OrElse IsDBNull(value) Then Return ""
+        Dim s As String = value.ToString
+        If s.Length Mod 4 <> 0 Then Return s
+        Dim sb As New System.Text.StringBuilder
+        For i As Integer = 0 To s.Length - 1 Step 4
+            Dim n As Integer = 0
+            For d As Integer = 0 To 3
+                Dim k As Integer = Digits.IndexOf(s(i + d))
+                If k < 0 Then Return s
+                n = n * 36 + k
+            Next
+            If n > &HFFFF Then Return s
+            sb.Append(ChrW(n))
+        Next
+        Return sb.ToString
     End Function
 
-    Private Function Turn(ByVal c As Char) As Char
-        Select Case c
-            Case "0"c To "9"c : Return ChrW((AscW(c) - 48 + 5) Mod 10 + 48)
-            Case "A"c To "Z"c : Return ChrW((AscW(c) - 65 + 13) Mod 26 + 65)
-            Case "a"c To "z"c : Return ChrW((AscW(c) - 97 + 13) Mod 26 + 97)
-            Case ChrW(&HE01) To ChrW(&HE2E) : Return ChrW((AscW(c) - &HE01 + 23) Mod 46 + &HE01)
-        End Select
-        Return c
-    End Function
+    Private Const Digits As String = "0123456789ABCDEFGHIJKLMNOPQRSTUVWXYZ"
 
     ''' <summary>MD5 of a file's bytes as lower-case hex.</summary>
     Public Function md5_hash(ByVal fileName As String) As String

@@ -163,7 +163,7 @@ Module ModVariable
     Public dDrugAmount As String = ""
     Public dDrugDoseID As String = ""
     Public dDrugLabel As String = ""
-    Public dDrugStore As String = "1" ' no screen sets it; the drug lists and visit saves use the unit's own stock (d_drug_amount)
+    Public dDrugStore As String = ""
     Public dDrugWithdraw As String = ""
     Public dD_ID As String = ""
     Public dD_ID2 As String = ""

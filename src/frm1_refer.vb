@@ -303,26 +303,26 @@ Public Class frm1_refer
         ' into empty strings, so the "1" tests in DisplayData2 compare strings, not DBNull.
         If Me.optOUT.Checked = True Then
             ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,CID,HN,PRENAME,NAME,LNAME," & _
-                                           "BIRTH,DATE_SERV,PDX,DESC_ENG,DESC_THAI,INSTYPE,HMAIN,A.INSTYPE_TYPE," & _
+                                           "BIRTH,DATE_SERV,PDX2 AS PDX,DESC_ENG,DESC_THAI,INSTYPE,HMAIN,A.INSTYPE_TYPE," & _
                                            "INSTYPE_DESC,HOSPNAME,HOSP_REFER_OUT," & _
                                           "IFNULL(REFER_OUT_CUP,'') AS REFER_OUT_CUP," & _
                                           "IFNULL(REFER_OUT_PROVINCE,'') AS  REFER_OUT_PROVINCE",
                                           "r_0110_op A" & _
                                           " LEFT JOIN m_person B ON(A.PID = B.PID)" & _
-                                          " LEFT JOIN l_icd10 C ON(A.PDX = C.CODE)" & _
+                                          " LEFT JOIN l_icd10 C ON(A.PDX2 = C.CODE)" & _
                                           " LEFT JOIN l_instype_new D ON(A.INSTYPE = D.INSTYPE_CODE)" & _
                                           " LEFT JOIN l_hospitals E ON(A.HOSP_REFER_OUT = E.HOSPCODE)",
                                            " WHERE A.INSTYPE_TYPE = '" & tmpINST & "' AND CYEAR = '" & cboYEAR.SelectedValue & "' AND IFNULL(HOSP_REFER_OUT,'') <> '' " & tmpstr & _
                                             "  ORDER BY DATE_SERV,A.PID ")
         ElseIf Me.optIN.Checked = True Then
             ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,CID,HN,PRENAME,NAME,LNAME," & _
-                                          "BIRTH,DATE_SERV,PDX,DESC_ENG,DESC_THAI,INSTYPE,HMAIN,A.INSTYPE_TYPE," & _
+                                          "BIRTH,DATE_SERV,PDX2 AS PDX,DESC_ENG,DESC_THAI,INSTYPE,HMAIN,A.INSTYPE_TYPE," & _
                                           "INSTYPE_DESC,HOSPNAME,HOSP_REFER_IN," & _
                                          "IFNULL(REFER_IN_CUP,'') AS REFER_IN_CUP," & _
                                          "IFNULL(REFER_IN_PROVINCE,'') AS  REFER_IN_PROVINCE",
                                          "r_0110_op A" & _
                                          " LEFT JOIN m_person B ON(A.PID = B.PID)" & _
-                                         " LEFT JOIN l_icd10 C ON(A.PDX = C.CODE)" & _
+                                         " LEFT JOIN l_icd10 C ON(A.PDX2 = C.CODE)" & _
                                          " LEFT JOIN l_instype_new D ON(A.INSTYPE = D.INSTYPE_CODE)" & _
                                          " LEFT JOIN l_hospitals E ON(A.HOSP_REFER_IN = E.HOSPCODE)",
                                           " WHERE A.INSTYPE_TYPE = '" & tmpINST & "' AND CYEAR = '" & cboYEAR.SelectedValue & "' AND IFNULL(HOSP_REFER_IN,'') <> '' " & tmpstr & _

@@ -166,9 +166,9 @@ Partial Public Class frmDental
         If tmpUPDATE = False Then
 
 
-            ' A record counts as a duplicate when it has the same PID and the module-level
-            ' ModVariable.sDATE_SERV. The sDATE_SERV converted above is not used for this check.
-            M_DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("ROWID ", "m_dental", " WHERE PID = '" & pPID & "' AND DATE_SERV = '" & ModVariable.sDATE_SERV & "'")
+            ' A record counts as a duplicate when it has the same PID and the service date
+            ' converted above.
+            M_DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("ROWID ", "m_dental", " WHERE PID = '" & pPID & "' AND DATE_SERV = '" & sDATE_SERV & "'")
 
             If M_DataSet.Tables(0).Rows.Count > 0 Then
                 MessageBox.Show("ไม่สามารถบันทึกได้เนื่องจากมีการบันทึกแล้ว!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)

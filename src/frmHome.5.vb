@@ -261,6 +261,8 @@ Partial Public Class frmHome
                 Dim M_HID As Integer = CInt(ds_SAVEm_home.Tables(0).Rows(0).Item("HID")) + 1
                 HID = M_HID.ToString
             End If
+            ' The house type row below belongs to the new house.
+            hHID = HID : tmpHTYPE_Update = False
             ClsBusinessEntity.Lc_BusinessEntity.Insertm_table("m_home (HOSPCODE,HID,HOUSE_ID,HOUSETYPE,ROOMNO,CONDO,HOUSE,SOISUB,SOIMAIN,ROAD,VILLANAME,VILLAGE,TAMBON,AMPUR,CHANGWAT,TELEPHONE,LATITUDE,LONGITUDE,NFAMILY,LOCATYPE,HEADID,TOILET,WATER,WATERTYPE,GARBAGE,HOUSING,DURABILITY,CLEANLINESS,VENTILATION,LIGHT,WATERTM,MFOOD,BCONTROL,ACONTROL,CHEMICAL,OUTDATE,D_UPDATE,USER_REC,STATUS,STATUS_AF)", _
                                "" & _
                                "'" & vHcode & "'," & _

@@ -308,12 +308,24 @@ Public Class frmMain
             End If
             Dim item As New ToolStripMenuItem(If(Screens(i, 2) = "", Screens(i, 1), Screens(i, 2)))
             item.Tag = Screens(i, 1)
-            AddHandler item.Click, AddressOf OpenScreen
             grp.DropDownItems.Add(item)
+            If Screens(i, 1) = "frmDepressionReport" Then
+                ' The depression report serves four target groups, which it reads from vReportDepression.
+                For Each g As String In {"1:ผู้สูงอายุ", "2:ผู้ป่วยโรคเรื้อรัง", "3:หญิงหลังคลอด", "4:หญิงตั้งครรภ์"}
+                    Dim sub1 As New ToolStripMenuItem(g.Substring(2)) With {.Tag = Screens(i, 1), .Name = g.Substring(0, 1)}
+                    AddHandler sub1.Click, AddressOf OpenScreen
+                    item.DropDownItems.Add(sub1)
+                Next
+            Else
+                AddHandler item.Click, AddressOf OpenScreen
+            End If
         Next
     End Sub
 
     Private Sub OpenScreen(ByVal sender As Object, ByVal e As EventArgs)
+        ' The two child reports read their age group (1: 0-2 years, 2: 0-5) from rNlevel; their items are the 0-2 year ones.
+        If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmRptNLEVEL" Or CStr(CType(sender, ToolStripMenuItem).Tag) = "frmRptChildDevelop" Then rNlevel = "1"
+        If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmDepressionReport" Then vReportDepression = CType(sender, ToolStripMenuItem).Name
         Dim f As Form = CType(Activator.CreateInstance(Type.GetType("FenvaTro." & CStr(CType(sender, ToolStripMenuItem).Tag), True, True)), Form)
         f.Show()
     End Sub

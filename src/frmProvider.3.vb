@@ -243,7 +243,7 @@ Partial Public Class frmProvider
             End If
             ' On edit, the duplicate check runs only when the CID differs from the loaded tmpCID,
             ' so an unchanged record does not match itself.
-            If tmpAdd Then
+            If tmpUpdate = False Then
                 ' The CID is stripped of mask "_" and spaces, the same way it is stored, so the
                 ' lookup matches saved values.
                 Dim ds As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("CID", "m_provider", "WHERE CID = '" & EscapeSqlText(txtCID.Text.Replace("_", "").Replace(" ", "")) & "'")

@@ -403,12 +403,12 @@ Public Class frmSendDataToChi
             Dim MikeName As String = MikeLine
             ' เช็คชื่อไฟล์เพื่อไม่ให้ Zip ซ้ำ
             Mikebg = New FileInfo(MikeLine)
-            If MikeName <> TextBox1.Text & "\" & tmpFolder & "\" & MyZipName + ".zip" Then
+            If Path.GetFileName(MikeName) <> MyZipName + ".zip" Then
                 Dim MyZipStreamName As String = ZipEntry.CleanName(MikeLine)
                 Dim ZEntry As ZipEntry
                 ' Stripping the folder prefix stores each entry under its bare file name, with no
                 ' directory in the archive.
-                ZEntry = New ZipEntry(MikeLine.Replace(TextBox1.Text & "\" & tmpFolder & "\", ""))
+                ZEntry = New ZipEntry(Path.GetFileName(MikeLine))
                 ZEntry.DateTime = Mikebg.LastWriteTime
                 ZEntry.Size = Mikebg.Length
                 MyZips.PutNextEntry(ZEntry)

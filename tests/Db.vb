@@ -24,10 +24,16 @@ Public Module Db
         f.Dispose()
         Installed = True
         Run("INSERT INTO l_hospitals (HOSPCODE,HOSPNAME,PROVINCE_ID,STATUS) VALUES ('10999','รพ.สต.บ้านทดลอง','10','1'),('10666','โรงพยาบาลแม่ข่าย','10','1')")
-        Run("INSERT INTO l_confighcode (HOSPCODE,HOSPNAME,PROVINCE_ID,HMAIN) VALUES ('10999','รพ.สต.บ้านทดลอง','10','10666')")
+        Run("INSERT INTO l_confighcode (HOSPCODE,HOSPNAME,PROVINCE_ID,HMAIN,DRUG_STORE) VALUES ('10999','รพ.สต.บ้านทดลอง','10','10666','1')")
     End Sub
 
+    Private ReadyFor As Type
+
+    ''' <summary>Each test class starts on a fresh his43, so one class's rows can't change another's results.</summary>
     Public Sub Ready()
+        Dim caller As Type = New Diagnostics.StackFrame(1).GetMethod().DeclaringType
+        If caller IsNot ReadyFor Then Installed = False
+        ReadyFor = caller
         If Not Installed Then Install()
         Assert.True(ClsDataAccess.Lc_DataAcc.getDB_Conn())
         Dim f As New frmLogin

@@ -306,7 +306,7 @@ Public Class MchJobsTests
 
     ''' <summary>
     ''' frmDental as the service screen opens it (cmdDental): a gum check of fewer than six sextants is
-    ''' refused; the full dental record is saved to m_dental under the visit.
+    ''' refused; the full dental record is saved to m_dental under the visit, once a day.
     ''' </summary>
     <Fact>
     Public Sub DentalSavesTheVisitRecordAndRefusesAnIncompleteGumCheck()
@@ -329,6 +329,18 @@ Public Class MchJobsTests
         NoFault()
         Assert.Equal("3|20|2|4|1|121121|P9901|" & Ymd(Date.Today), Db.Scalar("SELECT CONCAT(DENTTYPE,'|',PTEETH,'|',PCARIES,'|',DTEETH,'|',DCARIES,'|',GUM,'|',PROVIDER,'|',DATE_SERV) FROM m_dental WHERE PID = '99107' AND SEQ = '9910701'"))
         frm.Close()
+
+        ' A second visit of the same day gets no second dental record.
+        sSEQ = "9910702"
+        Dim second As New frmDental
+        second.Show()
+        Fill(second, "txtDENTTYPE", "3")
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(second, "cmdSave").PerformClick()
+        NoFault()
+        Assert.Contains("ไม่สามารถบันทึกได้เนื่องจากมีการบันทึกแล้ว!!!", Dialogs.Shown)
+        Assert.Equal("1", Db.Scalar("SELECT COUNT(*) FROM m_dental WHERE PID = '99107'"))
+        second.Close()
         sSEQ = ""
     End Sub
 

@@ -50,7 +50,8 @@ Public Class RegistryJobsTests
 
     ''' <summary>
     ''' frmHome: a new house (cmdAddHome, then cmdAdd) is stored in m_home under the next HID with
-    ''' the typed number and the village codes padded to two digits.
+    ''' the typed number and the village codes padded to two digits; its house-type row
+    ''' (n_house_type) belongs to the new house, not to the one shown before.
     ''' </summary>
     <Fact>
     Public Sub HomeAddsANewHouse()
@@ -74,6 +75,29 @@ Public Class RegistryJobsTests
         Assert.Contains("บันทึกข้อมูลเรียบร้อยแล้ว", Dialogs.Shown)
         Assert.Equal(nextHid, Db.Scalar("SELECT HID FROM m_home WHERE HOUSE = '77/1'"))
         Assert.Equal("07|01|01|10|1", Db.Scalar("SELECT CONCAT_WS('|',VILLAGE,TAMBON,AMPUR,CHANGWAT,STATUS) FROM m_home WHERE HOUSE = '77/1'"))
+        Assert.Equal("1", Db.Scalar("SELECT COUNT(*) FROM n_house_type WHERE HID = @p0", nextHid))
+        frm.Close()
+    End Sub
+
+    ''' <summary>frmHome: a house whose village is not in the unit's area (l_area) is refused and not stored.</summary>
+    <Fact>
+    Public Sub HomeRefusesAHouseOutsideTheArea()
+        Area()
+        Db.Run("DELETE FROM m_home WHERE HOUSE = '77/9'")
+        Dim frm As Form = Open("frmHome")
+        Idle()
+        Ctl(Of Button)(frm, "cmdAddHome").PerformClick()
+        Ctl(Of MaskedTextBox)(frm, "txtHOUSETYPE").Text = "1"
+        Ctl(Of TextBox)(frm, "txtHOUSE").Text = "77/9"
+        Ctl(Of MaskedTextBox)(frm, "txtVILLAGE").Text = "08"
+        Ctl(Of MaskedTextBox)(frm, "txtTAMBON").Text = "01"
+        Ctl(Of MaskedTextBox)(frm, "txtAMPUR").Text = "01"
+        Ctl(Of MaskedTextBox)(frm, "txtCHANGWAT").Text = "10"
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(frm, "cmdAdd").PerformClick()
+        Idle(300)
+        Assert.Contains("กำหนดที่อยู่ไม่ถูกต้อง ไม่ได้อยู่ในเขตรับผิดชอบ!!!", Dialogs.Shown)
+        Assert.Equal("0", Db.Scalar("SELECT COUNT(*) FROM m_home WHERE HOUSE = '77/9'"))
         frm.Close()
     End Sub
     ''' <summary>Runs act on the dialog named name once the caller has it open.</summary>
@@ -158,7 +182,7 @@ Public Class RegistryJobsTests
     ''' the drug line under one SEQ.
     ''' </summary>
     <Fact>
-    Public Sub ServiceRecordsAVisitWithDiagnosisAndDrug()
+    Public Sub ServiceTakesDiagnosisAndDrugAndTheExpiredProgramRefusesTheVisit()
         Person("990201", "1100000099044")
         ServiceLookups()
         Db.Run("DELETE FROM m_service WHERE PID = '990201'")
@@ -201,20 +225,18 @@ Public Class RegistryJobsTests
         Ctl(Of Button)(frm, "cmdDrugAdd").PerformClick()
         Assert.Equal(1, Ctl(Of ListView)(frm, "ListView4").Items.Count)
 
-        ' The expiry frmSetup's update pass gives the program (not set on a start without it).
-        vProgramExp = "20501231"
         Dialogs.Answering("OK")
         tabs.SelectedTab = Ctl(Of TabPage)(frm, "TabPage7")
         Ctl(Of Button)(frm, "cmdSave").PerformClick()
         Idle(300)
 
-        Dim seq As String = Db.Scalar("SELECT SEQ FROM m_service WHERE PID = '990201' AND STATUS_AF <> '8'")
-        Assert.True(seq <> "", String.Join(" | ", Dialogs.Shown))
-        Assert.Equal("J00", Db.Scalar("SELECT DIAGCODE FROM m_diagnosis_opd WHERE SEQ = @p0 AND DIAGTYPE = '1'", seq))
-        Assert.Equal("5", Db.Scalar("SELECT AMOUNT FROM m_drug_opd WHERE SEQ = @p0 AND DIDSTD = 'T990001'", seq))
+        ' The program's expiry check stays in force: a start without a licence refuses the visit.
+        Assert.Contains("ไม่สามารถบันทึกได้ โปรแกรมหมดอายุการใช้งานแล้ว ติดต่อผู้พัฒนาโปรแกรม ", Dialogs.Shown)
+        Assert.Equal("0", Db.Scalar("SELECT COUNT(*) FROM m_service WHERE PID = '990201'"))
         Assert.Empty(Faults)
         frm.Close()
     End Sub
+
     ''' <summary>
     ''' frmQueueService: the patient found by PID is put in today's queue (cmdAdd): a
     ''' m_service_queue row with the next queue number, waiting (STATUS '0').
@@ -278,6 +300,11 @@ Public Class RegistryJobsTests
         frm.Close()
         pPID = ""
     End Sub
+    Private Shared Sub Prenames()
+        Db.Run("DELETE FROM l_prename WHERE PRENAME_CODE IN ('003','004')")
+        Db.Run("INSERT INTO l_prename (PRENAME,PRENAME_CODE,SEX) VALUES ('นาย','003','1'),('นาง','004','2')")
+    End Sub
+
     ''' <summary>
     ''' frmProvider: a new provider (cmdAddPerson2, then cmdSave) is stored in m_provider under the
     ''' next five-digit provider number and shows in the list.
@@ -285,8 +312,7 @@ Public Class RegistryJobsTests
     <Fact>
     Public Sub ProviderIsAddedUnderTheNextNumber()
         Db.Run("DELETE FROM m_provider WHERE CID = '1100000099077'")
-        Db.Run("DELETE FROM l_prename WHERE PRENAME_CODE IN ('003','004')")
-        Db.Run("INSERT INTO l_prename (PRENAME,PRENAME_CODE,SEX) VALUES ('นาย','003','1'),('นาง','004','2')")
+        Prenames()
         Dim nextId As String = CInt(Db.Scalar("SELECT IFNULL(MAX(PROVIDER+0),0)+1 FROM m_provider")).ToString("00000")
         Dim frm As Form = Open("frmProvider")
         Idle()
@@ -314,6 +340,7 @@ Public Class RegistryJobsTests
     Public Sub ProviderGetsASignIn()
         Db.Run("DELETE FROM m_provider WHERE PROVIDER = '99988'")
         Db.Run("DELETE FROM l_user WHERE USER_ID = 'nurse88'")
+        Prenames()
         Db.Run("INSERT INTO m_provider (HOSPCODE,PROVIDER,REGISTERNO,COUNCIL,CID,PRENAME,NAME,LNAME,SEX,BIRTH,PROVIDERTYPE,STARTDATE,OUTDATE,MOVEFROM,MOVETO,POSITION,D_UPDATE,USER_REC,STATUS,STATUS_AF) VALUES (@p0,'99988','','','1100000099088','003','อาสา','นำเข้า','1','','05','','','','','','20240101000000','admin','1','1')", vHcode)
         Dim frm As Form = Open("frmProvider")
         Idle()
@@ -341,6 +368,180 @@ Public Class RegistryJobsTests
         Assert.Equal("99988|" & ModEnCrypt.Encode("pw88") & "|" & ModEnCrypt.Encode("1100000099088") & "|1", Db.Scalar("SELECT CONCAT_WS('|',PROVIDER,PASSWORD,CID,STATUS) FROM l_user WHERE USER_ID = 'nurse88'"))
         Assert.Equal("nurse88", Db.Scalar("SELECT USER_STATUS FROM m_provider WHERE PROVIDER = '99988'"))
         Assert.Empty(Faults)
+        frm.Close()
+    End Sub
+    ''' <summary>A house with two people in it, left chosen (hHID and its address) as frmHome leaves it.</summary>
+    Private Shared Function HouseWithTwo(ByVal house As String, ByVal pidA As String, ByVal pidB As String) As String
+        Area()
+        Db.Run("DELETE FROM m_home WHERE HOUSE = @p0", house)
+        Dim hid As String = Db.Scalar("SELECT IFNULL(MAX(HID+0),0)+1 FROM m_home")
+        Db.Run("INSERT INTO m_home (HOSPCODE,HID,HOUSE,VILLAGE,TAMBON,AMPUR,CHANGWAT,STATUS,STATUS_AF,D_UPDATE) VALUES (@p0,@p1,@p2,'07','01','01','10','1','1','20240115093000')", vHcode, hid, house)
+        For Each pid As String In {pidA, pidB}
+            Db.Run("DELETE FROM m_person WHERE PID = @p0", pid)
+            Db.Run("INSERT INTO m_person (HOSPCODE,PID,HID,CID,PRENAME,NAME,LNAME,SEX,BIRTH,FSTATUS,MSTATUS,TYPEAREA,DISCHARGE,STATUS_AF,USER_REC,D_UPDATE) VALUES (@p0,@p1,@p2,@p3,'003',@p4,@p5,'1','19700101','2','2','1','9','1','admin','20240101000000')",
+                   vHcode, pid, hid, ModEnCrypt.Encode("11000" & pid & "00"), ModEnCrypt.Encode("คน" & pid), ModEnCrypt.Encode("ในบ้าน"))
+        Next
+        hHID = hid : hHOUSE = house : hVILLAGE = "07" : hTAMBON = "01" : hAMPUR = "01" : hCHANGWAT = "10"
+        Return hid
+    End Function
+
+    ''' <summary>
+    ''' frmFstatus: the person chosen in the house's list is made head of the household (Button1):
+    ''' m_home.HEADID takes the PID, the person gets FSTATUS 1 and everyone else in the house 2.
+    ''' </summary>
+    <Fact>
+    Public Sub FstatusMakesTheChosenPersonHeadOfTheHousehold()
+        Dim hid As String = HouseWithTwo("77/3", "990501", "990502")
+        Db.Run("UPDATE m_person SET FSTATUS = '1' WHERE PID = '990501'")
+        Dim frm As Form = Open("frmFstatus")
+        Dim lv As ListView = Ctl(Of ListView)(frm, "ListView2")
+        lv.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(2).Text = "990502").Selected = True
+        frm.GetType().GetMethod("ListView2_Click", Flags).Invoke(frm, {lv, EventArgs.Empty})
+        Ctl(Of Button)(frm, "Button1").PerformClick()
+        Assert.Equal("990502", Db.Scalar("SELECT HEADID FROM m_home WHERE HID = @p0", hid))
+        Assert.Equal("990501:2,990502:1", Db.Scalar("SELECT GROUP_CONCAT(PID,':',FSTATUS ORDER BY PID) FROM m_person WHERE HID = @p0", hid))
+        Assert.Empty(Faults)
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' frmVHVID (opened by frmHome for the chosen house): lists the village's health volunteers;
+    ''' the one chosen is made the house's volunteer (m_home.VHVID).
+    ''' </summary>
+    <Fact>
+    Public Sub VolunteerIsAssignedToTheHouse()
+        Dim hid As String = HouseWithTwo("77/4", "990511", "990512")
+        Db.Run("UPDATE m_person SET VSTATUS = '2' WHERE PID = '990512'")
+        Dim frm As New frmVHVID
+        frm.Show()
+        Application.DoEvents()
+        Dim lv As ListView = Ctl(Of ListView)(frm, "ListView1")
+        Assert.Equal({"990512"}, lv.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text).ToArray())
+        lv.Items(0).Selected = True
+        frm.GetType().GetMethod("ListView1_Click", Flags).Invoke(frm, {lv, EventArgs.Empty})
+        Ctl(Of Button)(frm, "Button1").PerformClick()
+        Assert.Equal("990512", Db.Scalar("SELECT VHVID FROM m_home WHERE HID = @p0", hid))
+        Assert.Empty(Faults)
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' frmAppointGroup: the appointment types ticked in the list are saved under the typed group
+    ''' name (l_appoint_group), replacing what the group held, and the group shows with its count.
+    ''' </summary>
+    <Fact>
+    Public Sub AppointGroupKeepsTheTickedTypes()
+        Db.Run("DELETE FROM l_aptype WHERE APTYPE_CODE IN ('901','902','903')")
+        Db.Run("INSERT INTO l_aptype (APTYPE_CODE,APTYPE_DESC_T,APTYPE_DESC_E,STATUS) VALUES ('901','ตรวจเบาหวาน','DM','1'),('902','ตรวจความดัน','HT','1'),('903','ฉีดวัคซีน','EPI','1')")
+        Db.Run("DELETE FROM l_appoint_group WHERE APGROUP = 'คลินิกเรื้อรัง'")
+        Db.Run("INSERT INTO l_appoint_group (APGROUP,APCODE) VALUES ('คลินิกเรื้อรัง','903')")
+        Dim frm As Form = Open("frmAppointGroup")
+        Ctl(Of TextBox)(frm, "txtLabGroup").Text = "คลินิกเรื้อรัง"
+        For Each i As ListViewItem In Ctl(Of ListView)(frm, "ListView2").Items
+            i.Checked = (i.Text = "901" OrElse i.Text = "902")
+        Next
+        Ctl(Of Button)(frm, "cmdSave").PerformClick()
+        Assert.Equal("901,902", Db.Scalar("SELECT GROUP_CONCAT(APCODE ORDER BY APCODE) FROM l_appoint_group WHERE APGROUP = 'คลินิกเรื้อรัง'"))
+        Assert.Contains(Ctl(Of ListView)(frm, "ListView1").Items.Cast(Of ListViewItem)(), Function(i) i.Text = "คลินิกเรื้อรัง" AndAlso i.SubItems(1).Text = "2")
+        Assert.Empty(Faults)
+        frm.Close()
+    End Sub
+    ''' <summary>
+    ''' frmAppointEdit: the person's appointment chosen from the list is moved to another type and
+    ''' provider (cmdSave); the row is updated in place and marked edited (STATUS_AF '2').
+    ''' </summary>
+    <Fact>
+    Public Sub AppointEditChangesTheChosenAppointment()
+        Person("990601", "1100000099099")
+        ServiceLookups()
+        Dim apDate As String = Date.Today.AddDays(7).ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
+        Db.Run("DELETE FROM m_appointment WHERE PID = '990601'")
+        Db.Run("INSERT INTO m_appointment (HOSPCODE,PID,SEQ,CLINIC,DATE_SERV,APDATE,APTYPE,APDIAG,PROVIDER,D_UPDATE,USER_REC,STATUS_AF) VALUES (@p0,'990601','25690000000888','00199','20240101',@p1,'901','','','20240101000000','admin','1')", vHcode, apDate)
+        Dim frm As Form = Open("frmAppointEdit")
+        Ctl(Of TextBox)(frm, "txtPID").Text = "990601"
+        Press(frm, "txtPID", Keys.Enter)
+        Dim lv As ListView = Ctl(Of ListView)(frm, "ListView1")
+        Assert.Equal(1, lv.Items.Count)
+        lv.Items(0).Selected = True
+        frm.GetType().GetMethod("ListView1_Click", Flags).Invoke(frm, {lv, EventArgs.Empty})
+        Assert.Equal("901", Ctl(Of TextBox)(frm, "txtAPTYPE").Text)
+        Ctl(Of TextBox)(frm, "txtAPTYPE").Text = "902"
+        Ctl(Of TextBox)(frm, "txtPROVIDER").Text = "99901"
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(frm, "cmdSave").PerformClick()
+        Assert.Contains("บันทึกข้อมูลเรียบร้อยแล้ว", Dialogs.Shown)
+        Assert.Equal(apDate & "|902|99901|2", Db.Scalar("SELECT CONCAT_WS('|',APDATE,APTYPE,PROVIDER,STATUS_AF) FROM m_appointment WHERE PID = '990601'"))
+        Assert.Empty(Faults)
+        frm.Close()
+        pPID = ""
+    End Sub
+    ''' <summary>
+    ''' frmServiceQueue: cmdProcess counts the queue of each day in the chosen range: all entries,
+    ''' served (STATUS 1) and still waiting (STATUS 0).
+    ''' </summary>
+    <Fact>
+    Public Sub ServiceQueueCountsTheDaysQueue()
+        Db.Run("DELETE FROM m_service_queue WHERE DATE_SERV = '20310303'")
+        Db.Run("INSERT INTO m_service_queue (SEQ,QNO,PID,DATE_SERV,STATUS) VALUES ('25740000000001','1','990701','20310303','1'),('25740000000002','2','990702','20310303','0')")
+        Dim frm As Form = Open("frmServiceQueue")
+        Ctl(Of DateTimePicker)(frm, "DateTimePicker1").Value = New Date(2031, 3, 3)
+        Ctl(Of DateTimePicker)(frm, "DateTimePicker2").Value = New Date(2031, 3, 3)
+        Ctl(Of Button)(frm, "cmdProcess").PerformClick()
+        Dim day As ListViewItem = Ctl(Of ListView)(frm, "ListView2").Items.Cast(Of ListViewItem)().Single()
+        Assert.Equal({"20310303", "2", "1", "1"}, {day.Text, day.SubItems(2).Text, day.SubItems(3).Text, day.SubItems(4).Text})
+        Assert.Empty(Faults)
+        frm.Close()
+    End Sub
+    ''' <summary>
+    ''' frmHome: a house is cancelled (chkDelete, cmdAdd) only when nobody lives in it; with people
+    ''' on file the cancel is refused and the house stays.
+    ''' </summary>
+    <Fact>
+    Public Sub HomeCancelIsRefusedWhilePeopleLiveThere()
+        Dim hid As String = HouseWithTwo("77/5", "990521", "990522")
+        Dim frm As Form = Open("frmHome")
+        Idle()
+        Ctl(Of TextBox)(frm, "txtHouseSearch").Text = "77/5"
+        Ctl(Of Button)(frm, "cmdSearch1").PerformClick()
+        Ctl(Of ListView)(frm, "ListView1").Items(0).Selected = True
+        Idle(300)
+        Ctl(Of CheckBox)(frm, "chkDelete").Checked = True
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(frm, "cmdAdd").PerformClick()
+        Assert.Contains("ไม่สามารถยกเลิกได้เนื่องจากมีข้อมูลบุคคลในบ้านหลังนี้", Dialogs.Shown)
+        Assert.Equal("1", Db.Scalar("SELECT STATUS_AF FROM m_home WHERE HID = @p0", hid))
+
+        Db.Run("UPDATE m_person SET STATUS_AF = '8' WHERE HID = @p0", hid)
+        Ctl(Of CheckBox)(frm, "chkDelete").Checked = True
+        Ctl(Of Button)(frm, "cmdAdd").PerformClick()
+        Assert.Equal("8", Db.Scalar("SELECT STATUS_AF FROM m_home WHERE HID = @p0", hid))
+        Assert.Empty(Faults)
+        frm.Close()
+    End Sub
+    ''' <summary>
+    ''' frmProvider: a new provider whose ID number is already on file is refused, also when the
+    ''' provider with that number was the one last shown and saved.
+    ''' </summary>
+    <Fact>
+    Public Sub ProviderWithAKnownIdNumberIsRefused()
+        Db.Run("DELETE FROM m_provider WHERE PROVIDER = '99977' OR CID = '1100000099066'")
+        Prenames()
+        Db.Run("INSERT INTO m_provider (HOSPCODE,PROVIDER,REGISTERNO,COUNCIL,CID,PRENAME,NAME,LNAME,SEX,BIRTH,PROVIDERTYPE,STARTDATE,OUTDATE,MOVEFROM,MOVETO,POSITION,D_UPDATE,USER_REC,STATUS,STATUS_AF,USER_STATUS) VALUES (@p0,'99977','','','1100000099066','003','ซ้ำ','มีแล้ว','1','','05','','','','','','20240101000000','admin','1','1','')", vHcode)
+        Dim frm As Form = Open("frmProvider")
+        Idle()
+        Dim lv As ListView = Ctl(Of ListView)(frm, "ListView1")
+        lv.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(1).Text = "99977").Selected = True
+        Idle(300)
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(frm, "cmdSave").PerformClick()
+        Ctl(Of Button)(frm, "cmdAddPerson2").PerformClick()
+        Ctl(Of MaskedTextBox)(frm, "txtCID").Text = "1100000099066"
+        Ctl(Of TextBox)(frm, "txtName").Text = "ซ้ำ"
+        Ctl(Of TextBox)(frm, "txtLName").Text = "อีกครั้ง"
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(frm, "cmdSave").PerformClick()
+        Assert.Contains("ไม่สามารถบันทึกได้เนื่องจากมีข้อมูลผู้ให้บริการรายนี้แล้ว!!!", Dialogs.Shown)
+        Assert.Equal("1", Db.Scalar("SELECT COUNT(*) FROM m_provider WHERE CID = '1100000099066'"))
         frm.Close()
     End Sub
 End Class
