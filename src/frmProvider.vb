@@ -132,6 +132,7 @@ Partial Public Class frmProvider
             ' The count is formatted with separators, for example 1234 becomes "1,234".
             Me.Label18.Text = "จำนวน " + (ds.Tables(0).Rows.Count).ToString("#,##0") + " รายการ"
         Else
+            Me.ListView1.Items.Clear()
             Me.ListView1.Enabled = True
             Me.Label18.Text = "จำนวน 0 รายการ"
         End If
