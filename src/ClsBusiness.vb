@@ -252,7 +252,7 @@ Public Class ClsBusiness
     End Function
 
     Public Shared Function SELECT_NAME_HCODE(ByVal hospcode As String) As String
-        Return FirstValue("SELECT HOSPNAME FROM l_hospitals WHERE HOSPCODE = @p0", hospcode)
+        Return SELECT_NAME_HOSPITAL(hospcode)
     End Function
 
     ''' <summary>The six-digit changwat, ampur and tambon code of a hospital, as report 506 names the serving unit's area.</summary>
