@@ -109,17 +109,9 @@ Module ModEnCrypt
     End Function
 
     Private Function FirstValue(ByVal field As String, ByVal table As String, ByVal where As String, ByVal values() As Object) As Object
-        Dim cmd As New MySqlCommand("SELECT " & field & " FROM " & table & " WHERE " & where & " LIMIT 1", ClsDataAccess.G_ConnMDB_MySql)
-        For i As Integer = 0 To values.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, Trim("" & values(i)))
-        Next
-        Dim wasClosed As Boolean = cmd.Connection.State <> ConnectionState.Open
-        If wasClosed Then cmd.Connection.Open()
-        Try
-            Return cmd.ExecuteScalar()
-        Finally
-            If wasClosed Then cmd.Connection.Close()
-        End Try
+        Dim typed() As Object = values.Select(Function(v) CObj(Trim("" & v))).ToArray()
+        Dim dt As DataTable = ClsDataAccess.Query(ClsDataAccess.Conn(), "SELECT " & field & " FROM " & table & " WHERE " & where & " LIMIT 1", typed).Tables(0)
+        Return If(dt.Rows.Count = 0, Nothing, dt.Rows(0)(0))
     End Function
 
     Public Function CheckPROVIDER(ByVal code As String) As Boolean
