@@ -368,7 +368,8 @@ Public Class frmDataCancel
             End Try
         End If
 
-        Me.DataGridView1.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
+        ' Setting the mode again re-measures every cell (and so formats it again) under Mono; .NET skips an unchanged mode.
+        If Me.DataGridView1.AutoSizeColumnsMode <> DataGridViewAutoSizeColumnsMode.AllCells Then Me.DataGridView1.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
     End Sub
 
     Private Sub ListView1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.Click

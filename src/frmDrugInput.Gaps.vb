@@ -22,4 +22,13 @@ Partial Public Class frmDrugInput
         ListView1.EndUpdate()
     End Sub
 
+    Private Sub cmdMyData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMyData.Click
+        ' frmDrugFromMyData leaves the number of the delivery note picked in vStockID; it is this
+        ' receipt's document number.
+        vStockID = ""
+        Dim f As New frmDrugFromMyData
+        f.ShowDialog()
+        If vStockID <> "" Then txtRegNo.Text = vStockID
+    End Sub
+
 End Class

@@ -433,10 +433,10 @@ Public Class frmElderlyKnee
                                        " STATUS_RPT = '1' AND FUNCTIONAL_TEST = '08' AND SUB_TEST = '01'  ")
 
         ' Marks the one record per person that the group counts use. The subquery takes each
-        ' person's latest DATE_SERV over all of their m_functional rows with STATUS_AF <> '8'.
-        ' Only the rows on that date that are test 08/01 and fall inside the picked range get
+        ' person's latest DATE_SERV over their test 08/01 rows with STATUS_AF <> '8'.
+        ' Only the rows on that date that fall inside the picked range get
         ' STATUS_RPT = '1'. Two such rows on the same latest date are both marked.
-        ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_functional A INNER JOIN (SELECT PID, MAX(DATE_SERV) AS DATE_SERV FROM m_functional WHERE STATUS_AF <> '8'  GROUP BY PID) C ON(A.PID = C.PID AND A.DATE_SERV = C.DATE_SERV)",
+        ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("m_functional A INNER JOIN (SELECT PID, MAX(DATE_SERV) AS DATE_SERV FROM m_functional WHERE STATUS_AF <> '8' AND FUNCTIONAL_TEST = '08' AND SUB_TEST = '01' GROUP BY PID) C ON(A.PID = C.PID AND A.DATE_SERV = C.DATE_SERV)",
                                         " STATUS_RPT = '1'",
                                         "  FUNCTIONAL_TEST = '08' AND SUB_TEST = '01'  AND (A.DATE_SERV >= " & CStr(CDbl(DateTimePicker1.Value.ToString("yyyyMMdd").Substring(0, 4)) - 543) & DateTimePicker1.Value.ToString("yyyyMMdd").Substring(4, 4) _
                                         & " AND A.DATE_SERV <= " & CStr(CDbl(DateTimePicker2.Value.ToString("yyyyMMdd").Substring(0, 4)) - 543) & DateTimePicker2.Value.ToString("yyyyMMdd").Substring(4, 4) & " )  AND STATUS_AF <> '8' ")

@@ -36,7 +36,7 @@ Public Class frmEpiAppoint
     End Sub
 
     Private Sub ShowData()
-        Dim fields As String = "A.PID,CID,PRENAME,NAME,LNAME,BIRTH,VACCINE_CODE, CONCAT(VACCINE_DESC_T,' (',VACCINE_DESC_E,')') AS VACCINE_DESC,APDATE,HN"
+        Dim fields As String = "A.PID,B.CID,PRENAME,NAME,LNAME,BIRTH,VACCINE_CODE, CONCAT(VACCINE_DESC_T,' (',VACCINE_DESC_E,')') AS VACCINE_DESC,APDATE,HN"
         Dim table As String = "m_appointment A JOIN m_person B ON(A.PID = B.PID) JOIN l_vaccinetype C ON(A.APTYPE = C.VACCINE_CODE)"
         ' The pickers format years in the current culture, and the 543 subtraction assumes that
         ' culture uses the Buddhist era while APDATE holds Gregorian yyyyMMdd. For example,

@@ -87,7 +87,7 @@ Public Class frmLabReport1
         ' compared as eight-character strings, which sort like dates. A start date after the end
         ' date returns no rows. DisplayData1 reads the aliases back by name, so a rename here must
         ' be made there too.
-        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,B.ROWID,HN,CID,PRENAME,NAME,LNAME,DATE_SERV,SEQ,BIRTH, " & _
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,B.ROWID,HN,A.CID,PRENAME,NAME,LNAME,DATE_SERV,SEQ,BIRTH, " & _
                                       "SUM(CASE WHEN C.ROWID = '1' THEN LABRESULT END) AS FBS, " & _
                                       "SUM(CASE WHEN C.ROWID = '2' THEN LABRESULT END) AS DTX, " & _
                                       "SUM(CASE WHEN C.ROWID = '3' THEN LABRESULT END) AS HbA1C, " & _
@@ -160,7 +160,7 @@ Public Class frmLabReport1
         ' FBS column adds ROWID '1' and '2' together, so a patient with both on one day, say 98
         ' and 102, shows 200. HB carries ROWID '3', the code the other layouts show as HbA1C, and
         ' this layout's list header reads HBA1C.
-        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,B.ROWID,HN,CID,PRENAME,NAME,LNAME,DATE_SERV,SEQ, " & _
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,B.ROWID,HN,A.CID,PRENAME,NAME,LNAME,DATE_SERV,SEQ, " & _
                                       "SUM(CASE WHEN C.ROWID = '1' OR C.ROWID = '2'  THEN LABRESULT END) AS FBS, " & _
                                       "SUM(CASE WHEN C.ROWID = '10' THEN LABRESULT END) AS CHOL, " & _
                                       "SUM(CASE WHEN C.ROWID = '9' THEN LABRESULT END) AS TG, " & _
@@ -218,7 +218,7 @@ Public Class frmLabReport1
         ' inner join to l_labprice drops any test whose LAB_CODE has no l_labprice row. The ROWID
         ' IN list keeps patient-days that only have other tests out of the list, so it must hold
         ' the same ROWIDs as the CASE columns.
-        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,B.ROWID,HN,CID,PRENAME,NAME,LNAME,DATE_SERV,SEQ,BIRTH, " & _
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,B.ROWID,HN,A.CID,PRENAME,NAME,LNAME,DATE_SERV,SEQ,BIRTH, " & _
                                       "SUM(CASE WHEN C.ROWID = '1' THEN DATE_SERV END) AS L1, " & _
                                       "SUM(CASE WHEN C.ROWID = '6' THEN DATE_SERV END) AS L6, " & _
                                       "SUM(CASE WHEN C.ROWID = '7' THEN DATE_SERV END) AS L7, " & _
@@ -289,7 +289,7 @@ Public Class frmLabReport1
         ' the whole range, and a test done at any visit in the range marks it. The aliases reuse
         ' layout 3 names but carry other codes: L1 is ROWID '29', L6 is '33', L7 is '34' and L14
         ' is '23'.
-        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,B.ROWID,HN,CID,PRENAME,NAME,LNAME, " & _
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,B.ROWID,HN,A.CID,PRENAME,NAME,LNAME, " & _
                                        "SUM(CASE WHEN C.ROWID = '29' THEN B.DATE_SERV END) AS L1, " & _
                                        "SUM(CASE WHEN C.ROWID = '33' THEN B.DATE_SERV END) AS L6, " & _
                                        "SUM(CASE WHEN C.ROWID = '34' THEN B.DATE_SERV END) AS L7, " & _

@@ -19,10 +19,11 @@ Public Class frmLogin
         vUSERID = row("USER_ID").ToString
         vNAME_USER = row("FNAME").ToString & " " & row("LNAME").ToString
         vPROVIDER_ID = row("PROVIDER").ToString
-        Dim dsH As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("HOSPCODE,IFNULL(HMAIN,'') AS HMAIN,IFNULL(DRUG_STORE,'0') AS DRUG_STORE,IFNULL(DRUG_LABEL,'0') AS DRUG_LABEL", "l_confighcode", "")
+        Dim dsH As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("HOSPCODE,IFNULL(HMAIN,'') AS HMAIN,IFNULL(PROVINCE_ID,'') AS PROVINCE_ID,IFNULL(DRUG_STORE,'0') AS DRUG_STORE,IFNULL(DRUG_LABEL,'0') AS DRUG_LABEL", "l_confighcode", "")
         If dsH.Tables(0).Rows.Count > 0 Then
             vHcode = dsH.Tables(0).Rows(0)("HOSPCODE").ToString
             vHmain = dsH.Tables(0).Rows(0)("HMAIN").ToString
+            vCUP_PROVINCE = dsH.Tables(0).Rows(0)("PROVINCE_ID").ToString
             ' The unit's drug store and label settings, which frnDrugConfig saves for the next sign-in.
             dDrugStore = dsH.Tables(0).Rows(0)("DRUG_STORE").ToString
             dDrugLabel = dsH.Tables(0).Rows(0)("DRUG_LABEL").ToString

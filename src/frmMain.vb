@@ -326,6 +326,10 @@ Public Class frmMain
         ' The two child reports read their age group (1: 0-2 years, 2: 0-5) from rNlevel; their items are the 0-2 year ones.
         If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmRptNLEVEL" Or CStr(CType(sender, ToolStripMenuItem).Tag) = "frmRptChildDevelop" Then rNlevel = "1"
         If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmDepressionReport" Then vReportDepression = CType(sender, ToolStripMenuItem).Name
+        ' The screens that serve more than one group read it from the opener; their captions name the group opened here.
+        If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmLaborWarning" Then myMCH = "1"
+        If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmMCHvisit" Then vMCH = "1"
+        If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmPPgroup" Then ppspecialform = True
         Dim f As Form = CType(Activator.CreateInstance(Type.GetType("FenvaTro." & CStr(CType(sender, ToolStripMenuItem).Tag), True, True)), Form)
         f.Show()
     End Sub

@@ -483,7 +483,7 @@ Public Class frmMomMilk
         ' The GROUP BY leaves one row per child but selects ungrouped nutrition columns, which
         ' MySQL allows. Unless the filter narrows a child to one row, the shown visit can be any
         ' of that child's rows.
-        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,C.VILLANAME,B.ROWID,HN,CID,PRENAME,NAME,LNAME,BIRTH,DATE_SERV,NUTRITIONPLACE,WEIGHT,HEIGHT,HEADCIRCUM,PROVIDER,C.HOUSE,C.VILLAGE,NLEVEL,NLEVEL_2,NLEVEL_3,FOOD,AGEMONTH", "m_person A LEFT JOIN m_nutrition B ON(A.PID = B.PID) JOIN m_home C ON(A.HID = C.HID)", "WHERE (A.STATUS_AF <> '8' AND (IFNULL(B.STATUS_AF,'') <> '8' AND IFNULL(B.STATUS_AF,'') <> '0'))  AND DISCHARGE = '9' AND TYPEAREA IN('1','3','5') " & tmpAll & tmpPermission & tmpVill & "   GROUP BY A.PID,A.HOSPCODE,C.TAMBON,C.VILLAGE ORDER BY FOOD,C.VILLAGE,C.HOUSE+0,NAME,LNAME ")
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,C.VILLANAME,B.ROWID,HN,A.CID,PRENAME,NAME,LNAME,BIRTH,DATE_SERV,NUTRITIONPLACE,WEIGHT,HEIGHT,HEADCIRCUM,PROVIDER,C.HOUSE,C.VILLAGE,NLEVEL,NLEVEL_2,NLEVEL_3,FOOD,AGEMONTH", "m_person A LEFT JOIN m_nutrition B ON(A.PID = B.PID) JOIN m_home C ON(A.HID = C.HID)", "WHERE (A.STATUS_AF <> '8' AND (IFNULL(B.STATUS_AF,'') <> '8' AND IFNULL(B.STATUS_AF,'') <> '0'))  AND DISCHARGE = '9' AND TYPEAREA IN('1','3','5') " & tmpAll & tmpPermission & tmpVill & "   GROUP BY A.PID,A.HOSPCODE,C.TAMBON,C.VILLAGE ORDER BY FOOD,C.VILLAGE,C.HOUSE+0,NAME,LNAME ")
 
         If ds.Tables(0).Rows.Count > 0 Then
             DisplayData2(ds)

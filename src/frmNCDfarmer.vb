@@ -413,7 +413,7 @@ Public Class frmNCDfarmer
         ' filter leaves several screening rows for a person, MySQL takes the other columns from
         ' any one of them, which is why the display copes with codes outside the four. C.HOUSE+0
         ' sorts house numbers numerically, giving 2, 9, 10 rather than 10, 2, 9.
-        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,B.ROWID,HN,CID,PRENAME,NAME,LNAME,BIRTH,DATE_SERV,PPSPECIAL,C.HOUSE,C.VILLAGE,PROVIDER", "m_person A LEFT JOIN m_specialpp B ON(A.PID = B.PID) JOIN m_home C ON(A.HID = C.HID) ", "WHERE (A.STATUS_AF <> '8' AND IFNULL(B.STATUS_AF,'') <> '8') AND DISCHARGE = '9' AND TYPEAREA IN('1','3','5')   " & _
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,B.ROWID,HN,A.CID,PRENAME,NAME,LNAME,BIRTH,DATE_SERV,PPSPECIAL,C.HOUSE,C.VILLAGE,PROVIDER", "m_person A LEFT JOIN m_specialpp B ON(A.PID = B.PID) JOIN m_home C ON(A.HID = C.HID) ", "WHERE (A.STATUS_AF <> '8' AND IFNULL(B.STATUS_AF,'') <> '8') AND DISCHARGE = '9' AND TYPEAREA IN('1','3','5')   " & _
                                         " " & strShowVill & "" & strWhere & "" & strOccupation & "   GROUP BY A.PID ORDER BY C.VILLAGE,C.HOUSE+0,NAME,LNAME ")
 
         If ds.Tables(0).Rows.Count > 0 Then

@@ -101,7 +101,7 @@ Public Class frmPalliative_GIS
         ElseIf chkType1.Checked = True And chkType2.Checked = True And chkType3.Checked = True Then
             Tmp_score = "  AND  SCORE IN('0','10','20','30','40','50','60','70','80','90','100')  "
         ElseIf chkType1.Checked = False And chkType2.Checked = True And chkType3.Checked = False Then
-            Tmp_score = "  AND  SCORE IN('0','10','20','30','40','50','60','70','80','90','100')  "
+            Tmp_score = "  AND  SCORE IN('40','50','60','70')  "
         ElseIf chkType1.Checked = False And chkType2.Checked = True And chkType3.Checked = True Then
             Tmp_score = "  AND  SCORE IN('0','10','20','30','40','50','60','70')  "
         ElseIf chkType1.Checked = False And chkType2.Checked = False And chkType3.Checked = True Then

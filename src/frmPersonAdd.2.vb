@@ -334,39 +334,37 @@ Partial Public Class frmPersonAdd
             If IsDBNull(ds.Tables(0).Rows(0)("VILLAGE")) = False Then
                 adVILLAGE = ds.Tables(0).Rows(0)("VILLAGE").ToString
             Else
-                ' A null here is stored as Nothing rather than "". Assigning it to a TextBox's
-                ' Text still shows as empty.
-                adVILLAGE = Nothing
+                adVILLAGE = ""
             End If
 
             If IsDBNull(ds.Tables(0).Rows(0)("TAMBON")) = False Then
                 adTAMBON = ds.Tables(0).Rows(0)("TAMBON").ToString
             Else
-                adTAMBON = Nothing
+                adTAMBON = ""
             End If
 
             If IsDBNull(ds.Tables(0).Rows(0)("AMPUR")) = False Then
                 adAMPUR = ds.Tables(0).Rows(0)("AMPUR").ToString
             Else
-                adAMPUR = Nothing
+                adAMPUR = ""
             End If
 
             If IsDBNull(ds.Tables(0).Rows(0)("CHANGWAT")) = False Then
                 adCHANGWAT = ds.Tables(0).Rows(0)("CHANGWAT").ToString
             Else
-                adCHANGWAT = Nothing
+                adCHANGWAT = ""
             End If
 
             If IsDBNull(ds.Tables(0).Rows(0)("TELEPHONE")) = False Then
                 adTELEPHONE = ds.Tables(0).Rows(0)("TELEPHONE").ToString
             Else
-                adTELEPHONE = Nothing
+                adTELEPHONE = ""
             End If
 
             If IsDBNull(ds.Tables(0).Rows(0)("MOBILE")) = False Then
                 adMOBILE = ds.Tables(0).Rows(0)("MOBILE").ToString
             Else
-                adMOBILE = Nothing
+                adMOBILE = ""
             End If
 
             If IsDBNull(ds.Tables(0).Rows(0)("EMAIL")) = False Then

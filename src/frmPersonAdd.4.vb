@@ -1594,6 +1594,13 @@ Partial Public Class frmPersonAdd
         Else
             ListView1.Items.Clear()
         End If
+        ' The person's drug remark (n_drugallergy_remark) is shown under the list.
+        Dim dsRemark As DataSet = ClsDataAccess.Query(ClsDataAccess.Conn(), "SELECT RX_REMARK FROM n_drugallergy_remark WHERE PID = @p0", txtPID.Text)
+        If dsRemark.Tables(0).Rows.Count > 0 Then
+            txtRx_Remark.Text = dsRemark.Tables(0).Rows(0).Item("RX_REMARK").ToString
+        Else
+            txtRx_Remark.Text = ""
+        End If
 
     End Sub
 
@@ -2384,6 +2391,20 @@ Partial Public Class frmPersonAdd
 
         ClearDataDrug()
         ShowDataDrug()
+    End Sub
+
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
+        If txtPID.Text = "" Then
+            MessageBox.Show("เลือกบุคคลที่ต้องการบันทึกก่อน!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+        ' One remark row per person, as frmDrugAllergy keeps it: updated when there, else added.
+        If ClsDataAccess.Query(ClsDataAccess.Conn(), "SELECT PID FROM n_drugallergy_remark WHERE PID = @p0", txtPID.Text).Tables(0).Rows.Count > 0 Then
+            ClsDataAccess.Execute(ClsDataAccess.Conn(), "UPDATE n_drugallergy_remark SET RX_REMARK = @p0 WHERE PID = @p1", txtRx_Remark.Text, txtPID.Text)
+        Else
+            ClsDataAccess.Execute(ClsDataAccess.Conn(), "INSERT INTO n_drugallergy_remark (PID,RX_REMARK) VALUES (@p0,@p1)", txtPID.Text, txtRx_Remark.Text)
+        End If
+        MessageBox.Show("บันทึกข้อมูลเรียบร้อยแล้ว", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     ''' <summary>
@@ -3533,6 +3554,18 @@ Partial Public Class frmPersonAdd
         pTypeArea = ""
         SearchPerson()
     End Sub
+
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        ' The address is kept for a person living outside the area (type area 4). It is cancelled
+        ' once the person has moved into the area, as Button3 unlinks the home of one who moved out.
+        If txtTYPEAREA.Text = "4" Then
+            MessageBox.Show("ไม่สามารถยกเลิกได้เนื่องจากเป็นคนนอกเขตรับผิดชอบ!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+        ' The rows stay, marked STATUS_AF '8', which the address reads leave out.
+        ClsDataAccess.Execute(ClsDataAccess.Conn(), "UPDATE m_address SET STATUS_AF = '8', D_UPDATE = @p0, USER_REC = @p1 WHERE PID = @p2 AND STATUS_AF <> '8'", DialogNow(), vUSERID, txtPID.Text)
+        MessageBox.Show("ยกเลิกข้อมูลที่อยู่เรียบร้อยแล้ว!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+    End Sub
 #End Region
 
     Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl1.SelectedIndexChanged
@@ -3588,5 +3621,117 @@ Partial Public Class frmPersonAdd
         ClsDataAccess.Execute(ClsDataAccess.Conn(), "DELETE FROM m_image_person WHERE CID = @p0", vCIDPic)
         ClsDataAccess.Execute(ClsDataAccess.Conn(), "INSERT INTO m_image_person (IMG,CID) VALUES(@p0,@p1)", b, vCIDPic)
     End Sub
+
+#Region "Children"
+    Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
+        Dim vCIDParent As String = txtCID.Text.Replace("_", "").Replace(" ", "")
+        If txtPID.Text = "" Or vCIDParent = "" Then
+            MessageBox.Show("กรุณากำหนดข้อมูลบุคคลก่อน!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+        ' The children are the people whose MOTHER or FATHER holds this person's encoded ID number.
+        Dim ds As DataSet = ClsDataAccess.Query(ClsDataAccess.Conn(), "SELECT A.PID,A.CID,IFNULL(B.PRENAME,'') AS PRENAME,A.NAME,A.LNAME,A.BIRTH FROM m_person A LEFT JOIN l_prename B ON(A.PRENAME = B.PRENAME_CODE) " & _
+                                                "WHERE (A.MOTHER = @p0 OR A.FATHER = @p0) AND A.STATUS_AF <> '8' ORDER BY A.BIRTH", Encode(vCIDParent))
+        ListView3.Items.Clear()
+        For Each rw As DataRow In ds.Tables(0).Rows
+            Dim xItem As ListViewItem = ListView3.Items.Add(rw("PID").ToString)
+            xItem.SubItems.Add(Decode(rw("CID")))
+            xItem.SubItems.Add(rw("PRENAME").ToString & Decode(rw("NAME")) & " " & Decode(rw("LNAME")))
+            xItem.SubItems.Add(ThaiDateText(rw("BIRTH").ToString))
+        Next
+        Label93.Text = "จำนวน " & ds.Tables(0).Rows.Count & " คน"
+    End Sub
+
+    Private Sub ListView3_Click(sender As Object, e As EventArgs) Handles ListView3.Click
+        ' The picked child goes into the ID number and name boxes above the list.
+        For Each lvw As ListViewItem In ListView3.SelectedItems
+            txtCHILD.Text = lvw.SubItems(1).Text
+            txtCHILD_NAME.Text = lvw.SubItems(2).Text
+        Next
+    End Sub
+#End Region
+
+#Region "OPD card"
+    Private Sub cmdPrintOPD_Click(sender As Object, e As EventArgs) Handles cmdPrintOPD.Click
+        If txtPID.Text = "" Then
+            MessageBox.Show("กรุณากำหนดข้อมูลบุคคลก่อน!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+        ' The card holds what frmService prints on the person's card (rptPidLabel, "DataSet10F"):
+        ' unit, name, ID number and HN, birth date, address, phone and logo.
+        Dim tb As New DataTable
+        For Each f As String In New String() {"FIELD1", "FIELD2", "FIELD3", "FIELD4", "FEILD5", "FIELD6", "FIELD7", "FIELD8", "FIELD9", "FIELD10"}
+            tb.Columns.Add(f, GetType(String))
+        Next
+        tb.Rows.Add(vHname.Replace("รพ.สต.", "โรงพยาบาลส่งเสริมสุขภาพตำบล"), txtName.Text & "  " & txtLName.Text, "เลข ปปช. : " & txtCID.Text & " HN : " & txtHN.Text, _
+                    "วันเกิด : " & txtBirth.Text, "ที่อยู่ : " & ClsBusiness.Lc_Business.SELECT_NAME_ADDRESS_PID(txtPID.Text), "โทร : " & vTEL, "", "", "", Application.StartupPath & "\Reports\logo.png")
+        dsRpt = New DataSet
+        dsRpt.Tables.Add(tb)
+        ' dDrugLabel "1" picks the second card layout; an empty vPRINTCARD previews, any other
+        ' value prints straight to the card printer.
+        Dim rptPath As String = Application.StartupPath & IIf(dDrugLabel = "1", "\Reports\rptPidLabel2.rdlc", "\Reports\rptPidLabel.rdlc")
+        If vPRINTCARD = "" Then
+            Dim objFrmView As New frmReportView
+            objFrmView.ReportViewer1.LocalReport.ReportPath = rptPath
+            objFrmView.ReportViewer1.LocalReport.EnableExternalImages = True
+            CurrentReportDataSource = New Microsoft.Reporting.WinForms.ReportDataSource("DataSet10F", dsRpt.Tables(0))
+            objFrmView.ReportViewer1.LocalReport.DataSources.Add(CurrentReportDataSource)
+            If ClsLicense.strForTest = "1" Then Exit Sub
+            objFrmView.ShowDialog()
+        Else
+            Dim mReport As New Microsoft.Reporting.WinForms.LocalReport
+            mReport.EnableExternalImages = True
+            mReport.ReportPath = rptPath
+            mReport.DataSources.Add(New Microsoft.Reporting.WinForms.ReportDataSource("DataSet10F", dsRpt.Tables(0)))
+            Export(mReport)
+            Print()
+        End If
+    End Sub
+
+    Private Function CreateStream(ByVal name As String, ByVal fileNameExtension As String, ByVal encoding As System.Text.Encoding, ByVal mimeType As String, ByVal willSeek As Boolean) As System.IO.Stream
+        Dim stream As System.IO.Stream = New System.IO.MemoryStream()
+        m_streams.Add(stream)
+        Return stream
+    End Function
+
+    ''' <summary>
+    ''' Renders the card as EMF pages into m_streams, sized by the card printer settings.
+    ''' </summary>
+    Private Sub Export(ByVal report As Microsoft.Reporting.WinForms.LocalReport)
+        Dim deviceInfo As String = "<DeviceInfo>" + "<OutputFormat>EMF</OutputFormat>" + "<PageWidth>" & Width1 & "cm</PageWidth>" + "<PageHeight>" & Height1 & "cm</PageHeight>" + "<MarginTop>" & MarginTop1 & "cm</MarginTop>" + "<MarginLeft>" & MarginLeft1 & "cm</MarginLeft>" + "<MarginRight>" & MarginRight1 & "cm</MarginRight>" + "<MarginBottom>" & MarginBottom1 & "cm</MarginBottom>" + "</DeviceInfo>"
+        Dim warnings() As Microsoft.Reporting.WinForms.Warning = Nothing
+        m_streams = New List(Of System.IO.Stream)()
+        report.Render("Image", deviceInfo, AddressOf CreateStream, warnings)
+        For Each stream As System.IO.Stream In m_streams
+            stream.Position = 0
+        Next
+    End Sub
+
+    Private Sub PrintPage(ByVal sender As Object, ByVal ev As System.Drawing.Printing.PrintPageEventArgs)
+        Dim pageImage As New System.Drawing.Imaging.Metafile(m_streams(m_currentPageIndex))
+        Dim adjustedRect As New Rectangle(ev.PageBounds.Left - CInt(ev.PageSettings.HardMarginX), ev.PageBounds.Top - CInt(ev.PageSettings.HardMarginY), ev.PageBounds.Width, ev.PageBounds.Height)
+        ev.Graphics.FillRectangle(Brushes.White, adjustedRect)
+        ev.Graphics.DrawImage(pageImage, adjustedRect)
+        m_currentPageIndex += 1
+        ev.HasMorePages = (m_currentPageIndex < m_streams.Count)
+    End Sub
+
+    ''' <summary>
+    ''' Sends the rendered pages to the card printer named in Print1.
+    ''' </summary>
+    Private Sub Print()
+        If m_streams Is Nothing OrElse m_streams.Count = 0 Then
+            Throw New Exception("Error: no stream to print.")
+        End If
+        Dim printDoc As New System.Drawing.Printing.PrintDocument()
+        If Not printDoc.PrinterSettings.IsValid Then
+            Throw New Exception("Error: cannot find the default printer.")
+        End If
+        AddHandler printDoc.PrintPage, AddressOf PrintPage
+        m_currentPageIndex = 0
+        printDoc.PrinterSettings.PrinterName = Print1
+        printDoc.Print()
+    End Sub
+#End Region
 
 End Class

@@ -1421,6 +1421,7 @@ Partial Class frmPersonAdd
         Me.txtOcupationDesc = New System.Windows.Forms.TextBox()
         Me.txtINSTYPE_OLD = New System.Windows.Forms.TextBox()
         Me.Button2 = New System.Windows.Forms.Button()
+        Me.cmdPrintOPD = New System.Windows.Forms.Button()
         Me.Label41 = New System.Windows.Forms.Label()
         Me.Button3 = New System.Windows.Forms.Button()
         Me.lblCOUPLE = New System.Windows.Forms.TextBox()
@@ -2277,6 +2278,15 @@ Partial Class frmPersonAdd
         Me.cmdNHSO.Text = "สิทธิ สปสช."
         Me.cmdNHSO.UseVisualStyleBackColor = True
         '
+        'cmdPrintOPD
+        '
+        Me.cmdPrintOPD.Location = New System.Drawing.Point(556, 690)
+        Me.cmdPrintOPD.Name = "cmdPrintOPD"
+        Me.cmdPrintOPD.Size = New System.Drawing.Size(130, 32)
+        Me.cmdPrintOPD.TabIndex = 24
+        Me.cmdPrintOPD.Text = "พิมพ์บัตร OPD"
+        Me.cmdPrintOPD.UseVisualStyleBackColor = True
+        '
         'cmdMap
         '
         Me.cmdMap.Location = New System.Drawing.Point(295, 24)
@@ -2452,11 +2462,12 @@ Partial Class frmPersonAdd
         '
         'Button4
         '
-        Me.Button4.Location = New System.Drawing.Point(389, 243)
+        Me.Button4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Button4.Location = New System.Drawing.Point(743, 441)
         Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(100, 30)
+        Me.Button4.Size = New System.Drawing.Size(94, 35)
         Me.Button4.TabIndex = 919
-        Me.Button4.Text = "ยกเลิก"
+        Me.Button4.Text = "บันทึก"
         Me.Button4.UseVisualStyleBackColor = True
         '
         'cmdOnline
@@ -2606,6 +2617,7 @@ Partial Class frmPersonAdd
         Me.Controls.Add(Me.cmdSave)
         Me.Controls.Add(Me.cmdRefresh)
         Me.Controls.Add(Me.cmdNHSO)
+        Me.Controls.Add(Me.cmdPrintOPD)
         Me.Controls.Add(Me.TabControl1)
         Me.Font = New System.Drawing.Font("Leelawadee UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
         Me.Name = "frmPersonAdd"

@@ -2,9 +2,9 @@ Partial Public Class frmPersonAdd
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Fills the lists from their lookup tables, sets up the allergy lists, then shows the person
-    ''' in pPID, or starts a new person (with the ID number in vCID, if a caller typed one) when
-    ''' pPID is empty.
+    ''' Fills the lists from their lookup tables, sets up the allergy and children lists, then
+    ''' shows the person in pPID, or starts a new person (with the ID number in vCID, if a caller
+    ''' typed one) when pPID is empty.
     ''' </summary>
     Private Sub frmPersonAdd_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblUpdate.Text = ""
@@ -42,6 +42,15 @@ Partial Public Class frmPersonAdd
         End With
         ListView8.View = View.Details
         ListView8.GridLines = True
+
+        With ListView3
+            .Columns.Add("PID", 0, HorizontalAlignment.Center)
+            .Columns.Add("เลขที่บัตรประชาชน", 150, HorizontalAlignment.Center)
+            .Columns.Add("ชื่อ-นามสกุล", 300, HorizontalAlignment.Left)
+            .Columns.Add("วันเดือนปีเกิด", 120, HorizontalAlignment.Center)
+        End With
+        ListView3.View = View.Details
+        ListView3.GridLines = True
 
         ' Each list is bound to its lookup table with the code as its value, so the checks can
         ' select an entry by assigning the typed code to SelectedValue.

@@ -69,7 +69,7 @@ Public Class frmPersonOut
     Private Sub Showdata2()
         Dim myDate1 As String = ""
         Dim myDate2 As String = ""
-        myDate1 = DateTime.ParseExact(ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(0, 4) & ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(4, 10), "yyyyMMddHHmmss", System.Globalization.CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
+        myDate1 = DateTime.ParseExact(CStr(CDbl(ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(0, 4)) - 543) & ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(4, 10), "yyyyMMddHHmmss", System.Globalization.CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
         myDate2 = (CDate(myDate1).AddYears(CInt(-txtAge1.Value))).ToString("yyyyMMdd")
         ' Same query as Showdata, narrowed to the province chosen in cboCHANGWAT.
         ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,HN,CID,PRENAME,NAME,LNAME,BIRTH,SEX,MSTATUS,NATION,RACE,RELIGION,DISCHARGE,TYPEAREA,FSTATUS,C.HOUSENO,C.VILLAGE,C.CHANGWAT,C.AMPUR,C.TAMBON,A.USER_REC,A.STATUS_AF,PROVINCE_NAME,AMPHUR_NAME,TAMBOL_NAME", "m_person A LEFT JOIN m_address C ON(A.PID = C.PID) LEFT JOIN l_cat B ON(C.CHANGWAT = B.PROVINCE_ID AND C.AMPUR = B.AMPHUR_ID AND C.TAMBON = B.TAMBOL_ID) ", " WHERE DISCHARGE = '9' AND TYPEAREA = '4' AND A.STATUS_AF <> '8' AND A.PID NOT IN(SELECT PID FROM m_service WHERE DATE_SERV > " & myDate2 & ") AND A.STATUS_AF <> '8' AND C.CHANGWAT = '" & SqlText(cboCHANGWAT.SelectedValue) & "' ORDER BY TYPEAREA,C.CHANGWAT,C.AMPUR,C.TAMBON,C.VILLAGE,C.HOUSENO+0 ")
@@ -276,10 +276,9 @@ Public Class frmPersonOut
         Dim refID As String = ""
         Dim reDate As String = ""
 
-        ' D_UPDATE gets the timestamp with 543 subtracted from the year. DDISCHARGE below gets the
-        ' first eight digits of MySQL_Sysdate unchanged.
+        ' D_UPDATE gets the timestamp with 543 subtracted from the year, and DDISCHARGE its date.
         reDate = CStr(CDbl(ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(0, 4)) - 543) & ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(4, 10)
-        refID = ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(0, 8)
+        refID = reDate.Substring(0, 8)
         Cursor.Current = Cursors.WaitCursor
         For Each item In ListView2.Items
             If item.Checked = True Then

@@ -49,7 +49,7 @@ Public Class frmPopCancer
 
         Dim myProcess As New Process
         myProcess.StartInfo.FileName = "explorer.exe"
-        myProcess.StartInfo.Arguments = TextBox2.Text & "\" & tmpFolder1 & "\"
+        myProcess.StartInfo.Arguments = TextBox2.Text & "\" & tmpFolder1
         myProcess.Start()
         myProcess.WaitForExit()
         myProcess.Close()

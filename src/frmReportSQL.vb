@@ -140,7 +140,8 @@ Public Class frmReportSQL
                     e.Value = "มีข้อผิดพลาด!!!"
                 End Try
             End If
-            Me.DataGridView1.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
+            ' Sizing formats the cells again; Mono re-sizes on every set, so it is set only once.
+            If Me.DataGridView1.AutoSizeColumnsMode <> DataGridViewAutoSizeColumnsMode.AllCells Then Me.DataGridView1.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
         End If
 
     End Sub

@@ -11,6 +11,7 @@ Partial Public Class frmRpt0110
         Dim lvitem As ListViewItem
         Try
             ListView1.Items.Clear()
+            sumF1 = 0 : sumF2 = 0 : sumF3 = 0 : sumF4 = 0 : sumF9 = 0 : sumF10 = 0 : sumF11 = 0 : sumF12 = 0 : sumF13 = 0 : sumF14 = 0
 
             For i As Integer = 0 To ds.Tables(0).Rows.Count - 1
                 row = ds.Tables(0).Rows(i)

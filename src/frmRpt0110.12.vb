@@ -22,6 +22,7 @@ Partial Public Class frmRpt0110
         Try
 
             ListView2.Items.Clear()
+            sumF2_1 = 0 : sumF2_2 = 0 : sumF2_3 = 0 : sumF2_4 = 0 : sumF2_9 = 0 : sumF2_10 = 0 : sumF2_11 = 0 : sumF2_12 = 0 : sumF2_13 = 0 : sumF2_14 = 0 : sumF2_15 = 0 : sumF2_16 = 0
 
             Dim dr As DataRow
             Dim rowData() As String = Nothing

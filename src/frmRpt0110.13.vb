@@ -20,6 +20,7 @@ Partial Public Class frmRpt0110
             ' The list is cleared first so that reloading does not append a second copy of the
             ' rows. The totals line is cleared with it.
             ListView3.Items.Clear()
+            sumF3_1 = 0 : sumF3_2 = 0 : sumF3_3 = 0 : sumF3_4 = 0 : sumF3_5 = 0 : sumF3_6 = 0 : sumF3_7 = 0 : sumF3_8 = 0 : sumF3_9 = 0 : sumF3_10 = 0 : sumF3_11 = 0 : sumF3_12 = 0 : sumF3_13 = 0 : sumF3_14 = 0 : sumF3_15 = 0 : sumF3_16 = 0
             Dim i As Integer
             Dim rowData As DataRow
             Dim Litm As ListViewItem

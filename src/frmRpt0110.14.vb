@@ -8,6 +8,7 @@ Partial Public Class frmRpt0110
     Private Sub DisplayData4(ByVal ds As DataSet)
         Try
             ListView4.Items.Clear()
+            sumF4_1 = 0 : sumF4_2 = 0 : sumF4_3 = 0 : sumF4_4 = 0 : sumF4_5 = 0 : sumF4_6 = 0 : sumF4_7 = 0 : sumF4_8 = 0 : sumF4_9 = 0 : sumF4_10 = 0 : sumF4_11 = 0 : sumF4_12 = 0 : sumF4_13 = 0 : sumF4_14 = 0 : sumF4_15 = 0 : sumF4_16 = 0
             ' An empty table leaves only the totals row.
             For n As Integer = 0 To ds.Tables(0).Rows.Count - 1
                 Dim dr As DataRow = ds.Tables(0).Rows(n)

@@ -74,8 +74,8 @@ Partial Public Class frmRpt0110
     Dim F1 As String = "", F2 As String = "", F3 As String = "", F4 As String = "", F5 As String = "", F6 As String = "", F7 As String = "", F8 As String = "", F9 As String = "", F10 As String = "", F11 As String = "", F12 As String = "", F13 As String = "", F14 As String = "", F15 As String = "", F16 As String = "", F17 As String = "", F18 As String = "", F19 As String = "", F20 As String = "", F21 As String = "", F22 As String = "", F23 As String = "", F24 As String = "", F25 As String = "", F26 As String = "", F27 As String = "", F28 As String = "", F29 As String = "", F30 As String = "", F31 As String = "", F32 As String = "", F33 As String = "", F34 As String = "", F35 As String = "", F36 As String = ""
     ''' <summary>
     ''' Every F field starts as an empty string, not Nothing. Concatenating or comparing them before
-    ''' processing fills them in gives "" without a null check. Like the counters, they keep their
-    ''' values between runs on the same form.
+    ''' processing fills them in gives "" without a null check. They keep their values between runs
+    ''' on the same form.
     ''' </summary>
     Dim F37 As String = "", F38 As String = "", F39 As String = "", F40 As String = "", F41 As String = "", F42 As String = "", F43 As String = "", F44 As String = "", F45 As String = ""
     Dim F46 As String = "", F47 As String = "", F48 As String = "", F49 As String = "", F50 As String = "", F51 As String = "", F52 As String = "", F53 As String = "", F54 As String = "", F55 As String = "", F56 As String = "", F57 As String = "", F58 As String = "", F59 As String = "", F60 As String = "", F61 As String = ""
@@ -96,9 +96,9 @@ Partial Public Class frmRpt0110
 
 
     ''' <summary>
-    ''' These counters are set to 0 only when the form is built, so a second run on the same open
-    ''' form adds to the first run's totals unless the counters are reset first. Integer overflow
-    ''' raises an OverflowException unless integer checks are turned off in the project.
+    ''' Each part's counters are set to 0 when its list is filled again, so a second run on the same
+    ''' open form starts its totals afresh. Integer overflow raises an OverflowException unless
+    ''' integer checks are turned off in the project.
     ''' </summary>
     Dim sumF1 As Integer = 0
     Dim sumF2 As Integer = 0

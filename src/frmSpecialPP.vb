@@ -1089,7 +1089,7 @@ Public Class frmSpecialPP
 
             ClsBusinessEntity.Lc_BusinessEntity.Turncate_table("my_specialpp")
 
-            Dim dsOnline As DataSet = ClsBusiness3.Lc_Business3.SELECT_TABLE("A.HOSPCODE,CID,DATE_SERV,SERVPLACE,PPSPECIAL,PPSPLACE", "m_specialpp A JOIN  m_person B ON(A.HOSPCODE = B.HOSPCODE AND A.PID = B.PID )", " WHERE A.HOSPCODE <> '" & vHcode & "' AND A.HOSPCODE = PPSPLACE AND CID IN(SELECT CID FROM m_person WHERE HOSPCODE = '" & vHcode & "' AND (TYPEAREA = '1' OR TYPEAREA = '3' OR TYPEAREA = '5' )  AND DISCHARGE = '9') ORDER BY DATE_SERV DESC")
+            Dim dsOnline As DataSet = ClsBusiness3.Lc_Business3.SELECT_TABLE("A.HOSPCODE,B.CID,DATE_SERV,SERVPLACE,PPSPECIAL,PPSPLACE", "m_specialpp A JOIN  m_person B ON(A.HOSPCODE = B.HOSPCODE AND A.PID = B.PID )", " WHERE A.HOSPCODE <> '" & vHcode & "' AND A.HOSPCODE = PPSPLACE AND B.CID IN(SELECT CID FROM m_person WHERE HOSPCODE = '" & vHcode & "' AND (TYPEAREA = '1' OR TYPEAREA = '3' OR TYPEAREA = '5' )  AND DISCHARGE = '9') ORDER BY DATE_SERV DESC")
             If dsOnline.Tables(0).Rows.Count > 0 Then
                 For i As Integer = 0 To dsOnline.Tables(0).Rows.Count - 1
                     ClsBusinessEntity.Lc_BusinessEntity.Insertm_table("my_specialpp (HOSPCODE,CID,DATE_SERV,SERVPLACE,PPSPECIAL,PPSPLACE)", "'" & dsOnline.Tables(0).Rows(i).Item("HOSPCODE") & "','" & dsOnline.Tables(0).Rows(i).Item("CID") & "','" & dsOnline.Tables(0).Rows(i).Item("DATE_SERV") & "','" & dsOnline.Tables(0).Rows(i).Item("SERVPLACE") & "','" & dsOnline.Tables(0).Rows(i).Item("PPSPECIAL") & "','" & dsOnline.Tables(0).Rows(i).Item("PPSPLACE") & "'")

@@ -242,7 +242,7 @@ Partial Public Class frmSurvillancePP
                 txtCID.Text = ModEnCrypt.Decode(ds.Tables(0).Rows(0).Item("CID")).ToString()
                 tmpCID = txtCID.Text
             Else
-                txtCID.Text = CStr(Nothing)
+                txtCID.Text = ""
             End If
             If Not IsDBNull(ds.Tables(0).Rows(0).Item("PRENAME")) Then
                 tmpName = ds.Tables(0).Rows(0).Item("PRENAME").ToString()
@@ -381,7 +381,7 @@ Partial Public Class frmSurvillancePP
     Private Sub ClearData()
         txtPID.Text = ""
         txtHN.Text = ""
-        txtCID.Text = CStr(Nothing)
+        txtCID.Text = ""
         txtName.Text = ""
         txtLName.Text = ""
 

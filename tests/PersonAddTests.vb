@@ -11,6 +11,24 @@ Public Class PersonAddTests
         Return CType(frm.GetType().GetProperty(name, Flags).GetValue(frm), T)
     End Function
 
+    ''' <summary>A person on file, with the names and the mother's ID number encoded.</summary>
+    Private Shared Sub Person(ByVal pid As String, ByVal cid As String, ByVal typeArea As String, Optional ByVal mother As String = "")
+        Db.Run("DELETE FROM m_person WHERE PID = @p0 OR CID = @p1", pid, ModEnCrypt.Encode(cid))
+        Db.Run("INSERT INTO m_person (HOSPCODE,PID,HID,CID,PRENAME,NAME,LNAME,SEX,BIRTH,TYPEAREA,MOTHER,DISCHARGE,STATUS_AF) VALUES (@p0,@p1,'',@p2,'003',@p3,@p4,'1','20150301',@p5,@p6,'9','1')",
+               vHcode, pid, ModEnCrypt.Encode(cid), ModEnCrypt.Encode("สมศรี"), ModEnCrypt.Encode("ทดสอบ" & pid), typeArea, ModEnCrypt.Encode(mother))
+    End Sub
+
+    ''' <summary>The screen opened on a person on file, as the callers open it through pPID.</summary>
+    Private Shared Function OpenPerson(ByVal pid As String, ByVal cid As String, ByVal typeArea As String) As frmPersonAdd
+        Person(pid, cid, typeArea)
+        pPID = pid
+        Dim frm As New frmPersonAdd
+        frm.Show()
+        Application.DoEvents()
+        pPID = ""
+        Return frm
+    End Function
+
     ''' <summary>
     ''' A person already on file opens with the stored, decoded names; a changed name is saved back
     ''' to that row (encoded) and no new row is made.
@@ -73,5 +91,98 @@ Public Class PersonAddTests
         Assert.Equal(ModEnCrypt.Encode("1100000099022"), Db.Scalar("SELECT CID FROM m_person WHERE PID = @p0", nextPid))
         frm.Close()
         pPID = ""
+    End Sub
+
+    ''' <summary>
+    ''' Button2 on the address tab cancels (STATUS_AF '8') the addresses of a person who has moved
+    ''' into the area; while the person is still of type area 4 it refuses and keeps them.
+    ''' </summary>
+    <Fact>
+    Public Sub CancelsTheAddressOfAPersonWhoMovedIntoTheArea()
+        Db.Ready()
+        Db.Run("DELETE FROM m_address WHERE PID = '990011'")
+        Db.Run("INSERT INTO m_address (HOSPCODE,PID,ADDRESSTYPE,HOUSENO,CHANGWAT,STATUS_AF) VALUES (@p0,'990011','1','12','10','2'),(@p0,'990011','2','34','10','2')", vHcode)
+        Dim frm As frmPersonAdd = OpenPerson("990011", "1100000099111", "4")
+        Ctl(Of TabControl)(frm, "TabControl1").SelectedTab = Ctl(Of TabPage)(frm, "TabPage6")
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(frm, "Button2").PerformClick()
+        Assert.Contains("ไม่สามารถยกเลิกได้เนื่องจากเป็นคนนอกเขตรับผิดชอบ!!!", Dialogs.Shown)
+        Assert.Equal("0", Db.Scalar("SELECT COUNT(*) FROM m_address WHERE PID = '990011' AND STATUS_AF = '8'"))
+
+        Ctl(Of Control)(frm, "txtTYPEAREA").Text = "1"
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(frm, "Button2").PerformClick()
+        Assert.Contains("ยกเลิกข้อมูลที่อยู่เรียบร้อยแล้ว!!!", Dialogs.Shown)
+        Assert.Equal("2", Db.Scalar("SELECT COUNT(*) FROM m_address WHERE PID = '990011' AND STATUS_AF = '8'"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Button4 on the drug allergy tab saves the remark under the list (one n_drugallergy_remark
+    ''' row per person), and the tab shows it again when the person is opened later.
+    ''' </summary>
+    <Fact>
+    Public Sub SavesTheDrugAllergyRemark()
+        Db.Ready()
+        Db.Run("DELETE FROM n_drugallergy_remark WHERE PID = '990012'")
+        Dim frm As frmPersonAdd = OpenPerson("990012", "1100000099122", "1")
+        Ctl(Of TabControl)(frm, "TabControl1").SelectedTab = Ctl(Of TabPage)(frm, "TabPage4")
+        Ctl(Of TextBox)(frm, "txtRx_Remark").Text = "แพ้อาหารทะเล"
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(frm, "Button4").PerformClick()
+        Assert.Contains("บันทึกข้อมูลเรียบร้อยแล้ว", Dialogs.Shown)
+        frm.Close()
+
+        frm = OpenPerson("990012", "1100000099122", "1")
+        Ctl(Of TabControl)(frm, "TabControl1").SelectedTab = Ctl(Of TabPage)(frm, "TabPage4")
+        Assert.Equal("แพ้อาหารทะเล", Ctl(Of TextBox)(frm, "txtRx_Remark").Text)
+        Ctl(Of TextBox)(frm, "txtRx_Remark").Text = "แพ้ยาเพนนิซิลลิน"
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(frm, "Button4").PerformClick()
+        Assert.Equal("1", Db.Scalar("SELECT COUNT(*) FROM n_drugallergy_remark WHERE PID = '990012'"))
+        Assert.Equal("แพ้ยาเพนนิซิลลิน", Db.Scalar("SELECT RX_REMARK FROM n_drugallergy_remark WHERE PID = '990012'"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Button9 on the children tab lists the people whose mother or father is this person, with
+    ''' their count; a click on a child puts its ID number and name in the boxes above the list.
+    ''' </summary>
+    <Fact>
+    Public Sub ListsTheChildrenOfThePerson()
+        Db.Ready()
+        Person("990014", "1100000099144", "1", "1100000099133")
+        Dim frm As frmPersonAdd = OpenPerson("990013", "1100000099133", "1")
+        Ctl(Of TabControl)(frm, "TabControl1").SelectedTab = Ctl(Of TabPage)(frm, "TabPage7")
+        Ctl(Of Button)(frm, "Button9").PerformClick()
+        Dim lv As ListView = Ctl(Of ListView)(frm, "ListView3")
+        Assert.Equal(1, lv.Items.Count)
+        Assert.Equal("จำนวน 1 คน", Ctl(Of Label)(frm, "Label93").Text)
+
+        lv.Items(0).Selected = True
+        GetType(Control).GetMethod("OnClick", Flags).Invoke(lv, New Object() {EventArgs.Empty})
+        Assert.Equal("1100000099144", Ctl(Of MaskedTextBox)(frm, "txtCHILD").Text)
+        Assert.Contains("ทดสอบ990014", Ctl(Of TextBox)(frm, "txtCHILD_NAME").Text)
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' cmdPrintOPD hands the person's card (name, ID number and HN, birth date) to the report viewer.
+    ''' </summary>
+    <Fact>
+    Public Sub PrintsTheOPDCardOfThePerson()
+        Db.Ready()
+        Dim frm As frmPersonAdd = OpenPerson("990015", "1100000099155", "1")
+        ClsLicense.strForTest = "1"
+        Try
+            Ctl(Of Button)(frm, "cmdPrintOPD").PerformClick()
+        Finally
+            ClsLicense.strForTest = ""
+        End Try
+        Dim card As DataTable = CType(CObj(frm.GetType().GetField("CurrentReportDataSource", Flags).GetValue(frm)).Value, DataTable)
+        Assert.Equal("สมศรี  ทดสอบ990015", card.Rows(0)("FIELD2"))
+        Assert.Contains("1100000099155", card.Rows(0)("FIELD3").ToString)
+        Assert.Equal("วันเกิด : 01/03/2558", card.Rows(0)("FIELD4"))
+        frm.Close()
     End Sub
 End Class

@@ -20,6 +20,7 @@ Public Class StartTests
         Assert.Equal("admin", vUSERID)
         Assert.Equal("10999", vHcode)
         Assert.Equal("10666", vHmain)
+        Assert.Equal("10", vCUP_PROVINCE)
         Assert.Equal("รพ.สต.บ้านทดลอง", vHname)
     End Sub
 
@@ -34,6 +35,22 @@ Public Class StartTests
         Dim opened = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "frmTypeArea")
         Assert.NotNull(opened)
         opened.Close()
+        f.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub MenuOpensSharedScreensOnTheGroupTheirCaptionNames()
+        Dim f As New frmMain
+        f.Show()
+        Dim items = f.MenuStrip1.Items.Cast(Of ToolStripMenuItem).SelectMany(Function(g) g.DropDownItems.Cast(Of ToolStripMenuItem)).ToList()
+        myMCH = "" : vMCH = "" : ppspecialform = False
+        For Each name As String In {"frmLaborWarning", "frmMCHvisit", "frmPPgroup"}
+            items.First(Function(i) CStr(i.Tag) = name).PerformClick()
+            Application.OpenForms.Cast(Of Form).First(Function(x) x.Name = name).Close()
+        Next
+        Assert.Equal("1", myMCH)
+        Assert.Equal("1", vMCH)
+        Assert.True(ppspecialform)
         f.Hide()
     End Sub
 End Class
