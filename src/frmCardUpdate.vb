@@ -373,7 +373,7 @@ Public Class frmCardUpdate
 
             Dim helpProcess As New Process
             helpProcess.StartInfo.FileName = "explorer.exe"
-            helpProcess.StartInfo.Arguments = TextBox1.Text & "\"
+            helpProcess.StartInfo.Arguments = TextBox1.Text
             helpProcess.Start()
             helpProcess.WaitForExit()
             helpProcess.Close()

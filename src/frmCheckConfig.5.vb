@@ -209,7 +209,7 @@ Partial Public Class frmCheckConfig
             ' the launched explorer process exits.
             Dim processes = New Process()
             processes.StartInfo.FileName = "explorer.exe"
-            processes.StartInfo.Arguments = TextBox1.Text & "\"
+            processes.StartInfo.Arguments = TextBox1.Text
             processes.Start()
             processes.WaitForExit()
             processes.Close()

@@ -319,7 +319,7 @@ Partial Public Class frmEPI
             ' so after both servers run, my_epi holds rows from each. Only visits recorded at
             ' another unit are taken, for people registered here with TYPEAREA 1, 3 or 5 and
             ' DISCHARGE '9'.
-            ds2 = ClsBusiness3.Lc_Business3.SELECT_TABLE("CID,DATE_SERV,VACCINETYPE,VACCINEPLACE", "m_epi A JOIN  m_person B ON(A.HOSPCODE = B.HOSPCODE AND A.PID = B.PID )", " WHERE A.HOSPCODE <> '" & vHcode & "' AND A.HOSPCODE = VACCINEPLACE AND CID IN(SELECT CID FROM m_person WHERE HOSPCODE = '" & vHcode & "' AND (TYPEAREA = '1' OR TYPEAREA = '3' OR TYPEAREA = '5' ) " & " AND DISCHARGE = '9') ORDER BY DATE_SERV DESC")
+            ds2 = ClsBusiness3.Lc_Business3.SELECT_TABLE("B.CID,DATE_SERV,VACCINETYPE,VACCINEPLACE", "m_epi A JOIN  m_person B ON(A.HOSPCODE = B.HOSPCODE AND A.PID = B.PID )", " WHERE A.HOSPCODE <> '" & vHcode & "' AND A.HOSPCODE = VACCINEPLACE AND B.CID IN(SELECT CID FROM m_person WHERE HOSPCODE = '" & vHcode & "' AND (TYPEAREA = '1' OR TYPEAREA = '3' OR TYPEAREA = '5' ) " & " AND DISCHARGE = '9') ORDER BY DATE_SERV DESC")
             If ds2.Tables(0).Rows.Count > 0 Then
                 For i As Integer = 0 To ds2.Tables(0).Rows.Count - 1
                     ClsBusinessEntity.Lc_BusinessEntity.Insertm_table("my_epi (CID,DATE_SERV,VACCINETYPE,VACCINEPLACE)", "'" & SqlText(ds2.Tables(0).Rows(i)("CID")) & "','" & SqlText(ds2.Tables(0).Rows(i)("DATE_SERV")) & "','" & SqlText(ds2.Tables(0).Rows(i)("VACCINETYPE")) & "','" & SqlText(ds2.Tables(0).Rows(i)("VACCINEPLACE")) & "'")
@@ -367,7 +367,7 @@ Partial Public Class frmEPI
             ClsDataAccess3.G_DBName3 = tmpDATA
 
             '----------------------------------m_epi---------------------------------
-            ds2 = ClsBusiness3.Lc_Business3.SELECT_TABLE("CID,DATE_SERV,VACCINETYPE,VACCINEPLACE", "m_epi A JOIN  m_person B ON(A.HOSPCODE = B.HOSPCODE AND A.PID = B.PID )", " WHERE A.HOSPCODE <> '" & vHcode & "' AND A.HOSPCODE = VACCINEPLACE AND CID IN(SELECT CID FROM m_person WHERE HOSPCODE = '" & vHcode & "' AND (TYPEAREA = '1' OR TYPEAREA = '3' OR TYPEAREA = '5' ) " & " AND DISCHARGE = '9') ORDER BY DATE_SERV DESC")
+            ds2 = ClsBusiness3.Lc_Business3.SELECT_TABLE("B.CID,DATE_SERV,VACCINETYPE,VACCINEPLACE", "m_epi A JOIN  m_person B ON(A.HOSPCODE = B.HOSPCODE AND A.PID = B.PID )", " WHERE A.HOSPCODE <> '" & vHcode & "' AND A.HOSPCODE = VACCINEPLACE AND B.CID IN(SELECT CID FROM m_person WHERE HOSPCODE = '" & vHcode & "' AND (TYPEAREA = '1' OR TYPEAREA = '3' OR TYPEAREA = '5' ) " & " AND DISCHARGE = '9') ORDER BY DATE_SERV DESC")
             If ds2.Tables(0).Rows.Count > 0 Then
                 For i As Integer = 0 To ds2.Tables(0).Rows.Count - 1
                     ClsBusinessEntity.Lc_BusinessEntity.Insertm_table("my_epi (CID,DATE_SERV,VACCINETYPE,VACCINEPLACE)", "'" & SqlText(ds2.Tables(0).Rows(i)("CID")) & "','" & SqlText(ds2.Tables(0).Rows(i)("DATE_SERV")) & "','" & SqlText(ds2.Tables(0).Rows(i)("VACCINETYPE")) & "','" & SqlText(ds2.Tables(0).Rows(i)("VACCINEPLACE")) & "'")

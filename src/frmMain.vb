@@ -330,6 +330,7 @@ Public Class frmMain
         If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmLaborWarning" Then myMCH = "1"
         If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmMCHvisit" Then vMCH = "1"
         If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmPPgroup" Then ppspecialform = True
+        If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmDrugOnlineCostDrugIn" Then vRxOnline = "0"
         Dim f As Form = CType(Activator.CreateInstance(Type.GetType("FenvaTro." & CStr(CType(sender, ToolStripMenuItem).Tag), True, True)), Form)
         f.Show()
     End Sub

@@ -77,7 +77,7 @@ Partial Public Class frmMapData
 
         Dim process As New Process()
         process.StartInfo.FileName = "explorer.exe"
-        process.StartInfo.Arguments = TextBox1.Text & "\" & tmpFolder1 & "\"
+        process.StartInfo.Arguments = TextBox1.Text & "\" & tmpFolder1
         process.Start()
 
         process.WaitForExit()

@@ -364,7 +364,7 @@ Partial Public Class frmNutrition
         ' date, converted from BE to Gregorian. It only includes people with TYPEAREA 1 or 3 and
         ' DISCHARGE '9' whose CID is also registered here with the same TYPEAREA and DISCHARGE
         ' values.
-        Rs = ClsBusiness3.Lc_Business3.SELECT_TABLE("CID,A.HOSPCODE,DATE_SERV,WEIGHT,HEIGHT,HEADCIRCUM,CHILDDEVELOP,FOOD,BOTTLE", "m_nutrition A JOIN  m_person B ON(A.HOSPCODE = B.HOSPCODE AND A.PID = B.PID ) ", " WHERE  A.HOSPCODE <> '" & vHcode & "' AND (TYPEAREA = '1' OR TYPEAREA = '3') AND DISCHARGE = '9' AND DATE_SERV >= '" & CStr(CDbl(DateTimePicker2.Value.ToString("yyyyMMdd").Substring(0, 4)) - 543) & DateTimePicker2.Value.ToString("yyyyMMdd").Substring(4, 4) & "' AND CID IN(SELECT CID FROM m_person WHERE  HOSPCODE  = '" & vHcode & "' AND (TYPEAREA = '1' OR TYPEAREA = '3') AND DISCHARGE = '9') ")
+        Rs = ClsBusiness3.Lc_Business3.SELECT_TABLE("B.CID,A.HOSPCODE,DATE_SERV,WEIGHT,HEIGHT,HEADCIRCUM,CHILDDEVELOP,FOOD,BOTTLE", "m_nutrition A JOIN  m_person B ON(A.HOSPCODE = B.HOSPCODE AND A.PID = B.PID ) ", " WHERE  A.HOSPCODE <> '" & vHcode & "' AND (TYPEAREA = '1' OR TYPEAREA = '3') AND DISCHARGE = '9' AND DATE_SERV >= '" & CStr(CDbl(DateTimePicker2.Value.ToString("yyyyMMdd").Substring(0, 4)) - 543) & DateTimePicker2.Value.ToString("yyyyMMdd").Substring(4, 4) & "' AND CID IN(SELECT CID FROM m_person WHERE  HOSPCODE  = '" & vHcode & "' AND (TYPEAREA = '1' OR TYPEAREA = '3') AND DISCHARGE = '9') ")
         Dim i As Integer
         If Rs.Tables(0).Rows.Count > 0 Then
             ' my_nutrition is emptied only when the query returns rows, so an empty result leaves

@@ -406,7 +406,7 @@ Public Class frmRptChildDevelop
     End If
 
     ' GROUP BY A.PID gives one line per child.
-    Dim ds As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,C.VILLANAME,B.ROWID,HN,CID,PRENAME,NAME,LNAME,BIRTH,DATE_SERV,NUTRITIONPLACE,WEIGHT,HEIGHT,HEADCIRCUM,PROVIDER,C.HOUSE,C.VILLAGE,NLEVEL,NLEVEL_2,NLEVEL_3,CHILDDEVELOP,AGEMONTH", _
+    Dim ds As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,C.VILLANAME,B.ROWID,HN,A.CID,PRENAME,NAME,LNAME,BIRTH,DATE_SERV,NUTRITIONPLACE,WEIGHT,HEIGHT,HEADCIRCUM,PROVIDER,C.HOUSE,C.VILLAGE,NLEVEL,NLEVEL_2,NLEVEL_3,CHILDDEVELOP,AGEMONTH", _
                                       "m_person A LEFT JOIN m_nutrition B ON(A.PID = B.PID) JOIN m_home C ON(A.HID = C.HID)", _
                                       "WHERE (A.STATUS_AF <> '8' AND (IFNULL(B.STATUS_AF,'') <> '8' AND IFNULL(B.STATUS_AF,'') <> '0'))  AND DISCHARGE = '9' AND TYPEAREA IN('1','3','5')  " & condi_nutri2 & condi_nutri & condi_tambol & "  " & _
                                       " GROUP BY A.PID,A.HOSPCODE,C.TAMBON,C.VILLAGE ORDER BY FOOD,C.VILLAGE,C.HOUSE+0,NAME,LNAME ")

@@ -337,7 +337,7 @@ Public Class frmRptEPIall
 
         ' GROUP BY A.PID gives one row per child. MAX(DATE_SERV) takes the latest service date
         ' among the joined rows, or an empty string when there is none.
-        ds = Lc_Business.SELECT_TABLE("A.PID,HN,CID,PRENAME,NAME,LNAME,BIRTH,IFNULL(MAX(DATE_SERV),'') AS DATE_SERV,VACCINETYPE,C.HOUSE,C.VILLAGE,C.VILLANAME", "m_person A LEFT JOIN m_epi B ON(A.PID = B.PID) JOIN m_home C ON(A.HID = C.HID)", "WHERE (A.STATUS_AF <> '8') " & tmpGet & " AND DISCHARGE = '9' AND TYPEAREA IN('1','3','5')   " & tmpVillage_strAfter & "" & vAgeBetween1 & "" & tmpDateServ & "  GROUP BY A.PID ORDER BY C.VILLAGE,C.HOUSE+0,NAME,LNAME ")
+        ds = Lc_Business.SELECT_TABLE("A.PID,HN,A.CID,PRENAME,NAME,LNAME,BIRTH,IFNULL(MAX(DATE_SERV),'') AS DATE_SERV,VACCINETYPE,C.HOUSE,C.VILLAGE,C.VILLANAME", "m_person A LEFT JOIN m_epi B ON(A.PID = B.PID) JOIN m_home C ON(A.HID = C.HID)", "WHERE (A.STATUS_AF <> '8') " & tmpGet & " AND DISCHARGE = '9' AND TYPEAREA IN('1','3','5')   " & tmpVillage_strAfter & "" & vAgeBetween1 & "" & tmpDateServ & "  GROUP BY A.PID ORDER BY C.VILLAGE,C.HOUSE+0,NAME,LNAME ")
 
         If ds.Tables(0).Rows.Count > 0 Then
             DisplayData2(ds)

@@ -312,7 +312,7 @@ Public Class frmRptEpiTypearea
 
         ' The grouping gives one row per person per vaccine. When a person has several doses in
         ' range, MySQL shows the DATE_SERV of one of them, not necessarily the first.
-        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,HN,CID,PRENAME,NAME,LNAME,BIRTH,IFNULL(DATE_SERV,'') AS DATE_SERV,VACCINETYPE,VACCINE_DESC_T", "m_person A JOIN m_epi B ON(A.PID = B.PID) JOIN l_vaccinetype C ON(B.VACCINETYPE = C.VACCINE_CODE) ", "WHERE (A.STATUS_AF <> '8') AND VACCINEPLACE = A.HOSPCODE  AND (DATE_SERV >= '" & tmpDate1 & "' AND DATE_SERV <= '" & tmpDate2 & "') " & tmpArea & tmpType & tmpSQL & "  GROUP BY A.PID,VACCINETYPE ORDER BY NAME,LNAME ")
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,HN,A.CID,PRENAME,NAME,LNAME,BIRTH,IFNULL(DATE_SERV,'') AS DATE_SERV,VACCINETYPE,VACCINE_DESC_T", "m_person A JOIN m_epi B ON(A.PID = B.PID) JOIN l_vaccinetype C ON(B.VACCINETYPE = C.VACCINE_CODE) ", "WHERE (A.STATUS_AF <> '8') AND VACCINEPLACE = A.HOSPCODE  AND (DATE_SERV >= '" & tmpDate1 & "' AND DATE_SERV <= '" & tmpDate2 & "') " & tmpArea & tmpType & tmpSQL & "  GROUP BY A.PID,VACCINETYPE ORDER BY NAME,LNAME ")
         If ds.Tables(0).Rows.Count > 0 Then
             DisplayData2(ds)
             ' The count is person-vaccine pairs after grouping, not visits.

@@ -194,7 +194,7 @@ Public Class frmSQLBrowser
             End If
 
             ' Auto-size after decoding so the longer plain-text values fit their columns.
-            DataGridView1.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
+            If DataGridView1.AutoSizeColumnsMode <> DataGridViewAutoSizeColumnsMode.AllCells Then DataGridView1.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
         End If
     End Sub
 

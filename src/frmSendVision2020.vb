@@ -86,7 +86,7 @@ Public Class frmSendVision2020
             Exp_DataANSI(TextBox1.Text & "\" & tmpFileName & ".txt", ds)
             Dim process As System.Diagnostics.Process = New System.Diagnostics.Process()
             process.StartInfo.FileName = "explorer.exe"
-            process.StartInfo.Arguments = TextBox1.Text & "\"
+            process.StartInfo.Arguments = TextBox1.Text
             process.Start()
             ' The form is blocked until the explorer process exits.
             process.WaitForExit()
@@ -466,7 +466,7 @@ Public Class frmSendVision2020
         Exp_DataANSI2(TextBox2.Text & "\" & tmpFolder1 & "\" & vHcode & ".txt", ds)
         Dim process As System.Diagnostics.Process = New System.Diagnostics.Process()
         process.StartInfo.FileName = "explorer.exe"
-        process.StartInfo.Arguments = TextBox2.Text & "\" & tmpFolder1 & "\"
+        process.StartInfo.Arguments = TextBox2.Text & "\" & tmpFolder1
         process.Start()
         process.WaitForExit()
         process.Close()
@@ -569,7 +569,7 @@ Public Class frmSendVision2020
             Exp_DataANSI3(TextBox3.Text & "\" & tmpFileName & ".txt", ds)
             Dim process As System.Diagnostics.Process = New System.Diagnostics.Process()
             process.StartInfo.FileName = "explorer.exe"
-            process.StartInfo.Arguments = TextBox3.Text & "\"
+            process.StartInfo.Arguments = TextBox3.Text
             process.Start()
             process.WaitForExit()
             process.Close()

@@ -43,14 +43,15 @@ Public Class StartTests
         Dim f As New frmMain
         f.Show()
         Dim items = f.MenuStrip1.Items.Cast(Of ToolStripMenuItem).SelectMany(Function(g) g.DropDownItems.Cast(Of ToolStripMenuItem)).ToList()
-        myMCH = "" : vMCH = "" : ppspecialform = False
-        For Each name As String In {"frmLaborWarning", "frmMCHvisit", "frmPPgroup"}
+        myMCH = "" : vMCH = "" : ppspecialform = False : vRxOnline = ""
+        For Each name As String In {"frmLaborWarning", "frmMCHvisit", "frmPPgroup", "frmDrugOnlineCostDrugIn"}
             items.First(Function(i) CStr(i.Tag) = name).PerformClick()
             Application.OpenForms.Cast(Of Form).First(Function(x) x.Name = name).Close()
         Next
         Assert.Equal("1", myMCH)
         Assert.Equal("1", vMCH)
         Assert.True(ppspecialform)
+        Assert.Equal("0", vRxOnline)
         f.Hide()
     End Sub
 End Class
