@@ -266,6 +266,7 @@ Public Class frmPPSpecail
                 End If
                 Try
                     ClsBusinessEntity.Lc_BusinessEntity.Insertm_table("m_specialpp (HOSPCODE,PID,SEQ,DATE_SERV,SERVPLACE,PPSPECIAL,PPSPLACE,PROVIDER,D_UPDATE,USER_REC,STATUS_AF)", "'" & vHcode & "','" & pPID & "'," & sSEQ & ",'" & sDATE_SERV & "','" & sSERVPLACE & "','" & txtPPSPECIAL & "','" & vHcode & "','" & pProvider & "','" & dbDate & "','" & vUSERID & "','" & statusaf & "'")
+                    tmpRowID = ClsDataAccess.Query(ClsDataAccess.Conn(), "SELECT MAX(ROWID) FROM m_specialpp WHERE PID = @p0 AND SEQ = @p1", pPID, sSEQ).Tables(0).Rows(0)(0).ToString
                 Catch ex As Exception
 
                 End Try

@@ -520,7 +520,7 @@ Public Class frmReportBGS
         End If
 
         ' One row per person, ordered by village, house number, then name.
-        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,C.VILLANAME,B.ROWID,HN,CID,PRENAME,NAME,LNAME,BIRTH,PPSPECIAL,DATE_SERV,C.HOUSE,C.VILLAGE,B.D_UPDATE,RPT", "m_person A LEFT JOIN m_specialpp B ON(A.PID = B.PID) JOIN m_home C ON(A.HID = C.HID)", "WHERE A.STATUS_AF <> '8'  AND DISCHARGE = '9' AND TYPEAREA IN('1','3','5')  " & tmpPPsp & tmpAff & tmpVill & "  GROUP BY A.PID ORDER BY C.VILLAGE,C.HOUSE+0,NAME,LNAME ")
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,C.VILLANAME,B.ROWID,HN,A.CID,PRENAME,NAME,LNAME,BIRTH,PPSPECIAL,DATE_SERV,C.HOUSE,C.VILLAGE,B.D_UPDATE,RPT", "m_person A LEFT JOIN m_specialpp B ON(A.PID = B.PID) JOIN m_home C ON(A.HID = C.HID)", "WHERE A.STATUS_AF <> '8'  AND DISCHARGE = '9' AND TYPEAREA IN('1','3','5')  " & tmpPPsp & tmpAff & tmpVill & "  GROUP BY A.PID ORDER BY C.VILLAGE,C.HOUSE+0,NAME,LNAME ")
         If ds.Tables(0).Rows.Count > 0 Then
             Call DisplayData2(ds)
             Label17.Text = "จำนวน " & ds.Tables(0).Rows.Count.ToString("#,##0").ToString & " รายการ"

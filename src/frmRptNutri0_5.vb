@@ -531,7 +531,7 @@ Public Class frmRptNutri0_5
         ' and NUTRITIONPLACE are not aggregated, so MySQL accepts this only with
         ' ONLY_FULL_GROUP_BY off. It may then take those columns from any row of the group, not
         ' necessarily the latest one.
-        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,B.ROWID,HN,CID,PRENAME,NAME,LNAME,BIRTH,MAX(DATE_SERV) AS DATE_SERV,NUTRITIONPLACE,WEIGHT,HEIGHT,HEADCIRCUM,PROVIDER,C.HOUSE,C.VILLAGE,C.VILLANAME", _
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("A.PID,B.ROWID,HN,A.CID,PRENAME,NAME,LNAME,BIRTH,MAX(DATE_SERV) AS DATE_SERV,NUTRITIONPLACE,WEIGHT,HEIGHT,HEADCIRCUM,PROVIDER,C.HOUSE,C.VILLAGE,C.VILLANAME", _
                                   "m_person A LEFT JOIN m_nutrition B ON(A.PID = B.PID) JOIN m_home C ON(A.HID = C.HID)", _
                                   "WHERE (A.STATUS_AF <> '8' AND (IFNULL(B.STATUS_AF,'') <> '8' AND IFNULL(B.STATUS_AF,'') <> '0'))  AND DISCHARGE = '9' AND TYPEAREA IN('1','3','5') " & _
                                   strCriteriaFromTo & strCriteriaShow & "   " & strCriteriaVill & "  " & _

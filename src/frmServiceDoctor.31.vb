@@ -29,8 +29,8 @@ Partial Public Class frmServiceDoctor
                                             " FROM m_service_other A JOIN l_otherprice B ON(A.CHARGELIST = B.OTHER_CODE) " &
                                             "WHERE SEQ = '" & seqText & "' " &
                                             "UNION SELECT PID,SEQ,A.LAB_CODE,LAB_DESC,1,'',PRICE,DATE_SERV,'','',LABRESULT " &
-                                            " FROM m_labfu A JOIN l_labprice B ON(A.LAB_CODE = B.LAB_CODE) " &
-                                            "WHERE SEQ = '" & seqText & "' ")
+                                            " FROM m_lab A JOIN l_labprice B ON(A.LAB_CODE = B.LAB_CODE) " &
+                                            "WHERE SEQ = '" & seqText & "' AND STATUS_AF <> '8' AND A.LAB_TYPE <> '0' ")
         ' A visit with any drug, procedure, charge or lab gets one report row per item. Otherwise
         ' the summary is built from the diagnosis record alone, with the item columns left blank.
         If ds.Tables(0).Rows.Count > 0 Then

@@ -7,7 +7,7 @@ Partial Public Class frmServiceDoctor
     ''' <summary>
     ''' Fills ListView9 with one item per row of the first table. Every branch below adds exactly
     ''' one sub-item, so the columns stay in the same order for every item: code, name, price, paid,
-    ''' cost, result, result meaning, unit, charge group, LABTEST.
+    ''' cost, result, result meaning, unit, charge group, LABTEST, row id.
     ''' </summary>
     Private Sub DisplayDataView9(ByVal ds As DataSet)
         Dim row As DataRow
@@ -117,6 +117,8 @@ Partial Public Class frmServiceDoctor
                 Else
                     item.SubItems.Add("")
                 End If
+                ' ListView9action reads the row id as column 10, which cmdLabDel and cmdLABADD update by.
+                item.SubItems.Add(row("ROWID").ToString)
 
 
                 ' Items at even positions (0, 2, 4…) are tinted Ivory, so the stripes start with

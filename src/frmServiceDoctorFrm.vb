@@ -398,7 +398,7 @@ Partial Public Class frmServiceDoctor
 
 
             'ตรวจสอบ LAB
-        ds = ClsBusiness.Lc_Business.SELECT_TABLE("*", " m_labfu ", " WHERE SEQ = '" & seqSql & "' AND PID = '" & pidSql & "' AND STATUS_AF <> '8'")
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("*", " m_lab ", " WHERE SEQ = '" & seqSql & "' AND PID = '" & pidSql & "' AND STATUS_AF <> '8' AND LAB_TYPE IN('1','2')")
             If ds.Tables(0).Rows.Count > 0 Then
                 DisplayDataView9(ds)
             Else

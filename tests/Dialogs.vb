@@ -11,11 +11,14 @@ Public Module Dialogs
     ''' <summary>Closes every modal form a job opens, as a user who only looks would.</summary>
     Public CloseAnyModal As Boolean
     Private Ticker As Timer
+    Private TickerThread As Threading.Thread
 
     Public Sub Answering(Optional ByVal reply As String = "Yes")
         Answer = reply
         Shown.Clear()
-        If Ticker Is Nothing Then
+        ' A form timer ticks in the message loop of the thread that made it: each test thread gets its own.
+        If Ticker Is Nothing OrElse TickerThread IsNot Threading.Thread.CurrentThread Then
+            TickerThread = Threading.Thread.CurrentThread
             Ticker = New Timer With {.Interval = 50}
             AddHandler Ticker.Tick, AddressOf Tick
         End If

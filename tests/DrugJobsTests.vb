@@ -871,6 +871,24 @@ Public Class DrugJobsTests
     End Sub
 
     ''' <summary>
+    ''' frmDrugAmountTotal: a lot of 10 packs with 2 of them withdrawn still counts its 100 units (2 is
+    ''' fewer than 10 as numbers, though not as text).
+    ''' </summary>
+    <Fact>
+    Public Sub StockOfBothStoresCountsAPartlyWithdrawnLot()
+        Dim code As String = "T" & Unique()
+        DrugInStore(code, "ยาเบิกบางส่วน" & code, code, 10, "admin")
+        Db.Run("UPDATE d_drug_in SET WITHDRAWAL = '2' WHERE DRUG_ID = @p0", code)
+        Dim f As New frmDrugAmountTotal
+        f.Show()
+        f.opt4.Checked = True
+        f.cmdProcess.PerformClick()
+        f.Close()
+
+        Assert.Equal("100", Db.Scalar("SELECT AMOUNT_AF FROM d_drug_in WHERE DRUG_ID = @p0", code))
+    End Sub
+
+    ''' <summary>
     ''' frmDrugAmountWarning: a drug with 20 left in the outer store and a warning level of 50 is
     ''' listed; one with 80 left is not.
     ''' </summary>
@@ -1453,6 +1471,28 @@ Public Class DrugJobsTests
         f.Close()
 
         Assert.Equal({"50", "0", "12", "12.00", "38"}, {item.SubItems(2).Text, item.SubItems(4).Text, item.SubItems(6).Text, item.SubItems(7).Text, item.SubItems(8).Text})
+    End Sub
+
+    ''' <summary>
+    ''' Both account screens with the store box ticked filter their report table by the store: the
+    ''' query runs without an error.
+    ''' </summary>
+    <Fact>
+    Public Sub AccountsFilterByTheTickedStore()
+        Db.Run("INSERT INTO d_drug_store (STORE_NAME,STATUS_AF) VALUES ('คลังทดสอบ','1')")
+        Try
+            For Each f As Form In {New frmDrugInReportAccount, CType(New frmDrugOutReportAccount, Form)}
+                f.Show()
+                CType(f.Controls.Find("CheckBox1", True)(0), CheckBox).Checked = True
+                Dialogs.Answering("OK")
+                CType(f.Controls.Find("cmdProcess", True)(0), Button).PerformClick()
+                Application.DoEvents()
+                f.Close()
+                Assert.Empty(Dialogs.Shown)
+            Next
+        Finally
+            Db.Run("DELETE FROM d_drug_store WHERE STORE_NAME = 'คลังทดสอบ'")
+        End Try
     End Sub
     ''' <summary>
     ''' frmReportCostPrice: a visit of the chosen right with a drug charge of 20.00 cost and 50.00

@@ -1117,6 +1117,32 @@ Public Class MchJobsTests
     End Sub
 
     ''' <summary>
+    ''' frmPPSpecail: a second save in the same opening changes the record the first save added.
+    ''' </summary>
+    <Fact>
+    Public Sub PPSpecialSecondSaveChangesTheAddedRecord()
+        Provider()
+        Person("99142", "2", Date.Today.AddYears(-30))
+        Db.Run("DELETE FROM m_specialpp WHERE PID = '99142'")
+        Db.Run("DELETE FROM l_ppspecial WHERE PPSPECIAL_CODE IN ('1B984','1B985')")
+        Db.Run("INSERT INTO l_ppspecial (PPSPECIAL_CODE,PPSPECIAL_DESC,STATUS) VALUES ('1B984','คัดกรองสาม','1'),('1B985','คัดกรองสี่','1')")
+        pPID = "99142" : sSEQ = "9914201" : sDATE_SERV = Ymd(Date.Today) : sSERVPLACE = "1" : sPROVIDER = "P9901"
+        Try
+            Dim frm As frmPPSpecail = Open(Of frmPPSpecail)()
+            Fill(frm, "txtSPECIALPP", "1B984")
+            Dialogs.Answering("OK")
+            frm.cmdSave.PerformClick()
+            Fill(frm, "txtSPECIALPP", "1B985")
+            frm.cmdSave.PerformClick()
+            NoFault()
+            Assert.Equal("1B985", Db.Scalar("SELECT GROUP_CONCAT(PPSPECIAL) FROM m_specialpp WHERE PID = '99142'"))
+            frm.Close()
+        Finally
+            sSEQ = "" : sPROVIDER = ""
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' frmPPgroup (SpecialPP groups): the ticked special PP codes are saved under the group name to
     ''' l_spcailpp_group, a group clicked in the list ticks its codes again, and saving the group again replaces its codes.
     ''' </summary>
@@ -1482,6 +1508,35 @@ Public Class MchJobsTests
         Finally
             myMCH = ""
             vPROVIDER_ID = signedIn
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' frmMCHvisit for mothers (vMCH 1): after processing, the name list shows the delivered mother with her
+    ''' first visit and the name report (Print 2) is handed her row.
+    ''' </summary>
+    <Fact>
+    Public Sub PostnatalVisitNameListShowsTheMother()
+        Person("99141", "2", Date.Today.AddYears(-28))
+        Db.Run("DELETE FROM m_labor WHERE PID = '99141'")
+        Db.Run("DELETE FROM m_postnatal WHERE PID = '99141'")
+        Db.Run("DELETE FROM m_community_service WHERE PID = '99141'")
+        Db.Run("INSERT INTO m_community_service (HOSPCODE,PID,SEQ,DATE_SERV,COMSERVICE,STATUS_AF) VALUES (@p0,'99141','9914101',@p1,'1A210','2')", vHcode, Ymd(Date.Today.AddDays(-30)))
+        Db.Run("INSERT INTO m_labor (HOSPCODE,PID,GRAVIDA,BDATE,BTYPE,STATUS_AF) VALUES (@p0,'99141','2',@p1,'1','2')", vHcode, Ymd(Date.Today.AddDays(-35)))
+        Db.Run("INSERT INTO m_postnatal (HOSPCODE,PID,SEQ,GRAVIDA,BDATE,PPCARE,STATUS_AF) VALUES (@p0,'99141','9914101','2',@p1,@p2,'2')", vHcode, Ymd(Date.Today.AddDays(-35)), Ymd(Date.Today.AddDays(-30)))
+        vMCH = "1"
+        Try
+            Dim frm As frmMCHvisit = Open(Of frmMCHvisit)()
+            frm.DateTimePicker1.Value = Date.Today.AddDays(-36)
+            frm.DateTimePicker2.Value = Date.Today.AddDays(-34)
+            frm.cmdProcess.PerformClick()
+            NoFault()
+            Assert.Contains(Rows(frm, "ListView2"), Function(r) r.StartsWith("99141|") AndAlso r.Contains("ทดสอบ99141") AndAlso r.Contains("(5)"))
+            Dim rpt As DataTable = Printed(frm, "cmdPrintReport2")
+            Assert.Equal("ทดสอบ99141 แม่และเด็ก", rpt.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("FIELD3")) = "99141")("FIELD6"))
+            frm.Close()
+        Finally
+            vMCH = ""
         End Try
     End Sub
 End Class

@@ -1133,4 +1133,28 @@ Public Class Reports2JobsTests
         Assert.Equal("130|85|3|1", Db.Scalar("SELECT CONCAT(MAX(SBP),'|',MAX(DBP),'|',MAX(SCREEN_TYPE),'|',COUNT(*)) FROM r_chronicfu WHERE PID = '931901'"))
         f.Close()
     End Sub
+
+    ''' <summary>The elderly assessment screen's name list (Show): the aged person of the village is listed.</summary>
+    <Fact>
+    Public Sub ElderlyAssessmentNameListShowsTheAgedPerson()
+        Person("932001", "1", "19400101")
+        Dim f = Open(Of frmReportBGS)()
+        Range(f, New Date(2004, 1, 1), New Date(2004, 12, 31))
+        f.cmdShow2.PerformClick()
+        Assert.Contains(Rows(f.ListView2), Function(r) r.Contains("สอง932001"))
+        f.Close()
+    End Sub
+
+    ''' <summary>The small children's nutrition screen's name list (Show): the child weighed in the range is listed.</summary>
+    <Fact>
+    Public Sub NutritionNameListShowsTheWeighedChild()
+        Person("932002", "2", "20030301")
+        Db.Run("DELETE FROM m_nutrition WHERE PID = '932002'")
+        Db.Run("INSERT INTO m_nutrition (HOSPCODE,PID,SEQ,DATE_SERV,WEIGHT,HEIGHT,STATUS_AF) VALUES (@p0,'932002','S932002','20040510','9','75','1')", vHcode)
+        Dim f = Open(Of frmRptNutri0_5)()
+        Range(f, New Date(2004, 5, 1), New Date(2004, 5, 31))
+        f.cmdShow2.PerformClick()
+        Assert.Contains(Rows(f.ListView2), Function(r) r.Contains("สอง932002"))
+        f.Close()
+    End Sub
 End Class

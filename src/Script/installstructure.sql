@@ -1,7 +1,8 @@
 -- Structure of database his43 (character set tis620, collation tis620_thai_ci), run by frmSetup: the install runs it
 -- on a new his43, and the update path runs it again (as Script\installstructureUpdate.sql) to make missing tables.
 -- Every table and column named by the SQL in the program. Codes, dates (yyyyMMdd), stamps
--- (D_UPDATE yyyyMMddHHmmss) and amounts are text, as the program writes and compares them.
+-- (D_UPDATE yyyyMMddHHmmss) and amounts are text, as the program writes and compares them; a drug lot's
+-- AMOUNT and WITHDRAWAL (d_drug_in) are numbers, as the lot queries compare them.
 -- Each tmp_ table has the columns of its m_ table in the same order: the 43-file import copies rows with SELECT *;
 -- a tmp_ table's ROWID has no key and stays empty, so the copied rows take new numbers.
 
@@ -269,7 +270,7 @@ CREATE TABLE IF NOT EXISTS `d_drug_in` (
   `ROWID` INT NOT NULL AUTO_INCREMENT,
   `DRUG_ID` VARCHAR(255),
   `REGIS_NO` VARCHAR(255),
-  `AMOUNT` VARCHAR(255),
+  `AMOUNT` INT,
   `UNIT` VARCHAR(255),
   `AMOUNT_UNIT` VARCHAR(255),
   `AMOUNT_ALL` VARCHAR(255),
@@ -281,7 +282,7 @@ CREATE TABLE IF NOT EXISTS `d_drug_in` (
   `UNIT_PRICE` VARCHAR(255),
   `LOT_NO` VARCHAR(255),
   `DATE_EXPIRED` VARCHAR(255),
-  `WITHDRAWAL` VARCHAR(255),
+  `WITHDRAWAL` INT,
   `AMOUNT_AF` VARCHAR(255),
   `STAFF` VARCHAR(255),
   `STAFF_UPDATE` VARCHAR(255),
@@ -3934,7 +3935,8 @@ CREATE TABLE IF NOT EXISTS `r_drug_in_acc` (
   `COST_BF_OUT` VARCHAR(255),
   `AMOUNT_OUT` VARCHAR(255),
   `SUB_AMOUNT_OUT` VARCHAR(255),
-  `COST_OUT` VARCHAR(255)
+  `COST_OUT` VARCHAR(255),
+  `STORE_TYPE` VARCHAR(255)
 ) ENGINE=MyISAM;
 
 CREATE TABLE IF NOT EXISTS `r_drug_out_acc` (
@@ -3948,7 +3950,8 @@ CREATE TABLE IF NOT EXISTS `r_drug_out_acc` (
   `AMOUNT_BF_OUT` VARCHAR(255),
   `COST_BF_OUT` VARCHAR(255),
   `AMOUNT_OUT` VARCHAR(255),
-  `COST_OUT` VARCHAR(255)
+  `COST_OUT` VARCHAR(255),
+  `STORE_TYPE` VARCHAR(255)
 ) ENGINE=MyISAM;
 
 CREATE TABLE IF NOT EXISTS `r_epi_0` (
