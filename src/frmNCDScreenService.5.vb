@@ -120,6 +120,12 @@ Partial Public Class frmNCDScreenService
             cboPROVIDER.SelectedValue = sPROVIDER
             tmpUPDATE = False
         End If
+        ' The person's latest cholesterol, triglyceride, LDL and HDL results (l_lab_report rows 10, 9, 12 and 11, as
+        ' frmService's lab slip reads them), which the CVD score reads; 0 where none is on file.
+        For Each lab As Object() In {New Object() {lblTC, "10"}, New Object() {lblTG, "9"}, New Object() {lblLDL, "12"}, New Object() {lblHDL, "11"}}
+            Dim r As DataTable = DialogQuery("SELECT LABRESULT FROM m_labfu B JOIN l_lab_report C ON(B.LAB_CODE = C.LAB_CODE) WHERE B.STATUS_AF <> '8' AND B.PID = @p0 AND C.ROWID = @p1 ORDER BY B.DATE_SERV DESC LIMIT 1", pPID, lab(1))
+            CType(lab(0), Label).Text = If(r.Rows.Count > 0, CStr(Val(r.Rows(0)(0).ToString)), "0")
+        Next
         CheckData()
         Showdata()
         txtSMOKE.Select()

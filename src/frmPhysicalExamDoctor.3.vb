@@ -23,35 +23,35 @@ Partial Public Class frmPhysicalExamDoctor
                 sHEART = "1"
             ElseIf optHEART2.Checked = True Then
                 sHEART = "2"
-            ElseIf optHEENT3.Checked = True Then
+            ElseIf optHEART3.Checked = True Then
                 sHEART = "3"
             End If
             If optLUNG1.Checked = True Then
                 sLUNG = "1"
             ElseIf optLUNG2.Checked = True Then
                 sLUNG = "2"
-            ElseIf optHEENT3.Checked = True Then
+            ElseIf optLUNG3.Checked = True Then
                 sLUNG = "3"
             End If
             If optAB1.Checked = True Then
                 sAB = "1"
             ElseIf optAB2.Checked = True Then
                 sAB = "2"
-            ElseIf optHEENT3.Checked = True Then
+            ElseIf optAB3.Checked = True Then
                 sAB = "3"
             End If
             If optEXT1.Checked = True Then
                 sExt = "1"
             ElseIf optEXT2.Checked = True Then
                 sExt = "2"
-            ElseIf optHEENT3.Checked = True Then
+            ElseIf optEXT3.Checked = True Then
                 sExt = "3"
             End If
             If optNEURO1.Checked = True Then
                 sNeuro = "1"
             ElseIf optNEURO2.Checked = True Then
                 sNeuro = "2"
-            ElseIf optHEENT3.Checked = True Then
+            ElseIf optNEURO3.Checked = True Then
                 sNeuro = "3"
             End If
             sExResult = txtExam.Text
@@ -69,35 +69,35 @@ Partial Public Class frmPhysicalExamDoctor
                 sHEART = "1"
             ElseIf optHEART2.Checked = True Then
                 sHEART = "2"
-            ElseIf optHEENT3.Checked = True Then
+            ElseIf optHEART3.Checked = True Then
                 sHEART = "3"
             End If
             If optLUNG1.Checked = True Then
                 sLUNG = "1"
             ElseIf optLUNG2.Checked = True Then
                 sLUNG = "2"
-            ElseIf optHEENT3.Checked = True Then
+            ElseIf optLUNG3.Checked = True Then
                 sLUNG = "3"
             End If
             If optAB1.Checked = True Then
                 sAB = "1"
             ElseIf optAB2.Checked = True Then
                 sAB = "2"
-            ElseIf optHEENT3.Checked = True Then
+            ElseIf optAB3.Checked = True Then
                 sAB = "3"
             End If
             If optEXT1.Checked = True Then
                 sExt = "1"
             ElseIf optEXT2.Checked = True Then
                 sExt = "2"
-            ElseIf optHEENT3.Checked = True Then
+            ElseIf optEXT3.Checked = True Then
                 sExt = "3"
             End If
             If optNEURO1.Checked = True Then
                 sNeuro = "1"
             ElseIf optNEURO2.Checked = True Then
                 sNeuro = "2"
-            ElseIf optHEENT3.Checked = True Then
+            ElseIf optNEURO3.Checked = True Then
                 sNeuro = "3"
             End If
             sExResult = txtExam.Text
