@@ -206,7 +206,11 @@ Partial Public Class frmPerson
             lvwColumnSorter.SortColumn = e.Column
             lvwColumnSorter.Order = SortOrder.None
         End If
+        ' The sorter is attached only while sorting: Mono sorts on every Items.Add, even inside
+        ' BeginUpdate, before DisplayData2 has added the sub-items the sorter compares.
+        Me.ListView2.ListViewItemSorter = lvwColumnSorter
         Me.ListView2.Sort()
+        Me.ListView2.ListViewItemSorter = Nothing
     End Sub
 
     Private Sub cmdAddPerson2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddPerson2.Click

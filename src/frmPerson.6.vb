@@ -359,7 +359,7 @@ Partial Public Class frmPerson
         ' list is reloaded and the entry fields cleared. Otherwise the household list is reloaded.
         If tmpTmpError Then
             Cursor.Current = Cursors.WaitCursor
-            Ds = ClsBusiness.Lc_Business.SELECT_DATA("m_person", "WHERE STATUS_AF = '0' ORDER BY PID ")
+            Ds = ClsBusiness.Lc_Business.SELECT_DATA("m_person A LEFT JOIN n_person_health B ON(A.PID = B.PID)", "WHERE  A.STATUS_AF = '0' ORDER BY A.PID ")
             If Ds.Tables(0).Rows.Count > 0 Then
                 DisplayData2(Ds)
                 cmdAddPerson.Enabled = True
@@ -379,7 +379,7 @@ Partial Public Class frmPerson
 
                 ' BIRTH is yyyyMMdd text, so descending text order lists the youngest member
                 ' first.
-                Ds = ClsBusiness.Lc_Business.SELECT_DATA("m_person", "WHERE HID = '" & MySqlHelper.EscapeString(hHID) & "' ORDER BY BIRTH DESC ")
+                Ds = ClsBusiness.Lc_Business.SELECT_DATA("m_person A LEFT JOIN n_person_health B ON(A.PID = B.PID)", "WHERE HID = '" & MySqlHelper.EscapeString(hHID) & "' ORDER BY BIRTH DESC ")
                 If Ds.Tables(0).Rows.Count > 0 Then
                     DisplayData2(Ds)
                 Else
@@ -415,7 +415,7 @@ Partial Public Class frmPerson
             frm = New frmPersonAdd
             frm.ShowDialog()
             SearchPerson()
-            Ds = ClsBusiness.Lc_Business.SELECT_DATA("m_person", "WHERE HID = '" & MySqlHelper.EscapeString(hHID) & "' ORDER BY BIRTH DESC ")
+            Ds = ClsBusiness.Lc_Business.SELECT_DATA("m_person A LEFT JOIN n_person_health B ON(A.PID = B.PID)", "WHERE HID = '" & MySqlHelper.EscapeString(hHID) & "' ORDER BY BIRTH DESC ")
             If Ds.Tables(0).Rows.Count > 0 Then
                 DisplayData2(Ds)
             Else
@@ -448,7 +448,7 @@ Partial Public Class frmPerson
             SearchPerson()
             If tmpTmpError Then
                 Cursor.Current = Cursors.WaitCursor
-                Ds = ClsBusiness.Lc_Business.SELECT_DATA("m_person", "WHERE STATUS_AF = '0' ORDER BY PID ")
+                Ds = ClsBusiness.Lc_Business.SELECT_DATA("m_person A LEFT JOIN n_person_health B ON(A.PID = B.PID)", "WHERE  A.STATUS_AF = '0' ORDER BY A.PID ")
                 If Ds.Tables(0).Rows.Count > 0 Then
                     DisplayData2(Ds)
                     cmdAddPerson.Enabled = True
@@ -465,7 +465,7 @@ Partial Public Class frmPerson
             Else
                 If hHID <> "" Then
 
-                    Ds = ClsBusiness.Lc_Business.SELECT_DATA("m_person", "WHERE HID = '" & MySqlHelper.EscapeString(hHID) & "' ORDER BY BIRTH DESC ")
+                    Ds = ClsBusiness.Lc_Business.SELECT_DATA("m_person A LEFT JOIN n_person_health B ON(A.PID = B.PID)", "WHERE HID = '" & MySqlHelper.EscapeString(hHID) & "' ORDER BY BIRTH DESC ")
                     If Ds.Tables(0).Rows.Count > 0 Then
                         DisplayData2(Ds)
                     Else

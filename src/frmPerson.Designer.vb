@@ -305,7 +305,6 @@ Partial Class frmPerson
         Me.GroupBox1.Controls.Add(Me.Label15)
         Me.GroupBox1.Controls.Add(Me.cboTYPEAREA)
         Me.GroupBox1.Controls.Add(Me.lblErrorCode)
-        Me.GroupBox1.Controls.Add(Me.cmdDataError)
         Me.GroupBox1.Location = New System.Drawing.Point(6, 743)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(988, 276)
@@ -430,6 +429,7 @@ Partial Class frmPerson
         '
         'cboSEX
         '
+        Me.cboSEX.Items.AddRange(New Object() {"1 : ชาย", "2 : หญิง"})
         Me.cboSEX.Location = New System.Drawing.Point(648, 84)
         Me.cboSEX.Name = "cboSEX"
         Me.cboSEX.Size = New System.Drawing.Size(312, 25)
@@ -553,6 +553,7 @@ Partial Class frmPerson
         '
         'cboMSTATUS
         '
+        Me.cboMSTATUS.Items.AddRange(New Object() {"1 : โสด", "2 : คู่", "3 : ม่าย", "4 : หย่า", "5 : แยกกันอยู่", "6 : สมณะ", "9 : ไม่ทราบ"})
         Me.cboMSTATUS.Location = New System.Drawing.Point(168, 208)
         Me.cboMSTATUS.Name = "cboMSTATUS"
         Me.cboMSTATUS.Size = New System.Drawing.Size(312, 25)
@@ -560,7 +561,7 @@ Partial Class frmPerson
         '
         'cmdDataError
         '
-        Me.cmdDataError.Location = New System.Drawing.Point(246, 239)
+        Me.cmdDataError.Location = New System.Drawing.Point(486, 37)
         Me.cmdDataError.Name = "cmdDataError"
         Me.cmdDataError.Size = New System.Drawing.Size(110, 27)
         Me.cmdDataError.TabIndex = 48
@@ -719,6 +720,7 @@ Partial Class frmPerson
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.cmdSearch1)
         Me.Controls.Add(Me.chkError)
+        Me.Controls.Add(Me.cmdDataError)
         Me.Controls.Add(Me.RadioButton1)
         Me.Controls.Add(Me.RadioButton2)
         Me.Controls.Add(Me.Label1)

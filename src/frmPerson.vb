@@ -65,7 +65,7 @@ Partial Public Class frmPerson
     Dim tmpUpdate As Boolean = False
     Dim tmpTmpError As Boolean = False
     Dim tmpErrorDesc2 As String = ""
-    Private lvwColumnSorter As ClsListViewColumnSorter
+    Private lvwColumnSorter As New ClsListViewColumnSorter
     Dim x As Integer = 5
 
     Dim imgThumb As Image = Nothing
