@@ -1474,45 +1474,15 @@ Partial Public Class frmPersonAdd
                 End If
             End If
 
-            'txtCDEATH_B
-            If txtCDEATH_B.Text <> "" Then
-                If txtCDEATH_B.Text.Substring(0, 1) = "U" Or txtCDEATH_B.Text.Substring(0, 1) = "Z" Then
+            ' The other causes refuse U and Z codes.
+            For Each box As TextBox In {txtCDEATH_B, txtCDEATH_C, txtCDEATH_D, txtCDEATH}
+                If box.Text <> "" AndAlso (box.Text.Substring(0, 1) = "U" Or box.Text.Substring(0, 1) = "Z") Then
                     MessageBox.Show("รหัสนี้ไม่สามารถให้ได้!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    txtCDEATH_B.Select()
-                    txtCDEATH_B.SelectAll()
+                    box.Select()
+                    box.SelectAll()
                     Exit Sub
                 End If
-            End If
-
-            'txtCDEATH_C
-            If txtCDEATH_C.Text <> "" Then
-                If txtCDEATH_C.Text.Substring(0, 1) = "U" Or txtCDEATH_C.Text.Substring(0, 1) = "Z" Then
-                    MessageBox.Show("รหัสนี้ไม่สามารถให้ได้!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    txtCDEATH_C.Select()
-                    txtCDEATH_C.SelectAll()
-                    Exit Sub
-                End If
-            End If
-
-            'txtCDEATH_D
-            If txtCDEATH_D.Text <> "" Then
-                If txtCDEATH_D.Text.Substring(0, 1) = "U" Or txtCDEATH_D.Text.Substring(0, 1) = "Z" Then
-                    MessageBox.Show("รหัสนี้ไม่สามารถให้ได้!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    txtCDEATH_D.Select()
-                    txtCDEATH_D.SelectAll()
-                    Exit Sub
-                End If
-            End If
-
-            'txtCDEATH
-            If txtCDEATH.Text <> "" Then
-                If txtCDEATH.Text.Substring(0, 1) = "U" Or txtCDEATH.Text.Substring(0, 1) = "Z" Then
-                    MessageBox.Show("รหัสนี้ไม่สามารถให้ได้!!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    txtCDEATH.Select()
-                    txtCDEATH.SelectAll()
-                    Exit Sub
-                End If
-            End If
+            Next
 
             If chkDelete.Checked Then
                 Dim strProviderCID As String = ClsBusiness.Lc_Business.SELECT_NAME_PROVIDER_CID(vPROVIDER_ID)

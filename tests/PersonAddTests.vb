@@ -185,4 +185,17 @@ Public Class PersonAddTests
         Assert.Equal("วันเกิด : 01/03/2558", card.Rows(0)("FIELD4"))
         frm.Close()
     End Sub
+    ''' <summary>The death save refuses a U or Z code as a cause after the first, and writes nothing.</summary>
+    <Fact>
+    Public Sub DeathSaveRefusesAUCodeAsALaterCause()
+        Db.Ready()
+        Dim frm As frmPersonAdd = OpenPerson("990071", "1100000099071", "1")
+        Ctl(Of TabControl)(frm, "TabControl1").SelectedTab = Ctl(Of TabPage)(frm, "TabPage3")
+        Ctl(Of TextBox)(frm, "txtCDEATH_C").Text = "U071"
+        Dialogs.Answering("OK")
+        Ctl(Of Button)(frm, "cmdSaveDeath").PerformClick()
+        Assert.Contains("รหัสนี้ไม่สามารถให้ได้!!!", Dialogs.Shown)
+        Assert.Equal("0", Db.Scalar("SELECT COUNT(*) FROM m_death WHERE PID = '990071'"))
+        frm.Close()
+    End Sub
 End Class
