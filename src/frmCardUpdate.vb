@@ -687,7 +687,7 @@ Public Class frmCardUpdate
                                     ' A new month resets the account counts, so this account
                                     ' starts again from 0.
                                     If ds2.Tables(0).Rows(0)("MONTH_SERV") <> TmpYear Then
-                                        ClsBusinessEntity.Lc_BusinessEntity.UpdateALL("n_user_nhso", " AMOUNT = '0',MONTH_SERV = '" & TmpYear & "' AND STATUS_AF = '1' ")
+                                        ClsBusinessEntity.Lc_BusinessEntity.UpdateALL("n_user_nhso", " AMOUNT = '0',MONTH_SERV = '" & TmpYear & "' WHERE STATUS_AF = '1' ")
                                         tmpAMOUNT = "0"
                                     Else
                                         tmpAMOUNT = ds2.Tables(0).Rows(0)("AMOUNT")

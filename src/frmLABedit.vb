@@ -345,6 +345,7 @@ Public Class frmLABedit
             ' After the first insert, later saves from this form update the row instead of
             ' inserting it again.
             lLabType = "3"
+            lLabCode = tmpCode
         Else
             ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("l_labprice", "NORMAL_VALUE = '" & SqlValue(txtNormalValue.Text) & "',LAB_HOSPCOSP = '" & SqlValue(txtHospLabcode.Text) & "',LAB_SEND = '" & tmpSendLab & "',LAB_DESC = '" & SqlValue(txtProcedDesc.Text) & "',LABPRICE = '" & SqlValue(txtLABPRICE.Text) & "',LABCOST = '" & SqlValue(txtLABCOST.Text) & "',UNIT = '" & SqlValue(txtUNIT.Text) & "',CLAIM = '" & tmpClaim & "',LABFU_CODE = '" & SqlValue(txtLABFUCODE.Text) & "',LABTYPE = '" & tmpLabType & "',LABGROUP = '" & SqlValue(txtLabType.Text) & "',COLOR = '" & tmpColor & "',RESULT_TYPE = '" & [TYPE] & "',CSMBS = '" & SqlValue(txtCSMBS.Text) & "',SEND43 = '" & tmpSend43 & "',USER_REC = '" & vUSERID & "',D_UPDATE = '" & tmpDate & "',STATUS = '" & tmpStatus & "'", "LAB_CODE = '" & SqlValue(lLabCode) & "'")
 

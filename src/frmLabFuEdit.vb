@@ -693,6 +693,7 @@ Public Class frmLabFuEdit
                     Try
                         TextBox2.Text = (CDbl(TextBox2.Text).ToString("###0.00"))
                     Catch ex As Exception
+                        bCancelEdit = True
                         MessageBox.Show("บันทึกตัวเลขไม่ถูกต้อง!!!", ModVariable.vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         TextBox2.SelectAll()
                         Exit Sub

@@ -105,7 +105,7 @@ Partial Class frmObservVitalsign
         '
         'DateTimePicker1
         '
-        Me.DateTimePicker1.CustomFormat = "hh:mm"
+        Me.DateTimePicker1.CustomFormat = "HH:mm"
         Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DateTimePicker1.Location = New System.Drawing.Point(142, 36)
         Me.DateTimePicker1.Name = "DateTimePicker1"

@@ -124,6 +124,8 @@ Partial Public Class frmService
                         lvt.SubItems.Add("")
                     End If
 
+                    ' No stock is read in this mode: its column holds 0, so UNIT is subitem 8 here too.
+                    lvt.SubItems.Add("0")
                     If Not IsDBNull(dr("UNIT")) Then
                         lvt.SubItems.Add(dr("UNIT"))
                     Else
@@ -131,7 +133,7 @@ Partial Public Class frmService
                     End If
 
                 End If
-                If CInt(dr("AMOUNT")) <= 0 Then
+                If dDrugStore = "1" AndAlso CInt(dr("AMOUNT")) <= 0 Then
                     lvt.BackColor = Color.LightPink
                 End If
 
@@ -157,8 +159,8 @@ Partial Public Class frmService
 
             With ListView8.SelectedItems(i)
 
-                ' These indexes follow the column order built in DisplayDataRx when dDrugStore is
-                ' "1": 3 price, 4 cost, 5 DIDSTD, 6 charge code, 7 amount, 8 unit code.
+                ' These indexes follow the column order built in DisplayDataRx: 3 price, 4 cost,
+                ' 5 DIDSTD, 6 charge code, 7 amount, 8 unit code.
                 tmpCHARGEITEM = .SubItems(6).Text
 
                 txtDNAME.Text = .SubItems(1).Text
