@@ -348,7 +348,7 @@ Public Class frmDrugCheck
         End If
 
 
-        dta = ClsBusiness.Lc_Business.SELECT_TABLE("ROWID,AMOUNT,UNIT,D_UPDATE ", "d_drug_expire", " WHERE DRUG_ID = '" & tmpDIDSTD & "' AND LOT_NO = '" & tmpLot & "' ORDER BY D_UPDATE DESC")
+        dta = ClsBusiness.Lc_Business.SELECT_TABLE("ROWID,AMOUNT,UNIT,D_UPDATE ", "d_drug_expire", " WHERE DRUG_ID = '" & tmpDIDSTD & "' AND LOT_NO = '" & tmpLot & "' AND STATUS_AF = '1' ORDER BY D_UPDATE DESC")
         If dta.Tables(0).Rows.Count > 0 Then
             DisplayData4(dta)
             Button1.Enabled = True
@@ -539,7 +539,7 @@ Public Class frmDrugCheck
 
             ClsBusinessEntity.Lc_BusinessEntity.Delete_table("d_drug_expire", " WHERE ROWID = '" & tmpROWID & "'")
 
-            drow = ClsBusiness.Lc_Business.SELECT_TABLE("ROWID,AMOUNT,UNIT,D_UPDATE ", "d_drug_expire", " WHERE DRUG_ID = '" & tmpDIDSTD & "' AND LOT_NO = '" & tmpLot & "' ORDER BY D_UPDATE DESC")
+            drow = ClsBusiness.Lc_Business.SELECT_TABLE("ROWID,AMOUNT,UNIT,D_UPDATE ", "d_drug_expire", " WHERE DRUG_ID = '" & tmpDIDSTD & "' AND LOT_NO = '" & tmpLot & "' AND STATUS_AF = '1' ORDER BY D_UPDATE DESC")
             If drow.Tables(0).Rows.Count > 0 Then
                 DisplayData4(drow)
             Else
@@ -622,7 +622,7 @@ Public Class frmDrugCheck
             MessageBox.Show("ไม่สามารถปรับปรุงได้ เนื่องจากยาและเวชภัณฑ์หมดแล้ว!!", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
-        dt = ClsBusiness.Lc_Business.SELECT_TABLE("DRUG_ID ", "d_drug_expire", " WHERE DRUG_ID = '" & tmpDIDSTD & "' AND LOT_NO = '" & tmpLot & "' ")
+        dt = ClsBusiness.Lc_Business.SELECT_TABLE("DRUG_ID ", "d_drug_expire", " WHERE DRUG_ID = '" & tmpDIDSTD & "' AND LOT_NO = '" & tmpLot & "' AND STATUS_AF = '1' ")
         If dt.Tables(0).Rows.Count > 0 Then
             ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("d_drug_withdraw", "USED = AMOUNT_ALL", " DRUG_ID = '" & tmpDIDSTD & "' AND LOT_NO = '" & tmpLot & "'")
             ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("d_drug_expire", "AMOUNT = '" & tmpUSED & "'", " DRUG_ID = '" & tmpDIDSTD & "' AND LOT_NO = '" & tmpLot & "'")
@@ -637,7 +637,7 @@ Public Class frmDrugCheck
             Label6.Text = "จำนวน 0 รายการ"
         End If
 
-        dta = ClsBusiness.Lc_Business.SELECT_TABLE("ROWID,AMOUNT,UNIT,D_UPDATE ", "d_drug_expire", " WHERE DRUG_ID = '" & tmpDIDSTD & "' AND LOT_NO = '" & tmpLot & "' ORDER BY D_UPDATE DESC")
+        dta = ClsBusiness.Lc_Business.SELECT_TABLE("ROWID,AMOUNT,UNIT,D_UPDATE ", "d_drug_expire", " WHERE DRUG_ID = '" & tmpDIDSTD & "' AND LOT_NO = '" & tmpLot & "' AND STATUS_AF = '1' ORDER BY D_UPDATE DESC")
         If dta.Tables(0).Rows.Count > 0 Then
             DisplayData4(dta)
         Else
@@ -708,7 +708,7 @@ Public Class frmDrugCheck
                 srID = dta.Tables(0).Rows(i)("WITHDRAW_NO")
                 sAmount = dta.Tables(0).Rows(i)("S_AMOUNT")
                 ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("d_drug_withdraw", "USED = '" & sAmount & "'", " DRUG_ID = '" & sDrugID & "' AND LOT_NO = '" & sLot & "' AND WITHDRAW_NO = '" & srID & "'")
-                dt = ClsBusiness.Lc_Business.SELECT_TABLE("DRUG_ID ", "d_drug_expire", " WHERE DRUG_ID = '" & sDrugID & "' AND LOT_NO = '" & sLot & "' ")
+                dt = ClsBusiness.Lc_Business.SELECT_TABLE("DRUG_ID ", "d_drug_expire", " WHERE DRUG_ID = '" & sDrugID & "' AND LOT_NO = '" & sLot & "' AND STATUS_AF = '1' ")
 
                 If dt.Tables(0).Rows.Count > 0 Then
                     ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("d_drug_withdraw", "USED = AMOUNT_ALL", " DRUG_ID = '" & sDrugID & "' AND LOT_NO = '" & sLot & "'")

@@ -76,9 +76,9 @@ Public Class frmDrugExpireDo
         ' Buddhist era, so the bounds match the Gregorian yyyyMMdd prefix of D_UPDATE. For
         ' example, 15 Mar 2567 becomes 25670315, then 2024 & 0315 = 20240315. Both ends are
         ' inclusive, and GROUP BY gives one row per lot of each drug.
-        ds = ClsBusiness.Lc_Business.SELECT_TABLE("DRUG_ID,DNAME,LOT_NO,DATE_EXPIRED,A.AMOUNT AS AMOUNT_ALL,UNIT_COST AS COST,UNIT_PRICE PRICE,A.UNIT,SUBSTR(A.D_UPDATE,1,8) AS DATE_SERV ", _
+        ds = ClsBusiness.Lc_Business.SELECT_TABLE("DRUG_ID,DNAME,LOT_NO,DATE_EXPIRED,SUM(A.AMOUNT) AS AMOUNT_ALL,SUM(A.AMOUNT * UNIT_COST) AS COST,SUM(A.AMOUNT * UNIT_PRICE) PRICE,A.UNIT,SUBSTR(A.D_UPDATE,1,8) AS DATE_SERV ", _
                 "d_drug_expire A JOIN l_drugprice B ON(A.DRUG_ID = B.DIDSTD)", " WHERE (SUBSTR(A.D_UPDATE,1,8) >= " & (DateTimePicker1.Value.ToString("yyyyMMdd").Substring(0, 4) - 543) & DateTimePicker1.Value.ToString("yyyyMMdd").Substring(4, 4) & _
-                " AND SUBSTR(A.D_UPDATE,1,8) <= " & (DateTimePicker2.Value.ToString("yyyyMMdd").Substring(0, 4) - 543) & DateTimePicker2.Value.ToString("yyyyMMdd").Substring(4, 4) & ")  " & _
+                " AND SUBSTR(A.D_UPDATE,1,8) <= " & (DateTimePicker2.Value.ToString("yyyyMMdd").Substring(0, 4) - 543) & DateTimePicker2.Value.ToString("yyyyMMdd").Substring(4, 4) & ") AND A.STATUS_AF = '1' " & _
                  condRitem & condStoreType & " GROUP BY LOT_NO,DRUG_ID ORDER BY DNAME")
 
         If (ds.Tables(0).Rows.Count > 0) Then
@@ -274,7 +274,6 @@ Public Class frmDrugExpireDo
 
             ' The totals are read back from the displayed text of column 7 (cost) and column 8
             ' (price). The "0.00" written for null values keeps these conversions from failing.
-            ' They add per-unit COST and PRICE, not multiplied by AMOUNT_ALL.
             sumPriceAll += ListView1.Items(J).SubItems(7).Text
             sumPayAll += ListView1.Items(J).SubItems(8).Text
 

@@ -620,8 +620,8 @@ Public Class frmDrugExpired
                     tmpDrugID = .SubItems(8).Text
                     tmpAmount = CInt(.SubItems(4).Text).ToString
                     tmpUnit = .SubItems(10).Text
-                    tmpCost = CDbl(.SubItems(6).Text).ToString("0.00")
-                    tmpPrice = CDbl(.SubItems(7).Text).ToString("0.00")
+                    tmpCost = (CDbl(.SubItems(6).Text) / CInt(tmpAmount)).ToString("0.00")
+                    tmpPrice = (CDbl(.SubItems(7).Text) / CInt(tmpAmount)).ToString("0.00")
                     tmpDateExpire = .SubItems(9).Text
                     tmpROWID = .SubItems(11).Text
                     tmpWITHDRAW_NO = .SubItems(12).Text
@@ -660,7 +660,7 @@ Public Class frmDrugExpired
             ' unless an outer-store row was clicked. STORE_TYPE is whatever the store list shows,
             ' even when CheckBox1 is unchecked.
             ClsBusinessEntity.Lc_BusinessEntity.Insertm_table("d_drug_expire (DRUG_ID,LOT_NO,DATE_EXPIRED,AMOUNT,UNIT,UNIT_COST,UNIT_PRICE,D_UPDATE,USER_REC,STATUS_AF,STORE_TYPE,WITHDRAW_NO)", "'" & SqlText(tmpDrugID) & "','" & tmpLotNo & "','" & SqlText(tmpDateExpire) & "','" & SqlText(tmpAmount) & "','" & SqlText(tmpUnit) & "','" & SqlText(tmpCost) & "','" & SqlText(tmpPrice) & "','" & SqlText(tmpDate) & "','" & SqlText(vUSERID) & "','1','" & SqlText(tmpCUP) & "','" & SqlText(tmpWITHDRAW_NO) & "'")
-            ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("d_drug_withdraw", " USED = AMOUNT_ALL,EXPIRED_AMOUNT = (AMOUNT_ALL - USED) ", " ROWID = '" & SqlText(tmpROWID) & "'")
+            ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("d_drug_withdraw", " EXPIRED_AMOUNT = (AMOUNT_ALL - USED),USED = AMOUNT_ALL ", " ROWID = '" & SqlText(tmpROWID) & "'")
             ' tmpAmount is inserted unquoted. It was produced by CInt in ListView1_Click, so it
             ' holds only an integer. For outer-store rows it is a sub-unit count.
             ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("d_drug_amount", " AMOUNT = AMOUNT - " & tmpAmount & " ", " DRUG_ID = '" & SqlText(tmpDrugID) & "'")

@@ -507,7 +507,7 @@ Public Class frmDrugOutTotal
         If MessageBox.Show("คุณต้องการยกเลิกการจำหน่ายยาใช่หรือไม่!!!", vProgram, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = vbYes Then
             datenow = CDbl(ClsBusiness.Lc_Business.MySQL_Sysdate().ToString.Substring(0, 4)) - 543 & ClsBusiness.Lc_Business.MySQL_Sysdate().ToString.Substring(4, 10)
             Call ClsBusinessEntity.Lc_BusinessEntity.Updatem_table(" d_drug_expire", "STATUS_AF = '0',USER_REC = '" & vUSERID & "',D_UPDATE = '" & datenow & "'", " ROWID = " & tmpROWIDexpire & "")
-            Call ClsBusinessEntity.Lc_BusinessEntity.Updatem_table(" d_drug_withdraw", " USED = USED - EXPIRED_AMOUNT,AMOUNT_ALL = AMOUNT_ALL + EXPIRED_AMOUNT,EXPIRED_AMOUNT = '0'", " IFNULL(EXPIRED_AMOUNT,0) > 0 AND DRUG_ID = '" & tmpDIDSTD & "' AND LOT_NO = '" & tmpLot & "'")
+            Call ClsBusinessEntity.Lc_BusinessEntity.Updatem_table(" d_drug_withdraw", " USED = USED - EXPIRED_AMOUNT,EXPIRED_AMOUNT = '0',DATA_LOCK = ''", " IFNULL(EXPIRED_AMOUNT,0) > 0 AND DRUG_ID = '" & tmpDIDSTD & "' AND LOT_NO = '" & tmpLot & "'")
 
             Call ListView1Action()
 

@@ -232,7 +232,9 @@ Partial Public Class frmDrugWithdraw
         txtPROVIDER3.Text = ""
         txtPROVIDER4.Text = ""
         Dim frm As frmSearchWithdrawNo = New frmSearchWithdrawNo
+        dDrugWithdraw = "1"
         frm.ShowDialog()
+        dDrugWithdraw = ""
 
         If dRegisNO <> "" Then
 

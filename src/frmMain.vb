@@ -106,6 +106,7 @@ Public Class frmMain
         {"Drug and supply stock", "frmRptDrugOut", "รายงานจำนวนยาและเวชภัณฑ์คงเหลือ (คลังยาภายนอก)"},
         {"Drug and supply stock", "frmRptDrugOutStock", "รายงานรายการและจำนวนเวชภัณฑ์ที่ยังไม่ได้ตัด stock"},
         {"Drug and supply stock", "frmRptDrugUsed", "รายงานการใช้ยาและเวชภัณฑ์"},
+        {"Drug and supply stock", "frmSearchWithdrawNo", "ลงรับยาและเวชภัณฑ์เข้าคลังยาภายนอก"},
         {"Reports and indicators", "frm1_op", "รายงานจำนวนผู้ป่วยนอกแยกรายสิทธิ"},
         {"Reports and indicators", "frm1_refer", "รายงานระบบรับ-ส่งต่อผู้ป่วยเพื่อรักษาต่อ"},
         {"Reports and indicators", "frmANC12Wks", "รายงานการฝากครรภ์ครั้งแรกอายุน้อยกว่า 12 สัปดาห์"},

@@ -23,7 +23,7 @@ Public Class frmSearchWithdrawNo
         If dDrugWithdraw = "1" Then '()จากหน้าจัดการการเบิกยา
             Call ShowData()
         Else
-            Call ShowData()
+            Call ShowData2()
         End If
         Cursor.Current = Cursors.Default
         Timer1.Enabled = False
@@ -49,6 +49,7 @@ Public Class frmSearchWithdrawNo
             Call DisplayData(ds) 'Show ลง ListView
             Me.Label14.Text = "จำนวน " + ds.Tables(0).Rows.Count.ToString("#,##0") + " รายการ"
         Else
+            ListView1.Items.Clear()
             Me.Label14.Text = "จำนวน 0 รายการ"
         End If
     End Sub
@@ -128,6 +129,15 @@ Public Class frmSearchWithdrawNo
     ''' </summary>
     Private Sub ListView1_Click(sender As Object, e As EventArgs) Handles ListView1.Click
         Dim i As Integer = 0
+        If dDrugWithdraw <> "1" Then
+            ' Opened from the menu, the list holds the withdrawals not yet received: the one picked is
+            ' taken into the outer store, its slip and lines marked received (STATUS_AF '2').
+            If ListView1.SelectedItems.Count > 0 AndAlso MessageBox.Show("ยืนยันการลงรับใบเบิกเลขที่ " & ListView1.SelectedItems(0).Text & " เข้าคลังยาภายนอกใช่หรือไม่?", vProgram, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+                DialogExec("UPDATE d_withdraw_no A LEFT JOIN d_drug_withdraw B ON(A.WITHDRAW_NO = B.WITHDRAW_NO) SET A.STATUS_AF = '2',B.STATUS_AF = '2' WHERE A.WITHDRAW_NO = @p0", ListView1.SelectedItems(0).Text)
+            End If
+            Call ShowData2()
+            Exit Sub
+        End If
         For i = 0 To ListView1.SelectedItems.Count - 1
             With ListView1.SelectedItems.Item(i)
                 dRegisNO = .SubItems(0).Text

@@ -24,12 +24,12 @@ Public Class DrugJobsTests
         dDrugStore = SignedInDrugStore
     End Sub
 
-    Private Shared Function Unique() As String
+    Friend Shared Function Unique() As String
         Return (DateTime.Now.Ticks Mod 10000000000L).ToString("0000000000")
     End Function
 
     ''' <summary>Runs a user's work on the modal dialog of type T once it shows.</summary>
-    Private Shared Sub OnDialog(Of T As Form)(ByVal work As Action(Of T))
+    Friend Shared Sub OnDialog(Of T As Form)(ByVal work As Action(Of T))
         Dim picker As New Timer With {.Interval = 100}
         AddHandler picker.Tick,
             Sub()
@@ -45,11 +45,11 @@ Public Class DrugJobsTests
         picker.Start()
     End Sub
 
-    Private Shared Sub Invoke(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+    Friend Shared Sub Invoke(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
         target.GetType().GetMethod(method, Flags).Invoke(target, New Object() {target, e})
     End Sub
 
-    Private Shared Sub WaitFor(ByVal done As Func(Of Boolean))
+    Friend Shared Sub WaitFor(ByVal done As Func(Of Boolean))
         Dim until As DateTime = DateTime.Now.AddSeconds(10)
         While Not done() AndAlso DateTime.Now < until
             Application.DoEvents()
@@ -1036,6 +1036,14 @@ Public Class DrugJobsTests
         Dim code As String = "X" & Unique()
         Db.Run("INSERT INTO l_drugprice (D_UPDATE,USER_REC,CHARGEITEM,DIDSTD,DNAME,UNIT,STATUS) VALUES ('20240101120000','admin','03',@p0,@p1,'001','1')", code, "ยาหมดอายุนอก" & code)
         Db.Run("INSERT INTO d_drug_withdraw (WITHDRAW_NO,DRUG_ID,LOT_NO,AMOUNT_ALL,USED,SUB_UNIT,UNIT_COST,UNIT_PRICE,DATE_EXPIRED,STATUS_AF) VALUES (@p0,@p0,@p1,'10','4','001','1','2','20240610','2')", code, "L" & code)
+        WriteOffInTheOuterStore(code)
+
+        Assert.Equal("6", Db.Scalar("SELECT AMOUNT FROM d_drug_expire WHERE DRUG_ID = @p0 AND LOT_NO = @p1", code, "L" & code))
+        Assert.Equal("10", Db.Scalar("SELECT USED FROM d_drug_withdraw WHERE DRUG_ID = @p0", code))
+    End Sub
+
+    ''' <summary>frmDrugExpired, the outer store: the drug's lot expiring in June 2024 is listed and written off.</summary>
+    Friend Shared Sub WriteOffInTheOuterStore(ByVal code As String)
         Dim f As New frmDrugExpired
         f.Show()
         f.RadioButton2.PerformClick()
@@ -1047,9 +1055,6 @@ Public Class DrugJobsTests
         Invoke(f, "ListView1_Click", EventArgs.Empty)
         f.cmdSave.PerformClick()
         f.Close()
-
-        Assert.Equal("6", Db.Scalar("SELECT AMOUNT FROM d_drug_expire WHERE DRUG_ID = @p0 AND LOT_NO = @p1", code, "L" & code))
-        Assert.Equal("10", Db.Scalar("SELECT USED FROM d_drug_withdraw WHERE DRUG_ID = @p0", code))
     End Sub
 
     ''' <summary>
