@@ -403,6 +403,11 @@ Public Class frmDataCancel
         cmdRestore.Enabled = True
     End Sub
 
+    ''' <summary>Mono's DataGridView raises no RowHeaderMouseClick: there a row header click comes as a MouseClick.</summary>
+    Private Sub DataGridView1_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
+        If DataGridView1.HitTest(e.X, e.Y).Type = DataGridViewHitTestType.RowHeader Then DataGridView1_RowHeaderMouseClick(sender, Nothing)
+    End Sub
+
     Private Sub cmdRestore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRestore.Click
         ' Nothing is changed unless the user answers Yes.
         If MessageBox.Show("ยืนยันการนำกลับข้อมูล? กด Yes หากต้องการนำกลับ กด No หากไม่ต้องการนำกลับ ", vProgram, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = System.Windows.Forms.DialogResult.Yes Then

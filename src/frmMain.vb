@@ -333,7 +333,14 @@ Public Class frmMain
         If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmMCHvisit" Then vMCH = "1"
         If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmPPgroup" Then ppspecialform = True
         If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmDrugOnlineCostDrugIn" Then vRxOnline = "0"
-        Dim f As Form = CType(Activator.CreateInstance(Type.GetType("FenvaTro." & CStr(CType(sender, ToolStripMenuItem).Tag), True, True)), Form)
+        Dim t As Type = Type.GetType("FenvaTro." & CStr(CType(sender, ToolStripMenuItem).Tag), True, True)
+        ' Mono implements no OleDb (see README): a screen that holds an OleDb connection (frmSend506's dBase files) can't
+        ' open here. Made, it would throw and leave a half-made connection whose finalizer ends the program.
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso t.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Any(Function(x) x.FieldType Is GetType(OleDb.OleDbConnection)) Then
+            MessageBox.Show("เปิดหน้าจอนี้บนเครื่องนี้ไม่ได้: ต้องใช้ OleDb (แฟ้ม dBase) ซึ่ง Mono ไม่มี", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End If
+        Dim f As Form = CType(Activator.CreateInstance(t), Form)
         f.Show()
     End Sub
 
