@@ -1020,6 +1020,7 @@ Partial Class frmHome
         Me.txtHOME_TYPE.Name = "txtHOME_TYPE"
         Me.txtHOME_TYPE.Size = New System.Drawing.Size(136, 25)
         Me.txtHOME_TYPE.TabIndex = 81
+        Me.txtHOME_TYPE.Text = "0"
         '
         'cboHTYPE
         '

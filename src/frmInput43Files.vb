@@ -276,10 +276,9 @@ Partial Public Class frmInput43Files
     ''' </summary>
     Dim tmpNow As String = MySQL_Sysdate.ToString.Substring(0, 4) - 543 & MySQL_Sysdate.ToString.Substring(4, 4)
     ''' <summary>
-    ''' Holds the same sysdate text unchanged, for comparisons that need the year as MySQL_Sysdate
-    ''' returns it.
+    ''' The same sysdate with all 14 digits, the year lowered by 543 as the stored dates hold it.
     ''' </summary>
-    Dim tmpNow2 As String = MySQL_Sysdate.ToString
+    Dim tmpNow2 As String = MySQL_Sysdate.ToString.Substring(0, 4) - 543 & MySQL_Sysdate.ToString.Substring(4, 10)
     ''' <summary>
     ''' One DataSet lives for the whole life of the form, so tables added by one report run are
     ''' still present for the next unless cleared.

@@ -271,7 +271,6 @@ Public Class frmMain
         {"Registry: people, homes, villages", "frmPersonOccupa", "รายงานประชากรจำแนกตามอาชีพ ศาสนา การศึกษา"},
         {"Registry: people, homes, villages", "frmPersonOut", "ตรวจสอบการรับบริการของประชากรนอกเขตรับผิดชอบ"},
         {"Registry: people, homes, villages", "frmPersonService", "ทะเบียนการรับบริการรายบุคคล"},
-        {"Registry: people, homes, villages", "frmVHVID", "รายชื่อ อสม."},
         {"Services and visits", "frmAppointEdit", "ข้อมูลการนัดหมาย"},
         {"Services and visits", "frmAppointGroup", "กำหนดกลุ่มการนัดหมาย"},
         {"Services and visits", "frmLabAppoint1", "รายงานการนัดตรวจทางห้องปฎิบัติการ"},
@@ -294,6 +293,19 @@ Public Class frmMain
         {"Other", "frmRptDental002", "รายงานสรุปจำนวนผุ้ได้รับการตรวจภาวะทันตสุขภาพ ในสถานศึกษา"},
         {"Other", "frmSchoolClass", "บันทึกข้อมูลนักเรียน  | กด F12 หากต้องการเริ่มต้นใหม่"}}
 
+    ' The Thai caption of each group named in Screens.
+    Private Shared ReadOnly GroupCaptions As New Dictionary(Of String, String) From {
+        {"Settings, setup and tools", "ตั้งค่าระบบและเครื่องมือ"},
+        {"Data exchange (43 files, claims, online)", "แลกเปลี่ยนข้อมูล (43 แฟ้ม เบิกจ่าย ออนไลน์)"},
+        {"Accounting and bills", "บัญชีและการเงิน"},
+        {"Drug and supply stock", "คลังยาและเวชภัณฑ์"},
+        {"Reports and indicators", "รายงานและตัวชี้วัด"},
+        {"Maternal and child health", "อนามัยแม่และเด็ก"},
+        {"Chronic disease, NCD and community care", "โรคเรื้อรัง NCD และงานในชุมชน"},
+        {"Registry: people, homes, villages", "ทะเบียนบุคคล บ้าน หมู่บ้าน"},
+        {"Services and visits", "การให้บริการ"},
+        {"Other", "อื่นๆ"}}
+
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = vProgram
         ToolStripStatusLabel3.Text = "หน่วยบริการ : " & vHname & " (" & vHcode & ") | ชื่อผู้ใช้งาน : คุณ" & vNAME_USER
@@ -302,10 +314,10 @@ Public Class frmMain
             If Type.GetType("FenvaTro." & Screens(i, 1), False, True) Is Nothing Then Continue For
             Dim grp As ToolStripMenuItem = Nothing
             For Each m As ToolStripMenuItem In MenuStrip1.Items
-                If m.Text = Screens(i, 0) Then grp = m
+                If m.Text = GroupCaptions(Screens(i, 0)) Then grp = m
             Next
             If grp Is Nothing Then
-                grp = New ToolStripMenuItem(Screens(i, 0))
+                grp = New ToolStripMenuItem(GroupCaptions(Screens(i, 0)))
                 MenuStrip1.Items.Add(grp)
             End If
             Dim item As New ToolStripMenuItem(If(Screens(i, 2) = "", Screens(i, 1), Screens(i, 2)))
@@ -333,6 +345,8 @@ Public Class frmMain
         If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmMCHvisit" Then vMCH = "1"
         If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmPPgroup" Then ppspecialform = True
         If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmDrugOnlineCostDrugIn" Then vRxOnline = "0"
+        ' The screening entry opened here is a new one: no queue entry (qSEQ, left by the last save) is handed.
+        If CStr(CType(sender, ToolStripMenuItem).Tag) = "frmPersonIllness" Then qSEQ = ""
         Dim f As Form = CType(Activator.CreateInstance(Type.GetType("FenvaTro." & CStr(CType(sender, ToolStripMenuItem).Tag), True, True)), Form)
         f.Show()
     End Sub

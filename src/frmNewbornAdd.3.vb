@@ -306,7 +306,7 @@ Partial Public Class frmNewbornAdd
                 txtBIRTH.Text = Nothing
             End If
             If Not IsDBNull(Rs.Tables(0).Rows(0)("MOTHER")) Then
-                txtMCID.Text = Rs.Tables(0).Rows(0)("MOTHER").ToString
+                txtMCID.Text = Decode(Rs.Tables(0).Rows(0)("MOTHER")).ToString
                 ' The mother's CID is looked up to find her PID. The birth-record group is enabled
                 ' only when a PID comes back.
                 If txtMCID.Text.Replace("_", "") <> "" Then
@@ -467,8 +467,9 @@ Partial Public Class frmNewbornAdd
             End If
         Else
             ' With no saved record, cmdOnline is shown and every birth field and option is cleared
-            ' for a new entry.
+            ' for a new entry, which the save inserts.
             cmdOnline.Visible = True
+            tmpAdd = True
 
             txtGRAVIDA.Text = "0"
             txtGA.Text = "0"

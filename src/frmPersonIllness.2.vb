@@ -82,6 +82,12 @@ Partial Public Class frmPersonIllness
         End If
 
         tmpPID = qPid
+        ' Opened from the menu with no person: the person search picks one and hands back its CID in pROWID.
+        If tmpPID = "" And qSEQ = "" Then
+            Dim fSearch As New frmSearchPerson
+            fSearch.ShowDialog()
+            If pROWID <> "" Then tmpPID = Lc_Business.SELECT_PID_CID(pROWID) : pROWID = ""
+        End If
         If qSEQ <> "" Then
             SearchQueue()
             cmdLAB.Enabled = True

@@ -18,19 +18,19 @@ Public Class RegistryJobsTests
         Faults.Clear()
     End Sub
 
-    Private Shared Function Open(ByVal name As String) As Form
+    Friend Shared Function Open(ByVal name As String) As Form
         Dim frm As Form = CType(Activator.CreateInstance(GetType(frmLogin).Assembly.GetType("FenvaTro." & name)), Form)
         frm.Show()
         Application.DoEvents()
         Return frm
     End Function
 
-    Private Shared Function Ctl(Of T As Control)(ByVal frm As Form, ByVal name As String) As T
+    Friend Shared Function Ctl(Of T As Control)(ByVal frm As Form, ByVal name As String) As T
         Return CType(frm.GetType().GetProperty(name, Flags).GetValue(frm), T)
     End Function
 
     ''' <summary>Lets the screen's timers and queued events run for a while, as the idle program does.</summary>
-    Private Shared Sub Idle(Optional ByVal ms As Integer = 800)
+    Friend Shared Sub Idle(Optional ByVal ms As Integer = 800)
         Dim until As Date = Now.AddMilliseconds(ms)
         While Now < until
             Application.DoEvents()
@@ -38,7 +38,7 @@ Public Class RegistryJobsTests
         End While
     End Sub
 
-    Private Shared Sub Area()
+    Friend Shared Sub Area()
         Db.Run("DELETE FROM l_area WHERE PROVINCE_ID = '10' AND AMPHUR_ID = '01' AND TAMBOL_ID = '01' AND VILLAGE = '07'")
         Db.Run("INSERT INTO l_area (VILLAGE,TAMBOL_ID,AMPHUR_ID,PROVINCE_ID,STATUS_AF,VILLANAME) VALUES ('07','01','01','10','1','บ้านทดลอง')")
         Db.Run("DELETE FROM l_cat WHERE PROVINCE_ID = '10' AND AMPHUR_ID = '01' AND TAMBOL_ID = '01'")
@@ -101,7 +101,7 @@ Public Class RegistryJobsTests
         frm.Close()
     End Sub
     ''' <summary>Runs act on the dialog named name once the caller has it open.</summary>
-    Private Shared Sub WhenOpen(ByVal name As String, ByVal act As Action(Of Form))
+    Friend Shared Sub WhenOpen(ByVal name As String, ByVal act As Action(Of Form))
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick,
             Sub()
