@@ -279,13 +279,13 @@ Partial Public Class frmExport43
                                                                               "GROUP BY PID,SEQ,DATE_SERV,CLINIC,DIDSTD")
 
                 ElseIf strTable = "m_labfu" Then
-                    dsExpViewData = ClsBusiness.Lc_Business.Select_EXPORT_TEXT(str_table, strTable, "WHERE STATUS_AF = '1' AND LAB_CODE IN(SELECT LAB_CODE FROM l_labprice WHERE IFNULL(SEND43,'') = '1')  AND IFNULL(SEQ,'') <> ''  ")
+                    dsExpViewData = ClsBusiness.Lc_Business.Select_EXPORT_TEXT(str_table, strTable & " A", "WHERE STATUS_AF = '1' AND LAB_CODE IN(SELECT LAB_CODE FROM l_labprice WHERE IFNULL(SEND43,'') = '1')  AND IFNULL(SEQ,'') <> ''  ")
 
 
                 ElseIf strTable = "m_appointment" Then
                     ' Appointments under "New" are chosen by the date range plus STATUS_AF <> '8',
                     ' not by STATUS_AF = '1'.
-                    dsExpViewData = ClsBusiness.Lc_Business.Select_EXPORT_TEXT(str_table, strTable, " WHERE SUBSTR(APTYPE,1,1) <> 'X' AND ((" & d_export & " >= " & (CDbl(DateTimePicker1.Value.ToString("yyyyMMdd").Substring(0, 4)) - 543) & DateTimePicker1.Value.ToString("yyyyMMdd").Substring(4, 4) & _
+                    dsExpViewData = ClsBusiness.Lc_Business.Select_EXPORT_TEXT(str_table, strTable & " A", " WHERE SUBSTR(APTYPE,1,1) <> 'X' AND ((" & d_export & " >= " & (CDbl(DateTimePicker1.Value.ToString("yyyyMMdd").Substring(0, 4)) - 543) & DateTimePicker1.Value.ToString("yyyyMMdd").Substring(4, 4) & _
                                               " AND " & d_export & " <= " & (CDbl(DateTimePicker2.Value.ToString("yyyyMMdd").Substring(0, 4)) - 543) & DateTimePicker2.Value.ToString("yyyyMMdd").Substring(4, 4) & _
                                               ") OR (D_UPDATE >= " & (CDbl(DateTimePicker1.Value.ToString("yyyyMMdd").Substring(0, 4)) - 543) & DateTimePicker1.Value.ToString("yyyyMMdd").Substring(4, 4) & _
                                                "000000 AND D_UPDATE <= " & (CDbl(DateTimePicker2.Value.ToString("yyyyMMdd").Substring(0, 4)) - 543) & DateTimePicker2.Value.ToString("yyyyMMdd").Substring(4, 4) & _

@@ -198,8 +198,8 @@ Public Class HandOffJobsTests
         frm.Close()
     End Sub
 
-    ''' <summary>The 43-file export (frmExport43, every record) of the ticked files; returns the zip.</summary>
-    Private Shared Function Export43(ByVal ParamArray files() As String) As String
+    ''' <summary>The 43-file export (frmExport43) of the ticked files, with the records the named option picks; returns the zip.</summary>
+    Private Shared Function Export43(ByVal pick As String, ByVal ParamArray files() As String) As String
         Db.Run("DELETE FROM m_provider WHERE PROVIDER = 'EXP19'")
         Db.Run("INSERT INTO m_provider (HOSPCODE,PROVIDER,CID,NAME,LNAME,STATUS_AF) VALUES (@p0,'EXP19','3100100000019','ผู้ส่ง','ข้อมูล','1')", vHcode)
         Dim dir As String = Path.Combine(Path.GetTempPath(), "exp43_19_" & Date.Now.Ticks)
@@ -209,7 +209,7 @@ Public Class HandOffJobsTests
         vPROVIDER_ID = "EXP19"
         Dim ex As New frmExport43
         ex.Show()
-        ex.optAll.Checked = True
+        Ctl(Of RadioButton)(ex, pick).Checked = True
         ex.TextBox1.Text = dir
         ex.cmdPrepare.PerformClick()
         For Each itm As ListViewItem In ex.ListView1.Items
@@ -224,7 +224,7 @@ Public Class HandOffJobsTests
     ''' <summary>frmInput43Files: the import of a 43-file zip shows in the upload list dated today, in this Buddhist-era year.</summary>
     <Fact>
     Public Sub UploadListDatesTheImportInThisYear()
-        Dim zip As String = Export43("PROVIDER")
+        Dim zip As String = Export43("optAll", "PROVIDER")
         Dim imp As New frmInput43Files
         imp.Show()
         imp.txtFilename.Text = zip
@@ -234,22 +234,28 @@ Public Class HandOffJobsTests
         imp.Close()
     End Sub
 
-    ''' <summary>frmExport43: the APPOINTMENT and LABFU files of the zip hold the appointments and lab results on file.</summary>
+    ''' <summary>
+    ''' frmExport43: the APPOINTMENT and LABFU files of the zip hold today's appointments and lab results on
+    ''' file, whether every record (optAll) or only the new ones (optNew) are sent.
+    ''' </summary>
     <Fact>
     Public Sub Export43ZipHoldsTheAppointmentsAndLabResults()
+        Dim today As String = Date.Today.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
         Person("993501", "0", "นัดตรวจ")
-        Db.Run("DELETE FROM m_appointment WHERE PID = '993501'")
-        Db.Run("INSERT INTO m_appointment (HOSPCODE,PID,SEQ,CLINIC,DATE_SERV,APDATE,APTYPE,PROVIDER,D_UPDATE,STATUS_AF) VALUES (@p0,'993501','25690099350101','00100','20261201','20261220','001','EXP19','20261201100000','1')", vHcode)
         Db.Run("DELETE FROM l_labprice WHERE LAB_CODE = 'T19'")
         Db.Run("INSERT INTO l_labprice (LAB_CODE,LABFU_CODE,LAB_DESC,SEND43,STATUS) VALUES ('T19','0531002','น้ำตาลในเลือด','1','1')")
-        Db.Run("DELETE FROM m_labfu WHERE PID = '993501'")
-        Db.Run("INSERT INTO m_labfu (HOSPCODE,PID,SEQ,DATE_SERV,LABTEST,LABRESULT,D_UPDATE,STATUS_AF,LAB_CODE) VALUES (@p0,'993501','25690099350101','20261201','0531002','98','20261201100000','1','T19')", vHcode)
-        Dim zip As String = Export43("APPOINTMENT", "LABFU")
-        Dim dir As String = Path.Combine(Path.GetDirectoryName(zip), "open")
-        ClsUnzip.unzip.ExtractArchive(zip, dir)
-        Dim lines = Function(file As String) System.IO.File.ReadAllLines(Directory.GetFiles(dir, file, SearchOption.AllDirectories).Single())
-        Assert.Contains(vHcode & "|993501||25690099350101|20261201|00100|20261220|001||EXP19|20261201100000", lines("APPOINTMENT.txt"))
-        Assert.Contains(vHcode & "|993501|25690099350101|20261201|0531002|98|20261201100000", lines("LABFU.txt"))
+        For Each pick As String In {"optAll", "optNew"}
+            Db.Run("DELETE FROM m_appointment WHERE PID = '993501'")
+            Db.Run("INSERT INTO m_appointment (HOSPCODE,PID,SEQ,CLINIC,DATE_SERV,APDATE,APTYPE,PROVIDER,D_UPDATE,STATUS_AF) VALUES (@p0,'993501','25690099350101','00100',@p1,'20270110','001','EXP19','20261201100000','1')", vHcode, today)
+            Db.Run("DELETE FROM m_labfu WHERE PID = '993501'")
+            Db.Run("INSERT INTO m_labfu (HOSPCODE,PID,SEQ,DATE_SERV,LABTEST,LABRESULT,D_UPDATE,STATUS_AF,LAB_CODE) VALUES (@p0,'993501','25690099350101',@p1,'0531002','98','20261201100000','1','T19')", vHcode, today)
+            Dim zip As String = Export43(pick, "APPOINTMENT", "LABFU")
+            Dim dir As String = Path.Combine(Path.GetDirectoryName(zip), "open")
+            ClsUnzip.unzip.ExtractArchive(zip, dir)
+            Dim lines = Function(file As String) System.IO.File.ReadAllLines(Directory.GetFiles(dir, file, SearchOption.AllDirectories).Single())
+            Assert.Contains(vHcode & "|993501||25690099350101|" & today & "|00100|20270110|001||EXP19|20261201100000", lines("APPOINTMENT.txt"))
+            Assert.Contains(vHcode & "|993501|25690099350101|" & today & "|0531002|98|20261201100000", lines("LABFU.txt"))
+        Next
     End Sub
 
     ''' <summary>The main menu's groups are captioned in Thai, as every other caption of the program.</summary>
