@@ -20,10 +20,10 @@ Public Class frmSearchWithdrawNo
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         Timer1.Interval = 100
         Cursor.Current = Cursors.WaitCursor
-        If dDrugWithdraw = "1" Then '()จากหน้าจัดการการเบิกยา
+        If dDrugWithdraw <> "2" Then '()จากหน้าจัดการการเบิกยา
             Call ShowData()
-        Else
-            Call ShowData()
+        Else '()จากหน้าบันทึกการรับยา (frmDrugInput)
+            Call ShowDataIn()
         End If
         Cursor.Current = Cursors.Default
         Timer1.Enabled = False
@@ -52,6 +52,22 @@ Public Class frmSearchWithdrawNo
             Me.Label14.Text = "จำนวน 0 รายการ"
         End If
     End Sub
+    ''' <summary>
+    ''' The receipts into the inner store, for frmDrugInput, newest first in the same columns: the
+    ''' number, the document number, the type, the date received and the sender; a confirmed one is
+    ''' green.
+    ''' </summary>
+    Private Sub ShowDataIn()
+        Dim headers() As String = {"เลขที่ลงรับ", "เลขที่ใบลงรับ", "ประเภทการรับ", "วันที่รับ", "รับจาก"}
+        For i As Integer = 0 To headers.Length - 1
+            ListView1.Columns(i).Text = headers(i)
+        Next
+        Dim ds As DataSet = ClsDataAccess.Query(ClsDataAccess.Conn(), "SELECT A.REGIS_NO AS WITHDRAW_NO,MAX(B.PAPER_NO) AS PAPER_NO,IFNULL(ELT(MAX(B.TYPE_IN),'รับจาก CUP/ซื้อเอง','รับจากการยืม','รับจากการคืน'),'') AS TYPE_OUT," &
+                                                "A.DATE_IN AS DATE_OUT,IFNULL(A.RECEIVE_FROM,'') AS PROVIDER,IF(IFNULL(A.STAFF,'') = '','1','2') AS STATUS_AF " &
+                                                "FROM d_input_no A LEFT JOIN d_drug_in B ON(A.REGIS_NO = B.REGIS_NO) GROUP BY A.REGIS_NO ORDER BY DATE_OUT DESC,A.ROWID DESC")
+        Call DisplayData(ds)
+        Me.Label14.Text = "จำนวน " + ds.Tables(0).Rows.Count.ToString("#,##0") + " รายการ"
+    End Sub
     Private Sub DisplayData(ByVal ds As DataSet)
         Try
 
@@ -74,7 +90,9 @@ Public Class frmSearchWithdrawNo
                     item.SubItems.Add("")
                 End If
 
-                If Not IsDBNull(dr("TYPE_OUT")) Then
+                If dDrugWithdraw = "2" Then
+                    item.SubItems.Add(dr("TYPE_OUT")) 'ประเภทการรับ
+                ElseIf Not IsDBNull(dr("TYPE_OUT")) Then
                     If dr("TYPE_OUT") = "1" Then
                         item.SubItems.Add("เข้าคลังยาภายนอก") 'คอลัมม์ที่ 2 ประเภทการเบิก
                     ElseIf dr("TYPE_OUT") = "2" Then
@@ -98,7 +116,9 @@ Public Class frmSearchWithdrawNo
                     item.SubItems.Add("")
                 End If
 
-                If Not IsDBNull(dr("PROVIDER")) Then
+                If dDrugWithdraw = "2" Then
+                    item.SubItems.Add(dr("PROVIDER")) 'รับจาก
+                ElseIf Not IsDBNull(dr("PROVIDER")) Then
                     ' This makes one provider name lookup per row.
                     item.SubItems.Add(Lc_Business.SELECT_NAME_PROVIDER(dr("PROVIDER"))) 'คอลัมม์ที่ 4 ผู้เบิก
                 Else
