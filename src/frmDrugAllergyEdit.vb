@@ -1090,4 +1090,14 @@ Public Class frmDrugAllergyEdit
         If value Is Nothing OrElse IsDBNull(value) Then Return ""
         Return value.ToString().Replace("\", "\\").Replace("'", "''")
     End Function
+
+    ''' <summary>As on frmDrugAllergy: the allergy picked in the list is marked deleted (STATUS_AF '8').</summary>
+    Private Sub cmdDelDrug_Click(sender As Object, e As System.EventArgs) Handles cmdDelDrug.Click
+        If MessageBox.Show("ยืนยันการลบข้อมูล? กด Yes หากต้องการลบ กด No หากไม่ต้องการลบ ", vProgram, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.No Then Exit Sub
+        Dim DT As String = (ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(0, 4) - 543) & ClsBusiness.Lc_Business.MySQL_Sysdate.ToString.Substring(4, 10)
+        ClsDataAccess.Execute(ClsDataAccess.Conn(), "UPDATE m_drugallergy SET STATUS_AF = '8',D_UPDATE = @p0,USER_REC = @p1 WHERE ROWID = @p2", DT, vUSERID, tmpROWID)
+        ClearDataDrug()
+        ShowData()
+    End Sub
+
 End Class

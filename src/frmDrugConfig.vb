@@ -704,4 +704,19 @@ Public Class frmDrugConfig
         Cursor.Current = Cursors.Default
         MessageBox.Show("ปรับปรุงข้อมูลเรียบร้อยแล้ว", vProgram, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Sub
+
+    ''' <summary>
+    ''' Opens the dosage instructions (frmDrugDose) on the drug picked in the list, as frmDrugConfig2's
+    ''' button does; dD_ID holds its 24-digit code meanwhile.
+    ''' </summary>
+    Private Sub cmdUSED_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUSED.Click
+        dD_ID = ""
+        For Each lvi As ListViewItem In ListView1.SelectedItems
+            dD_ID = lvi.SubItems(2).Text
+        Next
+        Dim f As New frmDrugDose
+        f.ShowDialog()
+        dD_ID = ""
+    End Sub
+
 End Class

@@ -356,4 +356,8 @@ Public Class frmDrugOnlineDIDSTD
     End Sub
 
 
+    Private Sub cmdSearch_Click(sender As Object, e As EventArgs) Handles cmdSearch.Click
+        SearchData()
+    End Sub
+
 End Class

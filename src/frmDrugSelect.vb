@@ -731,4 +731,14 @@ Public Class frmDrugSelect
         tmpSQL = " AND (DNAME NOT REGEXP '^[A-z]') "
         Call SearchDrug2()
     End Sub
+
+    ''' <summary>Picks the item selected in the open tab's list, as a double-click on it does.</summary>
+    Private Sub cmdRxHx_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRxHx.Click
+        Select Case TabControl1.SelectedIndex
+            Case 0 : ListView1_DoubleClick(ListView1, e)
+            Case 1 : ListView2_DoubleClick(ListView2, e)
+            Case Else : ListView3_DoubleClick(ListView3, e)
+        End Select
+    End Sub
+
 End Class

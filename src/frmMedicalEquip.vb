@@ -405,4 +405,21 @@ Public Class frmMedicalEquip
         If value Is Nothing OrElse IsDBNull(value) Then Return ""
         Return MySql.Data.MySqlClient.MySqlHelper.EscapeString(value.ToString)
     End Function
+
+    ''' <summary>Prints the listed items with their codes, as frmDrugConfig prints its list (Report2.rdlc).</summary>
+    Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
+        Dim dt As New DataTable
+        For Each c As String In New String() {"DIDSTD", "DNAME", "HNAME"}
+            dt.Columns.Add(c, GetType(String))
+        Next
+        For Each li As ListViewItem In ListView1.Items
+            dt.Rows.Add(li.SubItems(3).Text, li.SubItems(5).Text, vHname)
+        Next
+        Dim rptH As New frmReportView
+        rptH.ReportViewer1.LocalReport.ReportPath = Application.StartupPath & "\Reports\Report2.rdlc"
+        rptH.ReportViewer1.LocalReport.DataSources.Add(New Microsoft.Reporting.WinForms.ReportDataSource("DataSet1", dt))
+        ' With strForTest "1" the report is prepared but not shown.
+        If ClsLicense.strForTest <> "1" Then rptH.ShowDialog()
+    End Sub
+
 End Class

@@ -511,7 +511,7 @@ Public Class frmMotherAndChild
     End Sub
 
 
-    Private Sub cmdPrenatal_Click(sender As Object, e As EventArgs) Handles cmdPrenatal.Click
+    Private Sub cmdPrenatal_Click(sender As Object, e As EventArgs) Handles cmdPrenatal.Click, picPrenatal.Click
         Dim ds As DataSet
         If opt1.Checked Or opt2.Checked Or opt3.Checked Or opt5.Checked Then
             ds = ClsBusiness.Lc_Business.SELECT_TABLE("*", "m_prenatal", " WHERE STATUS_AF <> '8' AND PID = '" & SqlValue(pPID) & "' AND GRAVIDA = '" & SqlValue(sGRAVIDA) & "' ")
@@ -533,7 +533,7 @@ Public Class frmMotherAndChild
         ChkPRENATAL()
     End Sub
 
-    Private Sub cmdANC_Click(sender As Object, e As EventArgs) Handles cmdANC.Click
+    Private Sub cmdANC_Click(sender As Object, e As EventArgs) Handles cmdANC.Click, picANC.Click
         Dim ds As DataSet
         If opt1.Checked Or opt2.Checked Or opt3.Checked Or opt5.Checked Then
             ' IFNULL maps a missing GRAVIDA to "0", which fails the check below. A missing LMP
@@ -572,7 +572,7 @@ Public Class frmMotherAndChild
         f2.ShowDialog()
     End Sub
 
-    Private Sub cmdLabor_Click(sender As Object, e As EventArgs) Handles cmdLabor.Click
+    Private Sub cmdLabor_Click(sender As Object, e As EventArgs) Handles cmdLabor.Click, picLABOR.Click
         Dim ds As DataSet
         If opt1.Checked Or opt2.Checked Or opt3.Checked Or opt5.Checked Then
             ds = ClsBusiness.Lc_Business.SELECT_TABLE("IFNULL(A.LMP,'') AS LMP,IFNULL(A.GRAVIDA,'0') AS GRAVIDA", "m_prenatal A", " WHERE STATUS_AF <> '8' AND PID = '" & SqlValue(pPID) & "' AND GRAVIDA = '" & SqlValue(sGRAVIDA) & "' ")
@@ -603,7 +603,7 @@ Public Class frmMotherAndChild
         f2.ShowDialog()
     End Sub
 
-    Private Sub cmdNewborn_Click(sender As Object, e As EventArgs) Handles cmdNewborn.Click
+    Private Sub cmdNewborn_Click(sender As Object, e As EventArgs) Handles cmdNewborn.Click, picNewborn.Click
         Dim ds As DataSet
         ' ไม่จำเป็นต้อง Add PID ไป อีกรอบ เพราะ หน้าแบบนี้มี PID อยู่ละ สามารถ Query ไปเลย
         If opt4.Checked = True Then
@@ -700,7 +700,7 @@ Public Class frmMotherAndChild
         f2.ShowDialog()
     End Sub
 
-    Private Sub cmoPosnatal_Click(sender As Object, e As EventArgs) Handles cmoPosnatal.Click
+    Private Sub cmoPosnatal_Click(sender As Object, e As EventArgs) Handles cmoPosnatal.Click, picPostnatal.Click
         Dim ds As DataSet
         If opt1.Checked Or opt2.Checked Or opt3.Checked Or opt5.Checked Then
             ds = ClsBusiness.Lc_Business.SELECT_TABLE("*", "m_labor", " WHERE STATUS_AF <> '8' AND PID = '" & SqlValue(pPID) & "' AND GRAVIDA = '" & SqlValue(sGRAVIDA) & "' ")
@@ -720,7 +720,7 @@ Public Class frmMotherAndChild
         End If
     End Sub
 
-    Private Sub cmdNBcare_Click(sender As Object, e As EventArgs) Handles cmdNBcare.Click
+    Private Sub cmdNBcare_Click(sender As Object, e As EventArgs) Handles cmdNBcare.Click, picNewborecare.Click
         Dim ds As DataSet
         If opt1.Checked Or opt2.Checked Or opt3.Checked Or opt5.Checked Then
             ' หาคนคลอด จาก ครรภ์

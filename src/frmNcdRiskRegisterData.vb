@@ -896,4 +896,14 @@ Public Class frmNcdRiskRegisterData
         frm.ShowDialog()
     End Sub
 
+
+    ''' <summary>As on frmChronic: the person picked by house (frmSearchPersonFromHome leaves pPID) is found as a typed PID is.</summary>
+    Private Sub cmdSearhFromHome_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearhFromHome.Click
+        Dim fChoice As New frmSearchPersonFromHome
+        fChoice.ShowDialog()
+        If pPID = "" Then Exit Sub
+        txtPID.Text = pPID
+        txtPID_KeyDown(txtPID, New KeyEventArgs(Keys.Enter))
+    End Sub
+
 End Class

@@ -74,4 +74,16 @@ Partial Public Class frmNcdScreenPPEdit
     ''' </summary>
     Dim CurrentReportDataSource As Object = New Microsoft.Reporting.WinForms.ReportDataSource
     Dim dsRpt As New DataSet
+
+    ''' <summary>The screening place picked in frmHospSearch, shown with its name.</summary>
+    Private Sub cmdHospDeath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHospDeath.Click
+        vTmpHcode = ""
+        Dim frm As New frmHospSearch
+        frm.ShowDialog()
+        If vTmpHcode = "" Then Exit Sub
+        txtSCREENPLACE.Text = vTmpHcode
+        vTmpHcode = ""
+        lblSCREENPLACE.Text = ClsBusiness.Lc_Business.SELECT_NAME_HOSPITAL(txtSCREENPLACE.Text)
+    End Sub
+
 End Class

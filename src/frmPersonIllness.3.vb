@@ -494,4 +494,17 @@ Partial Public Class frmPersonIllness
 
     End Sub
 
+
+    ''' <summary>As on frmQueueService: the refer-in details open in frmRerferIn; a kept referral makes the visit type 3.</summary>
+    Private Sub editRefer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles editRefer.Click
+        Dim nFormAdd As New frmRerferIn
+        nFormAdd.ShowDialog()
+        chkREFERIN.Checked = sREFERIN
+        editRefer.Visible = sREFERIN
+        If sREFERIN Then
+            txtTYPEIN.Text = "3"
+            cboTYPEIN.SelectedValue = "3"
+        End If
+    End Sub
+
 End Class

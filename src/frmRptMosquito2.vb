@@ -530,4 +530,11 @@ Public Class frmRptMosquito2
             frmShowRpt.ShowDialog()
         End If
     End Sub
+
+    ''' <summary>The survey's map, as frmRptMosquito's GIS button opens it.</summary>
+    Private Sub cmdGIS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGIS.Click
+        Dim frm As New frmRptMosquitoGIS
+        frm.ShowDialog()
+    End Sub
+
 End Class
