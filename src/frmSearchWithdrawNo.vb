@@ -58,6 +58,7 @@ Public Class frmSearchWithdrawNo
     ''' green.
     ''' </summary>
     Private Sub ShowDataIn()
+        Me.Text = "ค้นหาข้อมูลการรับยาและเวชภัณฑ์"
         Dim headers() As String = {"เลขที่ลงรับ", "เลขที่ใบลงรับ", "ประเภทการรับ", "วันที่รับ", "รับจาก"}
         For i As Integer = 0 To headers.Length - 1
             ListView1.Columns(i).Text = headers(i)
