@@ -37,10 +37,10 @@ Public Class LookupListsJobsTests
     ''' </summary>
     <Fact>
     Public Sub PersonIsRegisteredFromTheLists()
-        ' Villages are a long national list that the unit loads itself; its own village is entered here.
+        ' Villages are a long national list that the unit loads itself; its village and a house are entered here.
         Db.Run("INSERT INTO l_area (VILLAGE,TAMBOL_ID,AMPHUR_ID,PROVINCE_ID,STATUS_AF,VILLANAME) VALUES ('07','01','01','10','1','บ้านทดลอง')")
         Db.Run("INSERT INTO l_cat (TAMBOL_ID,TAMBOL_NAME,PROVINCE_ID,AMPHUR_ID,PROVINCE_NAME,AMPHUR_NAME) VALUES ('01','ทดลอง','10','01','กรุงเทพมหานคร','พระนคร')")
-        Db.Run("INSERT INTO m_home (HOSPCODE,HID,HOUSE,VILLAGE,TAMBON,AMPUR,CHANGWAT,STATUS,STATUS_AF,D_UPDATE) VALUES (@p0,'16','16/1','07','01','01','10','1','1','20240115093000')", vHcode)
+        Db.Run("INSERT INTO m_home (HOSPCODE,HID,HOUSE,VILLAGE,TAMBON,AMPUR,CHANGWAT,HOUSETYPE,STATUS,STATUS_AF,D_UPDATE) VALUES (@p0,'16','16/1','07','01','01','10','1','1','1','20240115093000')", vHcode)
         Dim frm As Form = Shown(New frmHome)
         Ctl(Of TextBox)(frm, "txtHouseSearch").Text = "16/1"
         Ctl(Of Button)(frm, "cmdSearch1").PerformClick()
@@ -68,7 +68,7 @@ Public Class LookupListsJobsTests
         t.Start()
         Ctl(Of Button)(frm, "cmdAddPerson").PerformClick()
         Assert.Contains("บันทึกข้อมูลเรียบร้อยแล้ว", Dialogs.Shown)
-        Assert.Equal("16|003|1|2|099|1", Db.Scalar("SELECT CONCAT_WS('|',HID,PRENAME,SEX,MSTATUS,NATION,TYPEAREA) FROM m_person WHERE CID = @p0", ModEnCrypt.Encode("1100000016016")))
+        Assert.Equal("16/1|003|1|2|099|1", Db.Scalar("SELECT CONCAT_WS('|',B.HOUSE,PRENAME,SEX,MSTATUS,NATION,TYPEAREA) FROM m_person A JOIN m_home B USING (HID) WHERE CID = @p0", ModEnCrypt.Encode("1100000016016")))
         frm.Close()
     End Sub
 

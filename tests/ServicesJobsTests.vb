@@ -632,7 +632,7 @@ Public Class ServicesJobsTests
 
         Dim label As String = Reported(frm).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("FIELD1"))).First(Function(t) t.Contains("สมหมาย"))
         Assert.Contains("HN ", label)
-        Assert.Contains("เก็บตัวอย่างโดย หมอ ทดลอง", label)
+        Assert.Contains("เก็บตัวอย่างโดย นายหมอ ทดลอง", label)
         Assert.True(Faults.Count = 0 AndAlso Dialogs.Shown.Count = 0, String.Join(" | ", Dialogs.Shown) & String.Join(" | ", Faults))
         frm.Close()
     End Sub
@@ -869,7 +869,7 @@ Public Class ServicesJobsTests
         Dim cert As DataTable = Printing(frm, "cmdMedCer")
         Assert.True(cert.Rows.Count = 1, String.Join(" | ", Dialogs.Shown) & String.Join(" | ", Faults))
         Assert.Equal("   ไข้หวัด", cert.Rows(0)("FIELD7"))
-        Assert.Contains("ได้ทำการตรวจรักษา สมหมาย", CStr(cert.Rows(0)("FIELD4")))
+        Assert.Contains("ได้ทำการตรวจรักษา นายสมหมาย", CStr(cert.Rows(0)("FIELD4")))
         Assert.True(Faults.Count = 0, String.Join(" | ", Faults))
         frm.Close()
     End Sub
