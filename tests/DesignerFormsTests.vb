@@ -23,8 +23,6 @@ Public Class DesignerFormsTests
     <Fact>
     Public Sub ProviderDeleteMarksTheRowAndDropsItFromTheList()
         Assert.True(ClsDataAccess.Lc_DataAcc.getDB_Conn())
-        Db.Run("INSERT INTO l_prename (PRENAME_CODE,PRENAME,SEX) VALUES ('003','นาย','1')")
-        Db.Run("INSERT INTO l_providertype (PROVIDER_CODE,PROVIDER_DESC,STATUS) VALUES ('01','แพทย์','1')")
         Dim rowid As String
         Using cmd As New MySqlCommand("INSERT INTO m_provider (HOSPCODE,PROVIDER,CID,NAME,LNAME,STATUS_AF,STATUS,USER_REC,PRENAME,REGISTERNO,PROVIDERTYPE,D_UPDATE,SEX,BIRTH,STARTDATE,OUTDATE,MOVEFROM,MOVETO,USER_STATUS,COUNCIL,POSITION) VALUES (@p0,@p1,@p2,@p3,@p4,'1','1','admin','','','','20240101000000','1','','','','','','','',''); SELECT LAST_INSERT_ID();", ClsDataAccess.G_ConnMDB_MySql)
             cmd.Parameters.AddWithValue("@p0", vHcode)

@@ -182,8 +182,6 @@ Public Class ExamJobsTests
         Provider()
         Db.Run("DELETE FROM l_ppspecial WHERE PPSPECIAL_CODE IN ('1B52','1B600','1B601')")
         Db.Run("INSERT INTO l_ppspecial (PPSPECIAL_CODE,PPSPECIAL_DESC,STATUS) VALUES ('1B52','ไม่สูบบุหรี่','1'),('1B600','ไม่ดื่มสุรา','1'),('1B601','ดื่มสุรา','1')")
-        Db.Run("DELETE FROM l_bstest")
-        Db.Run("INSERT INTO l_bstest (BSTEST_CODE,BSTEST_DESC,STATUS) VALUES ('1','FPG','1'),('2','PG','1')")
     End Sub
 
     ''' <summary>The values frmService's NCD button sets before it opens the screening.</summary>

@@ -60,8 +60,6 @@ Public Class PersonJobsTests
         Dim changwat As String = hid.Substring(0, 2)
         Db.Run("DELETE FROM l_cat WHERE PROVINCE_ID = @p0", changwat)
         Db.Run("INSERT INTO l_cat (TAMBOL_ID,TAMBOL_NAME,PROVINCE_ID,AMPHUR_ID,PROVINCE_NAME,AMPHUR_NAME) VALUES ('01','ทดสอบ',@p0,'01','จังหวัดทดสอบ','เมืองทดสอบ')", changwat)
-        Db.Run("DELETE FROM l_prename WHERE PRENAME_CODE IN ('003','004')")
-        Db.Run("INSERT INTO l_prename (PRENAME_CODE,PRENAME,SEX) VALUES ('003','นาย','1'),('004','นางสาว','2')")
         Db.Run("DELETE FROM m_home WHERE HID = @p0", hid)
         Db.Run("INSERT INTO m_home (HOSPCODE,HID,HOUSE,VILLAGE,TAMBON,AMPUR,CHANGWAT,STATUS,STATUS_AF,D_UPDATE) VALUES (@p0,@p1,@p2,'03','01','01',@p3,'1','1','20240115093000')", vHcode, hid, house, changwat)
         Db.Run("DELETE FROM m_person WHERE HID = @p0", hid)

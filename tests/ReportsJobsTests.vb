@@ -265,8 +265,6 @@ Public Class ReportsJobsTests
         Visit("880701", "S880701", "20060410", "J00")
         Icd10("J00", "หวัดธรรมดา")
         Db.Run("UPDATE l_icd10 SET GROUP21 = '10' WHERE CODE = 'J00'")
-        Db.Run("DELETE FROM l_icd_grp21 WHERE ICD_GROUP = '10'")
-        Db.Run("INSERT INTO l_icd_grp21 (ICD_GROUP,ICD,DESC_R) VALUES ('10','J00-J99','โรคระบบหายใจ')")
         Area()
         Dim f = Open(Of frmRpt504)()
         Range(f, New Date(2006, 4, 1), New Date(2006, 4, 30))
