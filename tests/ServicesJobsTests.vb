@@ -632,7 +632,7 @@ Public Class ServicesJobsTests
 
         Dim label As String = Reported(frm).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("FIELD1"))).First(Function(t) t.Contains("สมหมาย"))
         Assert.Contains("HN ", label)
-        Assert.Contains("เก็บตัวอย่างโดย หมอ ทดลอง", label)
+        Assert.Contains("เก็บตัวอย่างโดย นายหมอ ทดลอง", label)
         Assert.True(Faults.Count = 0 AndAlso Dialogs.Shown.Count = 0, String.Join(" | ", Dialogs.Shown) & String.Join(" | ", Faults))
         frm.Close()
     End Sub
@@ -824,8 +824,6 @@ Public Class ServicesJobsTests
     Public Sub DoctorReferralTakesOnlyAKnownHospital()
         Person("990466", "1100000990466")
         Lookups()
-        Db.Run("DELETE FROM l_typeout WHERE TYPEOUT_CODE = '3'")
-        Db.Run("INSERT INTO l_typeout (TYPEOUT_CODE,TYPEOUT_DESC) VALUES ('3','ส่งต่อ')")
         Db.Run("DELETE FROM l_hospitals WHERE HOSPCODE IN ('10666','99999')")
         Db.Run("INSERT INTO l_hospitals (HOSPCODE,HOSPNAME,STATUS) VALUES ('10666','โรงพยาบาลทดลอง','1')")
         Dim frm As Form = Open("frmServiceDoctor")
@@ -869,7 +867,7 @@ Public Class ServicesJobsTests
         Dim cert As DataTable = Printing(frm, "cmdMedCer")
         Assert.True(cert.Rows.Count = 1, String.Join(" | ", Dialogs.Shown) & String.Join(" | ", Faults))
         Assert.Equal("   ไข้หวัด", cert.Rows(0)("FIELD7"))
-        Assert.Contains("ได้ทำการตรวจรักษา สมหมาย", CStr(cert.Rows(0)("FIELD4")))
+        Assert.Contains("ได้ทำการตรวจรักษา นายสมหมาย", CStr(cert.Rows(0)("FIELD4")))
         Assert.True(Faults.Count = 0, String.Join(" | ", Faults))
         frm.Close()
     End Sub
@@ -1009,8 +1007,6 @@ Public Class ServicesJobsTests
     Public Sub Doctor2TakesTheReferOutUnitFromTheSearch()
         Person("990473", "1100000990473")
         Lookups()
-        Db.Run("DELETE FROM l_typeout WHERE TYPEOUT_CODE = '3'")
-        Db.Run("INSERT INTO l_typeout (TYPEOUT_CODE,TYPEOUT_DESC) VALUES ('3','ส่งต่อ')")
         Db.Run("DELETE FROM l_hospitals WHERE HOSPCODE = '10667'")
         Db.Run("INSERT INTO l_hospitals (HOSPCODE,HOSPNAME,STATUS) VALUES ('10667','โรงพยาบาลปลายทาง','1')")
         Queued("25679900000473", "990473")
