@@ -303,7 +303,7 @@ Public Class ClsBusiness
 
     ''' <summary>The council registration number of the provider who served a visit.</summary>
     Public Shared Function SELECT_NAME_PROVIDER_NO_CHI(ByVal seq As String) As String
-        Return FirstValue("SELECT B.REGISTERNO FROM m_service A JOIN m_provider B ON(A.PROVIDER = B.PROVIDER) WHERE A.SEQ = @p0", seq)
+        Return FirstValue("SELECT B.REGISTERNO FROM m_diagnosis_opd A JOIN m_provider B ON(A.PROVIDER = B.PROVIDER) WHERE A.SEQ = @p0 ORDER BY A.DIAGTYPE", seq)
     End Function
 
     Public Shared Function SELECT_NAME_USERID(ByVal userId As String) As String
@@ -473,7 +473,7 @@ Public Class ClsBusiness
     End Function
 
     Public Shared Function SELECT_NAME_BANK(ByVal id As String) As String
-        Return FirstValue("SELECT BANK_NAME FROM acc_bank WHERE ROWID = @p0", id)
+        Return FirstValue("SELECT CONCAT(BANK,' (',BANK_NO,')') FROM acc_bank WHERE ROWID = @p0", id)
     End Function
 
     Public Shared Function SELECT_NAME_STORE_TYPE(ByVal id As String) As String
@@ -481,7 +481,7 @@ Public Class ClsBusiness
     End Function
 
     Public Shared Function SELECT_NAME_SSS_STATION(ByVal code As String) As String
-        Return FirstValue("SELECT STATION_NAME FROM l_sso_station WHERE STATION_ID = @p0", code)
+        Return FirstValue("SELECT HMAIN FROM l_sso_station WHERE STATION = @p0", code)
     End Function
 
     Public Shared Function SELECT_NAME_ERRORCODE(ByVal code As String) As String

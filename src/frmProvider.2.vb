@@ -91,8 +91,8 @@ Partial Public Class frmProvider
                 txtMoveTo.Text = tblProvider.Tables(0).Rows(0)("MOVETO").ToString
                 lblHospName2.Text = ClsBusiness.Lc_Business.SELECT_NAME_HOSPITAL(txtMoveTo.Text)
             End If
-            ' chkUser is offered only when USER_STATUS is null.
-            If Not IsDBNull(tblProvider.Tables(0).Rows(0)("USER_STATUS")) Then
+            ' chkUser is offered only while USER_STATUS is empty (a new provider is saved with '').
+            If tblProvider.Tables(0).Rows(0)("USER_STATUS").ToString <> "" Then
                 chkUser.Visible = False
             Else
                 chkUser.Visible = True
