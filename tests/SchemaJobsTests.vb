@@ -132,6 +132,43 @@ Public Class SchemaJobsTests
         Assert.True("3100100000177" = Db.Scalar("SELECT CID FROM m_provider WHERE PROVIDER = 'SCH01'"), Told())
     End Sub
 
+    ''' <summary>
+    ''' A child's nutrition record goes out in the NUTRITION file and, lost here, comes back through the import, whose
+    ''' copy from tmp_nutrition lists the columns of m_nutrition in their order.
+    ''' </summary>
+    <Fact>
+    Public Sub NutritionComesBackThroughExportAndImport()
+        Dim pid As String = "N" & Unique()
+        Db.Run("INSERT INTO m_person (HOSPCODE,PID,HID,CID,SEX,BIRTH,TYPEAREA,DISCHARGE,STATUS_AF,D_UPDATE) VALUES ('10999',@p0,'',@p1,'2','20230101','1','9','1','20240101000000')", pid, ModEnCrypt.Encode("1100000017055"))
+        Db.Run("INSERT INTO m_nutrition (HOSPCODE,PID,SEQ,DATE_SERV,NUTRITIONPLACE,WEIGHT,HEIGHT,PROVIDER,D_UPDATE,STATUS_AF) VALUES ('10999',@p0,'1','20240110','10999','9.5','75','SCH01','20240110100000','1')", pid)
+        Dim zip As String = Exported("PERSON", "NUTRITION")
+        Db.Run("DELETE FROM m_nutrition WHERE PID = @p0", pid)
+        Imported(zip).Close()
+        Assert.True("9.5|75" = Db.Scalar("SELECT CONCAT_WS('|',WEIGHT,HEIGHT) FROM m_nutrition WHERE PID = @p0", pid), Told())
+    End Sub
+
+    ''' <summary>
+    ''' With the import's option to merge charges (chkCHARGE), two lines of one charge item of a visit come back as one
+    ''' line with the sums: the merging copy lists the columns of m_charge_opd in their order.
+    ''' </summary>
+    <Fact>
+    Public Sub MergedChargesComeBackThroughExportAndImport()
+        Dim pid As String = "M" & Unique()
+        Db.Run("INSERT INTO m_person (HOSPCODE,PID,HID,CID,SEX,BIRTH,TYPEAREA,DISCHARGE,STATUS_AF,D_UPDATE) VALUES ('10999',@p0,'',@p1,'1','19700101','1','9','1','20240101000000')", pid, ModEnCrypt.Encode("1100000017066"))
+        Db.Run("INSERT INTO m_service (HOSPCODE,PID,SEQ,DATE_SERV,TIME_SERV,D_UPDATE,STATUS_AF) VALUES ('10999',@p0,@p0,'20240110','093000','20240110100000','1')", pid)
+        Db.Run("INSERT INTO m_charge_opd (HOSPCODE,PID,SEQ,DATE_SERV,CLINIC,CHARGEITEM,CHARGELIST,QUANTITY,INSTYPE,COST,PRICE,PAYPRICE,D_UPDATE,STATUS_AF) VALUES " &
+               "('10999',@p0,@p0,'20240110','00100','01','000001','1','UCS','10.00','50.00','0.00','20240110100000','1'),('10999',@p0,@p0,'20240110','00100','01','000002','2','UCS','20.00','70.00','0.00','20240110100000','1')", pid)
+        Dim zip As String = Exported("PERSON", "SERVICE", "CHARGE_OPD")
+        Db.Run("DELETE FROM m_charge_opd WHERE PID = @p0", pid)
+        Dim imp As New frmInput43Files
+        imp.Show()
+        imp.chkCHARGE.Checked = True
+        imp.txtFilename.Text = zip
+        imp.cmdImport.PerformClick()
+        imp.Close()
+        Assert.True("3|120.00" = Db.Scalar("SELECT GROUP_CONCAT(CONCAT_WS('|',QUANTITY,PRICE)) FROM m_charge_opd WHERE PID = @p0", pid), Told())
+    End Sub
+
     ''' <summary>The import's Check step (cmdCheck of frmInput43Files) goes through every file of an import without an error box.</summary>
     <Fact>
     Public Sub ImportCheckStepShowsNoError()
