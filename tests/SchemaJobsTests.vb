@@ -96,14 +96,27 @@ Public Class SchemaJobsTests
         Return Directory.GetFiles(ex.TextBox1.Text, "*.zip", SearchOption.AllDirectories).Single()
     End Function
 
-    ''' <summary>The 43-file import (frmInput43Files) of a zip, left open for its next step.</summary>
-    Private Shared Function Imported(ByVal zip As String) As frmInput43Files
+    ''' <summary>The 43-file import (frmInput43Files) of a zip, with or without its option to merge charges, left open for its next step.</summary>
+    Private Shared Function Imported(ByVal zip As String, Optional ByVal mergeCharges As Boolean = False) As frmInput43Files
         Dim imp As New frmInput43Files
         imp.Show()
+        imp.chkCHARGE.Checked = mergeCharges
         imp.txtFilename.Text = zip
         imp.cmdImport.PerformClick()
         Return imp
     End Function
+
+    ''' <summary>A person of the unit without a home, as the registry screens leave one.</summary>
+    Private Shared Sub PersonOnFile(ByVal pid As String, ByVal cid As String, ByVal birth As String)
+        Db.Run("INSERT INTO m_person (HOSPCODE,PID,HID,CID,SEX,BIRTH,TYPEAREA,DISCHARGE,STATUS_AF,D_UPDATE) VALUES ('10999',@p0,'',@p1,'2',@p2,'1','9','1','20240101000000')", pid, ModEnCrypt.Encode(cid), birth)
+    End Sub
+
+    ''' <summary>Rows of a person that went out in the 43 files named, lost here and read back from the zip.</summary>
+    Private Shared Sub LostAndImported(ByVal table As String, ByVal pid As String, ByVal mergeCharges As Boolean, ByVal ParamArray files() As String)
+        Dim zip As String = Exported(files)
+        Db.Run("DELETE FROM " & table & " WHERE PID = @p0", pid)
+        Imported(zip, mergeCharges).Close()
+    End Sub
 
     ''' <summary>frmExport43: a house on file goes out in the HOME file (send_home takes m_home's rows column for column).</summary>
     <Fact>
@@ -139,11 +152,9 @@ Public Class SchemaJobsTests
     <Fact>
     Public Sub NutritionComesBackThroughExportAndImport()
         Dim pid As String = "N" & Unique()
-        Db.Run("INSERT INTO m_person (HOSPCODE,PID,HID,CID,SEX,BIRTH,TYPEAREA,DISCHARGE,STATUS_AF,D_UPDATE) VALUES ('10999',@p0,'',@p1,'2','20230101','1','9','1','20240101000000')", pid, ModEnCrypt.Encode("1100000017055"))
+        PersonOnFile(pid, "1100000017055", "20230101")
         Db.Run("INSERT INTO m_nutrition (HOSPCODE,PID,SEQ,DATE_SERV,NUTRITIONPLACE,WEIGHT,HEIGHT,PROVIDER,D_UPDATE,STATUS_AF) VALUES ('10999',@p0,'1','20240110','10999','9.5','75','SCH01','20240110100000','1')", pid)
-        Dim zip As String = Exported("PERSON", "NUTRITION")
-        Db.Run("DELETE FROM m_nutrition WHERE PID = @p0", pid)
-        Imported(zip).Close()
+        LostAndImported("m_nutrition", pid, False, "PERSON", "NUTRITION")
         Assert.True("9.5|75" = Db.Scalar("SELECT CONCAT_WS('|',WEIGHT,HEIGHT) FROM m_nutrition WHERE PID = @p0", pid), Told())
     End Sub
 
@@ -154,18 +165,11 @@ Public Class SchemaJobsTests
     <Fact>
     Public Sub MergedChargesComeBackThroughExportAndImport()
         Dim pid As String = "M" & Unique()
-        Db.Run("INSERT INTO m_person (HOSPCODE,PID,HID,CID,SEX,BIRTH,TYPEAREA,DISCHARGE,STATUS_AF,D_UPDATE) VALUES ('10999',@p0,'',@p1,'1','19700101','1','9','1','20240101000000')", pid, ModEnCrypt.Encode("1100000017066"))
+        PersonOnFile(pid, "1100000017066", "19700101")
         Db.Run("INSERT INTO m_service (HOSPCODE,PID,SEQ,DATE_SERV,TIME_SERV,D_UPDATE,STATUS_AF) VALUES ('10999',@p0,@p0,'20240110','093000','20240110100000','1')", pid)
         Db.Run("INSERT INTO m_charge_opd (HOSPCODE,PID,SEQ,DATE_SERV,CLINIC,CHARGEITEM,CHARGELIST,QUANTITY,INSTYPE,COST,PRICE,PAYPRICE,D_UPDATE,STATUS_AF) VALUES " &
                "('10999',@p0,@p0,'20240110','00100','01','000001','1','UCS','10.00','50.00','0.00','20240110100000','1'),('10999',@p0,@p0,'20240110','00100','01','000002','2','UCS','20.00','70.00','0.00','20240110100000','1')", pid)
-        Dim zip As String = Exported("PERSON", "SERVICE", "CHARGE_OPD")
-        Db.Run("DELETE FROM m_charge_opd WHERE PID = @p0", pid)
-        Dim imp As New frmInput43Files
-        imp.Show()
-        imp.chkCHARGE.Checked = True
-        imp.txtFilename.Text = zip
-        imp.cmdImport.PerformClick()
-        imp.Close()
+        LostAndImported("m_charge_opd", pid, True, "PERSON", "SERVICE", "CHARGE_OPD")
         Assert.True("3|120.00" = Db.Scalar("SELECT GROUP_CONCAT(CONCAT_WS('|',QUANTITY,PRICE)) FROM m_charge_opd WHERE PID = @p0", pid), Told())
     End Sub
 
