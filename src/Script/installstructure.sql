@@ -5,6 +5,8 @@
 -- AMOUNT and WITHDRAWAL (d_drug_in) are numbers, as the lot queries compare them.
 -- Each tmp_ table has the columns of its m_ table in the same order: the 43-file import copies rows with SELECT *;
 -- a tmp_ table's ROWID has no key and stays empty, so the copied rows take new numbers.
+-- A send_ table has the columns of its m_ table in the same order too (the export copies with SELECT *), and
+-- m_nutrition, m_charge_opd and m_charge_ipd have those that the import's grouped copies select, in that order.
 
 CREATE TABLE IF NOT EXISTS `acc_bank` (
   `ROWID` INT NOT NULL AUTO_INCREMENT,
