@@ -221,6 +221,27 @@ Public Class SchemaJobsTests
     End Sub
 
     ''' <summary>
+    ''' frmSurvillancePP: a diagnosis typed in is shown with its report-506 code and its syndrome from the surveillance
+    ''' lookups, without an error box.
+    ''' </summary>
+    <Fact>
+    Public Sub SurveillanceShowsTheDiseaseCodeAndSyndrome()
+        Db.Run("DELETE FROM l_surveillance WHERE CODE = 'A09'")
+        Db.Run("INSERT INTO l_surveillance (CODE,STATUS,AGEMAX,CODE506,SYNDROME) VALUES ('A09','1','200','02','01')")
+        Db.Run("DELETE FROM l_syndrome WHERE SYNDROME_CODE = '01'")
+        Db.Run("INSERT INTO l_syndrome (SYNDROME_CODE,SYNDROME_DESC) VALUES ('01','อุจจาระร่วง')")
+        Dialogs.Answering("OK")
+        Dim f As New frmSurvillancePP
+        f.Show()
+        f.txtPDX.Text = "A09"
+        f.GetType().GetMethod("CheckData", Flags).Invoke(f, Nothing)
+        Dim shown As String() = {f.lblCODE506.Text, f.lblSYNDROME.Text, f.lblSYNDROME_DESC.Text}
+        f.Close()
+        Assert.Equal({"02", "01", "อุจจาระร่วง"}, shown)
+        Assert.Empty(Dialogs.Shown)
+    End Sub
+
+    ''' <summary>
     ''' frmSendDataToChi: with a social-security station picked, the claims are sent to the folder typed and the list
     ''' shows the file just sent, under that station and its main hospital.
     ''' </summary>
