@@ -32,6 +32,10 @@ Public Module Db
     ''' <summary>Each test class starts on a fresh his43, so one class's rows can't change another's results.</summary>
     Public Sub Ready()
         Dim caller As Type = New Diagnostics.StackFrame(1).GetMethod().DeclaringType
+        ' The last test's forms are finalized here, while nothing draws: libgdiplus's font cache isn't safe against a
+        ' finalizer that frees fonts while the test thread uses them.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         If caller IsNot ReadyFor Then Installed = False
         ReadyFor = caller
         If Not Installed Then Install()

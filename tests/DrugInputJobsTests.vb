@@ -345,6 +345,8 @@ Public Class DrugInputJobsTests
     Public Sub ReferralOfTheVisitOpensForEditing()
         Dim opened As Boolean = False
         OnDialog(Of frmRerferIn)(Sub(d) opened = True)
+        ' Opened with no person, the screen first offers its person search: closed here.
+        OnDialog(Of frmSearchPerson)(Sub(d) d.Close())
         Dim f As New frmPersonIllness
         f.Show()
         Invoke(f, "editRefer_Click", EventArgs.Empty)
