@@ -315,7 +315,7 @@ Public Class frmDrugOutOverStock
                 'Update
                 ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("d_drug_withdraw", "USED = '" & nAmount & "'", " DRUG_ID = '" & nDrugid & "' AND LOT_NO = '" & nLot & "' AND WITHDRAW_NO = '" & nWithdrawNo & "'")
 
-                Dim objDS2 As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("DRUG_ID ", "d_drug_expire", " WHERE DRUG_ID = '" & nDrugid & "' AND LOT_NO = '" & nLot & "' ")
+                Dim objDS2 As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("DRUG_ID ", "d_drug_expire", " WHERE DRUG_ID = '" & nDrugid & "' AND LOT_NO = '" & nLot & "' AND STATUS_AF = '1' ")
                 If objDS2.Tables(0).Rows.Count > 0 Then
                     ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("d_drug_withdraw", "USED = AMOUNT_ALL", " DRUG_ID = '" & nDrugid & "' AND LOT_NO = '" & nLot & "'")
                 End If
@@ -361,7 +361,7 @@ Public Class frmDrugOutOverStock
                 'Update
                 ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("d_drug_withdraw", "USED = '" & nAmount & "'", " DRUG_ID = '" & nDrugid & "' AND LOT_NO = '" & nLot & "' AND WITHDRAW_NO = '" & nWithdrawNo & "'")
 
-                Dim objDS2 As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("DRUG_ID ", "d_drug_expire", " WHERE DRUG_ID = '" & nDrugid & "' AND LOT_NO = '" & nLot & "' ")
+                Dim objDS2 As DataSet = ClsBusiness.Lc_Business.SELECT_TABLE("DRUG_ID ", "d_drug_expire", " WHERE DRUG_ID = '" & nDrugid & "' AND LOT_NO = '" & nLot & "' AND STATUS_AF = '1' ")
                 If objDS2.Tables(0).Rows.Count > 0 Then
                     ClsBusinessEntity.Lc_BusinessEntity.Updatem_table("d_drug_withdraw", "USED = AMOUNT_ALL", " DRUG_ID = '" & nDrugid & "' AND LOT_NO = '" & nLot & "'")
                 End If

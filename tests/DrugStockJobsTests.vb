@@ -9,7 +9,7 @@ Public Class DrugStockJobsTests
     End Sub
 
     ''' <summary>Selects the row whose column holds the text and runs the list's click as a user's click does.</summary>
-    Private Shared Sub Pick(ByVal f As Form, ByVal list As ListView, ByVal column As Integer, ByVal text As String, ByVal handler As String)
+    Friend Shared Sub Pick(ByVal f As Form, ByVal list As ListView, ByVal column As Integer, ByVal text As String, ByVal handler As String)
         DrugJobsTests.WaitFor(Function() list.Items.Cast(Of ListViewItem).Any(Function(x) x.SubItems(column).Text = text))
         list.Items.Cast(Of ListViewItem).First(Function(x) x.SubItems(column).Text = text).Selected = True
         DrugJobsTests.Invoke(f, handler, EventArgs.Empty)
@@ -19,12 +19,17 @@ Public Class DrugStockJobsTests
     ''' A drug and a slip (as frmDrugWithdraw writes it) issuing a lot of 200 units at 100.00 cost and
     ''' 200.00 price to the outer store, with the status given; 15 of it dispensed on a visit.
     ''' </summary>
-    Private Shared Sub IssuedLot(ByVal code As String, ByVal status As String, Optional ByVal used As String = "15")
+    Friend Shared Sub IssuedLot(ByVal code As String, ByVal status As String, Optional ByVal used As String = "15")
         Db.Run("INSERT INTO l_drugprice (D_UPDATE,USER_REC,CHARGEITEM,DIDSTD,DNAME,UNIT,STATUS) VALUES ('20240101120000','admin','03',@p0,@p1,'001','1')", code, "ยา" & code)
         Db.Run("INSERT INTO d_withdraw_no (HOSPCODE,WITHDRAW_NO,PAPER_NO,DATE_OUT,TYPE_OUT,PROVIDER,REMARK,STATUS_AF,STORE_TYPE) VALUES ('10999',@p0,@p0,'20240101','1','admin','',@p1,'1')", code, status)
         Db.Run("INSERT INTO d_drug_withdraw (WITHDRAW_NO,DRUG_ID,LOT_NO,WITHDRAW,UNIT,AMOUNT_UNIT,AMOUNT_ALL,USED,REAL_USED,EXPIRED_AMOUNT,SUB_UNIT,UNIT_COST,UNIT_PRICE,DATE_EXPIRED,STATUS_AF,STORE_TYPE,REMAIN) " &
                "VALUES (@p0,@p0,@p1,'20','001','10','200',@p2,'15','0','001','100','200','20240610',@p3,'1','0')", code, "L" & code, used, status)
         Db.Run("INSERT INTO m_drug_opd (HOSPCODE,PID,SEQ,DATE_SERV,DIDSTD,DNAME,AMOUNT,UNIT,LOT_NO,WITHDRAW_NO,STATUS_AF,DRUGCOST) VALUES ('10999','1',@p0,'20240105',@p1,'x','15','001',@p2,@p1,'1','1.00')", "7" & DrugJobsTests.Unique(), code, "L" & code)
+    End Sub
+
+    ''' <summary>A write-off of the 185 left of the lot, made at the time given and cancelled in frmDrugOutTotal.</summary>
+    Friend Shared Sub CancelledWriteOff(ByVal code As String, ByVal made As String)
+        Db.Run("INSERT INTO d_drug_expire (DRUG_ID,LOT_NO,DATE_EXPIRED,AMOUNT,UNIT,UNIT_COST,UNIT_PRICE,D_UPDATE,USER_REC,STATUS_AF,STORE_TYPE,WITHDRAW_NO) VALUES (@p0,@p1,'20240610','185','001','100','200',@p2,'admin','0','1',@p0)", code, "L" & code, made)
     End Sub
 
     Private Shared Function Lot(ByVal code As String) As String()
@@ -127,7 +132,7 @@ Public Class DrugStockJobsTests
     Public Sub UseOfALotWithACancelledWriteOffFollowsTheDispensing()
         Dim code As String = "D" & DrugJobsTests.Unique()
         IssuedLot(code, "2", "10")
-        Db.Run("INSERT INTO d_drug_expire (DRUG_ID,LOT_NO,DATE_EXPIRED,AMOUNT,UNIT,UNIT_COST,UNIT_PRICE,D_UPDATE,USER_REC,STATUS_AF,STORE_TYPE,WITHDRAW_NO) VALUES (@p0,@p1,'20240610','185','001','100','200','20240701120000','admin','0','1',@p0)", code, "L" & code)
+        CancelledWriteOff(code, "20240701120000")
         Dim f As New frmDrugCheck
         f.Show()
         f.Button4.PerformClick()
@@ -144,7 +149,7 @@ Public Class DrugStockJobsTests
     Public Sub WriteOffsShowTheirValue()
         Dim code As String = "E" & DrugJobsTests.Unique()
         IssuedLot(code, "2")
-        Db.Run("INSERT INTO d_drug_expire (DRUG_ID,LOT_NO,DATE_EXPIRED,AMOUNT,UNIT,UNIT_COST,UNIT_PRICE,D_UPDATE,USER_REC,STATUS_AF,STORE_TYPE,WITHDRAW_NO) VALUES (@p0,@p1,'20240610','185','001','100','200',@p2,'admin','0','1',@p0)", code, "L" & code, DateTime.Today.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & "080000")
+        CancelledWriteOff(code, DateTime.Today.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & "080000")
         DrugJobsTests.WriteOffInTheOuterStore(code)
         Dim f As New frmDrugExpireDo
         f.Show()
