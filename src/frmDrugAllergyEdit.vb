@@ -125,6 +125,7 @@ Public Class frmDrugAllergyEdit
         ' parsed unchanged. Its year is kept as is here, while saving takes 543 off, so the box
         ' holds the same era as a loaded row.
         txtDATERECORD.Text = Date.ParseExact(ClsBusiness.Lc_Business.MySQL_Sysdate().ToString.Substring(0, 4) & ClsBusiness.Lc_Business.MySQL_Sysdate().ToString.Substring(4, 10), "yyyyMMddHHmmss", Globalization.CultureInfo.CurrentCulture).ToString("dd/MM/yyyy")
+        Call ShowData()
         ' The MyData connection test runs from the timer, so it starts after Load has finished
         ' rather than holding Load up.
         Timer1.Enabled = True

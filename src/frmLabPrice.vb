@@ -471,6 +471,7 @@ Public Class frmLabPrice
         lLabType = "1"
         Dim frm As New frmLABedit
         frm.ShowDialog()
+        lLabCode = ""
         ShowData()
     End Sub
 
@@ -479,6 +480,7 @@ Public Class frmLabPrice
         lLabType = "2"
         Dim frm As New frmLABedit
         frm.ShowDialog()
+        lLabCode = ""
         ShowData()
     End Sub
 
