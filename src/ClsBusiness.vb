@@ -291,9 +291,9 @@ Public Class ClsBusiness
         Return FirstValue("SELECT PROVIDER_DESC FROM l_providertype WHERE PROVIDER_CODE = @p0", code)
     End Function
 
-    ''' <summary>The name of the provider who served a visit (m_service.PROVIDER).</summary>
+    ''' <summary>The name of the provider who served a visit (the provider of its first diagnosis).</summary>
     Public Shared Function SELECT_NAME_PROVIDER_NO(ByVal seq As String) As String
-        Return SELECT_NAME_PROVIDER(FirstValue("SELECT PROVIDER FROM m_service WHERE SEQ = @p0", seq))
+        Return SELECT_NAME_PROVIDER_NO2(seq)
     End Function
 
     ''' <summary>The name of the provider of the visit's first diagnosis (m_diagnosis_opd.PROVIDER).</summary>

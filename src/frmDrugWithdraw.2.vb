@@ -66,9 +66,7 @@ Partial Public Class frmDrugWithdraw
                     tmpRegis_no = "00001"
                 End If
 
-                ' The server year plus 543 gives the Buddhist-era year shown on the form. For
-                ' example, 2000 is shown as 2543.
-                txtDATE_OUT.Text = (Date.ParseExact(CDbl(ClsBusiness.Lc_Business.MySQL_Sysdate().ToString.Substring(0, 4)) + 543 & ClsBusiness.Lc_Business.MySQL_Sysdate().ToString.Substring(4, 10), "yyyyMMddHHmmss", Globalization.CultureInfo.CurrentCulture)).ToString("dd/MM/yyyy")
+                txtDATE_OUT.Text = (Date.ParseExact(CDbl(ClsBusiness.Lc_Business.MySQL_Sysdate().ToString.Substring(0, 4)) & ClsBusiness.Lc_Business.MySQL_Sysdate().ToString.Substring(4, 10), "yyyyMMddHHmmss", Globalization.CultureInfo.CurrentCulture)).ToString("dd/MM/yyyy")
 
                 lblRegNO.Text = tmpRegis_no
                 txtRegNo.Text = tmpRegis_no
