@@ -1,4 +1,6 @@
 Imports System.Reflection
+' The drug screens' test helpers (Unique, OnDialog, Invoke, WaitFor).
+Imports FenvaTro.Tests.DrugJobsTests
 
 ''' <summary>
 ''' The receipt of drugs into the inner store (frmDrugInput) and the jobs that read it: its
@@ -12,39 +14,6 @@ Public Class DrugInputJobsTests
         Db.Run("INSERT INTO l_unit (UNIT_CODE,UNIT_DESC) SELECT '001','เม็ด' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM l_unit WHERE UNIT_CODE = '001')")
         Db.Run("INSERT INTO l_unit (UNIT_CODE,UNIT_DESC) SELECT '002','กล่อง' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM l_unit WHERE UNIT_CODE = '002')")
         Db.Run("INSERT INTO d_drug_store (STORE_NAME,STATUS_AF) SELECT 'คลังยาใน','1' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM d_drug_store)")
-    End Sub
-
-    Private Shared Function Unique() As String
-        Return (DateTime.Now.Ticks Mod 10000000000L).ToString("0000000000")
-    End Function
-
-    ''' <summary>Runs a user's work on the modal dialog of type T once it shows.</summary>
-    Private Shared Sub OnDialog(Of T As Form)(ByVal work As Action(Of T))
-        Dim picker As New Timer With {.Interval = 100}
-        AddHandler picker.Tick,
-            Sub()
-                Dim dlg As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                If dlg Is Nothing OrElse Not dlg.Modal Then Return
-                picker.Stop()
-                Try
-                    work(dlg)
-                Finally
-                    If Not dlg.IsDisposed Then dlg.Close()
-                End Try
-            End Sub
-        picker.Start()
-    End Sub
-
-    Private Shared Sub Invoke(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
-        target.GetType().GetMethod(method, Flags).Invoke(target, New Object() {target, e})
-    End Sub
-
-    Private Shared Sub WaitFor(ByVal done As Func(Of Boolean))
-        Dim until As DateTime = DateTime.Now.AddSeconds(10)
-        While Not done() AndAlso DateTime.Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
     End Sub
 
     ''' <summary>The user types a drug's name, picks it, and enters its lot: packs of 10 tablets at 100.00 a box.</summary>
@@ -345,7 +314,8 @@ Public Class DrugInputJobsTests
     Public Sub ReferralOfTheVisitOpensForEditing()
         Dim opened As Boolean = False
         OnDialog(Of frmRerferIn)(Sub(d) opened = True)
-        ' Opened with no person, the screen first offers its person search: closed here.
+        ' Opened from the menu (no queue entry, no person), the screen first offers its person search: closed here.
+        qSEQ = ""
         OnDialog(Of frmSearchPerson)(Sub(d) d.Close())
         Dim f As New frmPersonIllness
         f.Show()
