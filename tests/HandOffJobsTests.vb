@@ -204,7 +204,6 @@ Public Class HandOffJobsTests
         Db.Run("INSERT INTO m_provider (HOSPCODE,PROVIDER,CID,NAME,LNAME,STATUS_AF) VALUES (@p0,'EXP19','3100100000019','ผู้ส่ง','ข้อมูล','1')", vHcode)
         Dim dir As String = Path.Combine(Path.GetTempPath(), "exp43_19_" & Date.Now.Ticks)
         Directory.CreateDirectory(dir)
-        ExchangeJobsTests.ExplorerStandIn()
         Dim saved As String = vPROVIDER_ID
         vPROVIDER_ID = "EXP19"
         Dim ex As New frmExport43

@@ -547,19 +547,6 @@ Public Class Reports2JobsTests
         f.Close()
     End Sub
 
-    ''' <summary>The export ends by showing its folder in the Windows file explorer: here a program that only exits.</summary>
-    Private Shared Sub ExplorerStandIn()
-        Dim bin As String = IO.Path.Combine(IO.Path.GetTempPath(), "explorer_standin")
-        If Not IO.File.Exists(IO.Path.Combine(bin, "explorer.exe")) Then
-            IO.Directory.CreateDirectory(bin)
-            IO.File.WriteAllText(IO.Path.Combine(bin, "explorer.exe"), "#!/bin/sh" & vbLf & "exit 0" & vbLf)
-            Process.Start("chmod", "+x " & IO.Path.Combine(bin, "explorer.exe")).WaitForExit()
-        End If
-        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(bin) Then
-            Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
-        End If
-    End Sub
-
     <Fact>
     Public Sub BreastCancerExportWritesTheWomenAgedThirtyToSixtyNineWithoutBreastCancer()
         ' Ages on 30 June 2003: 30, 29, 69, 70, and a woman of 40 registered with breast cancer.
@@ -571,7 +558,6 @@ Public Class Reports2JobsTests
         Next
         Db.Run("DELETE FROM m_chronic WHERE PID = '930405'")
         Db.Run("INSERT INTO m_chronic (HOSPCODE,PID,DATE_DIAG,CHRONIC,TYPEDISCH,STATUS_AF) VALUES (@p0,'930405','20000101','C509','03','1')", vHcode)
-        ExplorerStandIn()
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "popcancer_" & Date.Now.Ticks)
         IO.Directory.CreateDirectory(dir)
         Dim f = Open(Of frmPopCancer)()
