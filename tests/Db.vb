@@ -28,6 +28,9 @@ Public Module Db
     End Sub
 
     Private ReadyFor As Type
+    ''' <summary>Exceptions of a screen's event handlers since the test began: they reach Application.ThreadException, not the test.</summary>
+    Public ReadOnly Faults As New List(Of String)
+    Private Hooked As Boolean
 
     ''' <summary>Each test class starts on a fresh his43, so one class's rows can't change another's results.</summary>
     Public Sub Ready()
@@ -39,6 +42,9 @@ Public Module Db
         If caller IsNot ReadyFor Then Installed = False
         ReadyFor = caller
         If Not Installed Then Install()
+        If Not Hooked Then AddHandler Application.ThreadException, Sub(s, e) Faults.Add(e.Exception.ToString())
+        Hooked = True
+        Faults.Clear()
         Assert.True(ClsDataAccess.Lc_DataAcc.getDB_Conn())
         Dim f As New frmLogin
         f.Show()

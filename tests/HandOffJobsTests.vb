@@ -10,15 +10,8 @@ Public Class HandOffJobsTests
     Implements IDisposable
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
 
-    ' An exception in a screen's event handler reaches Application.ThreadException, not the test.
-    Private Shared ReadOnly Faults As New List(Of String)
-    Private Shared Hooked As Boolean
-
     Public Sub New()
         Db.Ready()
-        If Not Hooked Then AddHandler Application.ThreadException, Sub(s, e) Faults.Add(e.Exception.ToString())
-        Hooked = True
-        Faults.Clear()
     End Sub
 
     ' Dialogs a test closed: disposed once the program is done with them, as Mono cannot finalize a form that still has an owner.

@@ -7,15 +7,8 @@ Imports System.Reflection
 Public Class PersonJobsTests
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
 
-    ' An exception in a screen's event handler reaches Application.ThreadException, not the test.
-    Private Shared ReadOnly Faults As New List(Of String)
-    Private Shared Hooked As Boolean
-
     Public Sub New()
         Db.Ready()
-        If Not Hooked Then AddHandler Application.ThreadException, Sub(s, e) Faults.Add(e.Exception.ToString())
-        Hooked = True
-        Faults.Clear()
     End Sub
 
     Private Shared Function Open(ByVal name As String) As Form

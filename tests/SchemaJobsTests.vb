@@ -9,10 +9,6 @@ Imports ICSharpCode.SharpZipLib.Zip
 Public Class SchemaJobsTests
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
 
-    ' An exception in a screen's event handler reaches Application.ThreadException, not the test.
-    Private Shared ReadOnly Faults As New List(Of String)
-    Private Shared Hooked As Boolean
-
     Public Sub New()
         ' The program reads its server from Config\ConfigDB.xml: point it at the test server first.
         Dim cfg As New Xml.XmlDocument
@@ -20,9 +16,6 @@ Public Class SchemaJobsTests
         cfg.SelectSingleNode("//PORT").InnerText = Db.Port
         cfg.Save(ClsVariableShare.XmlConfigDbPath)
         Db.Ready()
-        If Not Hooked Then AddHandler Application.ThreadException, Sub(s, e) Faults.Add(e.Exception.Message)
-        Hooked = True
-        Faults.Clear()
     End Sub
 
     Private Shared Function Unique() As String
