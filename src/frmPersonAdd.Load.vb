@@ -79,6 +79,10 @@ Partial Public Class frmPersonAdd
             cboPROVIDER.SelectedValue = vPROVIDER_ID
             txtProvider2.Text = vPROVIDER_ID
             cboProvider2.SelectedValue = vPROVIDER_ID
+        Else
+            ' A user linked to no provider starts on the provider the lists show, as a pick in them fills the boxes.
+            txtPROVIDER.Text = cboPROVIDER.SelectedValue
+            txtProvider2.Text = cboProvider2.SelectedValue
         End If
 
         ' A new allergy is dated today (Buddhist year, as the box shows it).
