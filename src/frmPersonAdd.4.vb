@@ -2331,7 +2331,12 @@ Partial Public Class frmPersonAdd
 
     Private Sub cmdSearchDrugs_Click(sender As Object, e As System.EventArgs) Handles cmdSearchDrugs.Click
         Dim FRM As New frmDrugSearch
+        ' frmDrugSearch returns a pick only while SearchForm is "", as the allergy screens open it;
+        ' frmPerson holds "1" while this form is open from it, so it is put back after the search.
+        Dim opener As String = SearchForm
+        SearchForm = ""
         FRM.ShowDialog()
+        SearchForm = opener
         ' frmDrugSearch returns through dDIDSTD and dDNAME. Both are cleared after reading, and
         ' whatever they hold is copied even if the dialog was closed without a choice.
         txtDRUGALLERGY.Text = dDIDSTD
