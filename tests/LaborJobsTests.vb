@@ -45,30 +45,21 @@ Public Class LaborJobsTests
         Application.DoEvents()
 
         Dim listed As String = Nothing
-        Dim ticker As New Timer With {.Interval = 100}
-        AddHandler ticker.Tick,
-            Sub()
-                Dim dlg As frmLABOR = Application.OpenForms.OfType(Of frmLABOR)().FirstOrDefault(Function(f) f.Visible)
-                If dlg Is Nothing Then Return
-                ticker.Stop()
-                Try
-                    For Each pair In {({"txtBDATE", "01/10/2567"}), ({"txtBPLACE", "1"}), ({"txtBHOSP", "10666"}), ({"txtBTYPE", "1"}), ({"txtBDOCTOR", "1"}), ({"txtLBORN", "1"}), ({"txtSBORN", "0"}), ({"txtGA", "38"})}
-                        Ctl(Of Control)(dlg, pair(0)).Text = pair(1)
-                    Next
-                    Dim box As TextBox = Ctl(Of TextBox)(dlg, "txtBRESULT")
-                    box.Text = ""
-                    For Each c As Char In "Z370"
-                        box.Text &= c
-                        Key(dlg, "txtBRESULT", CType(AscW(c), Keys))
-                    Next
-                    listed = String.Join(",", Ctl(Of ListView)(dlg, "ListView5").Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
-                    Key(dlg, "txtBRESULT", Keys.Enter)
-                    Ctl(Of Button)(dlg, "cmdLABORSAVE").PerformClick()
-                Finally
-                    dlg.Close()
-                End Try
-            End Sub
-        ticker.Start()
+        DrugJobsTests.OnDialog(Of frmLABOR)(
+            Sub(dlg)
+                For Each pair In {({"txtBDATE", "01/10/2567"}), ({"txtBPLACE", "1"}), ({"txtBHOSP", "10666"}), ({"txtBTYPE", "1"}), ({"txtBDOCTOR", "1"}), ({"txtLBORN", "1"}), ({"txtSBORN", "0"}), ({"txtGA", "38"})}
+                    Ctl(Of Control)(dlg, pair(0)).Text = pair(1)
+                Next
+                Dim box As TextBox = Ctl(Of TextBox)(dlg, "txtBRESULT")
+                box.Text = ""
+                For Each c As Char In "Z370"
+                    box.Text &= c
+                    Key(dlg, "txtBRESULT", CType(AscW(c), Keys))
+                Next
+                listed = String.Join(",", Ctl(Of ListView)(dlg, "ListView5").Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+                Key(dlg, "txtBRESULT", Keys.Enter)
+                Ctl(Of Button)(dlg, "cmdLABORSAVE").PerformClick()
+            End Sub)
         Dialogs.CloseForms.Add("frmNewborn")
         Dialogs.Answering("OK")
         Try

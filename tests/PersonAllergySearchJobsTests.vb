@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports FenvaTro.Tests.RegistryJobsTests
 
 ''' <summary>
 ''' frmPersonAdd's drug allergy tab as its openers show it: a drug found with the tab's search
@@ -13,15 +14,10 @@ Public Class PersonAllergySearchJobsTests
         ' The drug list and the area are empty on a fresh install; each test adds them again.
         Db.Run("DELETE FROM l_drugs WHERE STD_CODE = @p0", Code)
         Db.Run("INSERT INTO l_drugs (STD_CODE,DRUGNAME,TRADENAME,GRPCODE) VALUES (@p0,'Penicillin V','Penvee','dr01')", Code)
-        Db.Run("DELETE FROM l_cat WHERE PROVINCE_ID = '10'")
-        Db.Run("INSERT INTO l_cat (TAMBOL_ID,TAMBOL_NAME,PROVINCE_ID,AMPHUR_ID,PROVINCE_NAME,AMPHUR_NAME) VALUES ('01','ทดลอง','10','01','กรุงเทพมหานคร','พระนคร')")
+        Area()
         ' l_symptom is no list the install loads, and the tab's clearing after a save picks its first row.
         Db.Run("INSERT INTO l_symptom (SYMPTOM_CODE,SYMPTOM_DESC) SELECT '1','rash' FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM l_symptom)")
     End Sub
-
-    Private Shared Function Ctl(Of T As Control)(ByVal frm As Form, ByVal name As String) As T
-        Return CType(frm.Controls.Find(name, True)(0), T)
-    End Function
 
     ''' <summary>A house with one resident, found by its number in the opener's list (frmPerson and frmHome alike).</summary>
     Private Shared Sub OpenHouse(ByVal frm As Form, ByVal house As String, ByVal pid As String)
@@ -49,7 +45,7 @@ Public Class PersonAllergySearchJobsTests
     Private Shared Sub FoundDrugIsSaved(ByVal opener As Form, ByVal house As String, ByVal pid As String)
         OpenHouse(opener, house, pid)
         Dim shown As String = Nothing
-        RegistryJobsTests.WhenOpen("frmPersonAdd",
+        WhenOpen("frmPersonAdd",
                  Sub(dlg)
                      Ctl(Of TabControl)(dlg, "TabControl1").SelectedTab = Ctl(Of TabPage)(dlg, "TabPage4")
                      Ctl(Of MaskedTextBox)(dlg, "txtDATERECORD").Text = "15/03/2567"
@@ -57,7 +53,7 @@ Public Class PersonAllergySearchJobsTests
                      Ctl(Of MaskedTextBox)(dlg, "txtALEVEL").Text = "1"
                      Ctl(Of MaskedTextBox)(dlg, "txtINFORMANT").Text = "1"
                      Ctl(Of MaskedTextBox)(dlg, "txtINFORMHOSP").Text = "10999"
-                     RegistryJobsTests.WhenOpen("frmDrugSearch",
+                     WhenOpen("frmDrugSearch",
                               Sub(search)
                                   Ctl(Of TextBox)(search, "txtSearch").Text = "Penicillin"
                                   Ctl(Of Button)(search, "cmdSearch").PerformClick()
